@@ -9,10 +9,10 @@ Partial Public Class clsCattle
     Public Enum TargetWeights
         Breeding
         FirstCalving
-        SecondLact
-        ThirdLact
-        FourthLact
-        FourPlusLact
+        SecondCalving
+        ThirdCalving
+        FourthCalving
+        FifthPlusCalving
     End Enum
 
 #End Region 'Enumerations

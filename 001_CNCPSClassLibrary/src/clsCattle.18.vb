@@ -201,9 +201,9 @@ Partial Public Class clsCattle
 
         If _BreedType = "Dairy" Then
             ' Dairy breeds pass 2 and all others pass 1.
-            If _MEng_Balance_Pre_Reserves > 0 Then _BCS_Change_Energy_Req = _Reserves.get_BCS_Gain_Energy_Diff(2) Else _BCS_Change_Energy_Req = _Reserves.get_BCS_Loss_Energy_Diff(2)
+            If _MEng_Balance_Pre_Reserves > 0 Then _BCS_Change_Energy_Req = _Reserves.BCS_Gain_Energy_Diff(2) Else _BCS_Change_Energy_Req = _Reserves.BCS_Loss_Energy_Diff(2)
         Else
-            If _MEng_Balance_Pre_Reserves > 0 Then _BCS_Change_Energy_Req = _Reserves.get_BCS_Gain_Energy_Diff(1) Else _BCS_Change_Energy_Req = _Reserves.get_BCS_Loss_Energy_Diff(1)
+            If _MEng_Balance_Pre_Reserves > 0 Then _BCS_Change_Energy_Req = _Reserves.BCS_Gain_Energy_Diff(1) Else _BCS_Change_Energy_Req = _Reserves.BCS_Loss_Energy_Diff(1)
         End If
 
         ' A zero balance gives 0 days rather than a division error.
@@ -212,8 +212,8 @@ Partial Public Class clsCattle
         _BCS_Proj_MEng_Current = 0
         _BCS_Proj_NE_Current = 0
         _BCS_Proj_Fat_Flux_Current = 0
-        _BCS_Proj_EB_Fat_Current = _Reserves.get_BCS_Gain_Fat(BCS_5_or_9.BCS_5)
-        _BCS_Proj_EBW_Adj_to_BCS5_Current = _Reserves.get_BCS_Gain_EBW(BCS_5_or_9.BCS_5)
+        _BCS_Proj_EB_Fat_Current = _Reserves.BCS_Gain_Fat(BCS_5_or_9.BCS_5)
+        _BCS_Proj_EBW_Adj_to_BCS5_Current = _Reserves.BCS_Gain_EBW(BCS_5_or_9.BCS_5)
         If _BCS_Proj_EBW_Adj_to_BCS5_Current > 0 Then _BCS_Proj_EB_Fat_Proportion_Current = _BCS_Proj_EB_Fat_Current / _BCS_Proj_EBW_Adj_to_BCS5_Current Else _BCS_Proj_EB_Fat_Proportion_Current = 0
         ' Fat proportion is divided by 0.037683 to give BCS9. BCS5 then maps 1-9 onto 1-5, so a
         ' BCS9 of 5 becomes 3 and 9 becomes 5.

@@ -830,102 +830,16 @@ Partial Public Class clsCattle
     Private _VitA_Sweat_Req_NASEM As Single
     Private _VitD_Sweat_Req_NASEM As Single
     Private _VitE_Sweat_Req_NASEM As Single
-    Private _P_Maint_Req_NASEM As Single
-    Private _Mg_Maint_Req_NASEM As Single
-    Private _K_Maint_Req_NASEM As Single
-    Private _S_Maint_Req_NASEM As Single
-    Private _Na_Maint_Req_NASEM As Single
-    Private _Cl_Maint_Req_NASEM As Single
-    Private _Fe_Maint_Req_NASEM As Single
-    Private _Zn_Maint_Req_NASEM As Single
-    Private _Cu_Maint_Req_NASEM As Single
-    Private _Mn_Maint_Req_NASEM As Single
-    Private _Se_Maint_Req_NASEM As Single
-    Private _Co_Maint_Req_NASEM As Single
-    Private _I_Maint_Req_NASEM As Single
-    Private _VitA_Maint_Req_NASEM As Single
-    Private _VitD_Maint_Req_NASEM As Single
-    Private _VitE_Maint_Req_NASEM As Single
-    Private _Total_P_Req_NASEM As Single
-    Private _Total_Mg_Req_NASEM As Single
-    Private _Total_K_Req_NASEM As Single
-    Private _Total_S_Req_NASEM As Single
-    Private _Total_Na_Req_NASEM As Single
-    Private _Total_Cl_Req_NASEM As Single
-    Private _Total_Fe_Req_NASEM As Single
-    Private _Total_Zn_Req_NASEM As Single
-    Private _Total_Cu_Req_NASEM As Single
-    Private _Total_Mn_Req_NASEM As Single
-    Private _Total_Se_Req_NASEM As Single
-    Private _Total_Co_Req_NASEM As Single
-    Private _Total_I_Req_NASEM As Single
     Private _Total_VitA_Req_NASEM As Single
     Private _Total_VitD_Req_NASEM As Single
     Private _Total_VitE_Req_NASEM As Single
-    Private _P_Balance_NASEM As Single
-    Private _Mg_Balance_NASEM As Single
-    Private _K_Balance_NASEM As Single
-    Private _S_Balance_NASEM As Single
-    Private _Na_Balance_NASEM As Single
-    Private _Cl_Balance_NASEM As Single
-    Private _Fe_Balance_NASEM As Single
-    Private _Zn_Balance_NASEM As Single
-    Private _Cu_Balance_NASEM As Single
-    Private _Mn_Balance_NASEM As Single
-    Private _Se_Balance_NASEM As Single
-    Private _Co_Balance_NASEM As Single
-    Private _I_Balance_NASEM As Single
     Private _VitA_Balance_NASEM As Single
     Private _VitD_Balance_NASEM As Single
     Private _VitE_Balance_NASEM As Single
-    Private _per_P_Req_NASEM As Single
-    Private _per_Mg_Req_NASEM As Single
-    Private _per_K_Req_NASEM As Single
-    Private _per_S_Req_NASEM As Single
-    Private _per_Na_Req_NASEM As Single
-    Private _per_Cl_Req_NASEM As Single
-    Private _per_Fe_Req_NASEM As Single
-    Private _per_Zn_Req_NASEM As Single
-    Private _per_Cu_Req_NASEM As Single
-    Private _per_Mn_Req_NASEM As Single
-    Private _per_Se_Req_NASEM As Single
-    Private _per_Co_Req_NASEM As Single
-    Private _per_I_Req_NASEM As Single
-    Private _per_VitA_Req_NASEM As Single
-    Private _per_VitD_Req_NASEM As Single
-    Private _per_VitE_Req_NASEM As Single
 
-    Private _PredDMI_GT_20_wo_NightCooling_Factor As Single
-    Private _PredDMI_GT_20_w_NightCooling_Factor As Single
-    Private _PredDMI_MudDepth_Factor As Single
-    Private _PredDMI_Age_Factor As Single
-    Private _PredDMI_NE_Factor As Single
-    Private _PredDMI_Lact_Dairy_Lag_Factor As Single
-    Private _PredDMI_Breed_Factor As Single
-    Private _PredDMI_BodyFat_Factor As Single
-    Private _PredDMI_Implant_Factor As Single
-    Private _PredDMI_Feedlot_Factor As Single
 
-    Private _PredDMI_BeefHeifers_LT_210_Base As Single
-    Private _PredDMI_BeefHeifers_LT_210_Corrected As Single
-    Private _PredDMI_BeefHeifers_GT_210_Base As Single
-    Private _PredDMI_BeefHeifers_GT_210_Corrected As Single
-    Private _PredDMI_BeefCows_1stThird_Base As Single
-    Private _PredDMI_BeefCows_1stThird_Corrected As Single
-    Private _PredDMI_BeefCows_2ndThird_Base As Single
-    Private _PredDMI_BeefCows_2ndThird_Corrected As Single
-    Private _PredDMI_DairyHeifers_LT_210_Base As Single
-    Private _PredDMI_DairyHeifers_LT_210_Corrected As Single
-    Private _PredDMI_DairyHeifers_GT_210_Base As Single
-    Private _PredDMI_DairyHeifers_GT_210_Corrected As Single
-    Private _PredDMI_LactDairy_Base As Single
-    Private _PredDMI_LactDairy_Corrected As Single
     Private _PredDMI_LactDairy_NRC_Base As Single
     Private _PredDMI_LactDairy_NRC_Corrected As Single
-    Private _PredDMI_LactDry_Base As Single
-    Private _PredDMI_LactDry_Corrected As Single
-    Private _PredDMI_LactCross_Base As Single
-    Private _PredDMI_LactCross_Corrected As Single
     Private _PredDMI As Single
     Private _PredDMI_NRC As Single
     Private _PredDMI_NASEM_Animal As Single
@@ -980,12 +894,11 @@ Partial Public Class clsCattle
     Private _GrpManure_P As Single
 
     ''' <summary>
-    ''' Like the array above, these three are Nothing until sized. They are separate storage, so
-    ''' sizing one does not size the others.
+    ''' One entry for each amino acid, MET to TRP (indexes 0 to 9). They are separate storage.
     ''' </summary>
-    Private _AA_MP_Req() As Single
-    Private _AA_MP_Balance() As Single
-    Private _AA_per_Req() As Single
+    Private _AA_MP_Req(9) As Single
+    Private _AA_MP_Balance(9) As Single
+    Private _AA_per_Req(9) As Single
 
     Private _CO2 As Single
     Private _CO2_per_Unit As Single

@@ -260,6 +260,15 @@ Public Class clsComposite
             Return _Feeds(x)
         End Get
     End Property
+
+    ''' <summary>
+    ''' The same as Feeds(x), so that a composite can be indexed directly.
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal x As Integer) As Object
+        Get
+            Return _Feeds(x)
+        End Get
+    End Property
     ''' <summary>
     ''' Searches direct members only and returns the first one whose ID matches, or Nothing. Nested
     ''' feeds aren't found here; ContainsFeed and FeedInUse search deeper.

@@ -342,11 +342,10 @@ Partial Public Class clsGIT
     Private _per_MP_Feed As Single
     Private _per_MP_Bact As Single
     ''' <summary>
-    ''' Like the composition arrays above, this is Nothing until an array is assigned, and it has no
-    ''' fixed length here.
+    ''' One entry for each amino acid, MET to TRP (indexes 0 to 9), in the order of the AA enum.
     ''' </summary>
-    Private _AA_to_MP() As Single 
-    Private _AA_to_EAA() As Single 
+    Private _AA_to_MP(9) As Single 
+    Private _AA_to_EAA(9) As Single 
     'Mineral Intake
     Private _Ca As Collections.Hashtable
     Private _P As Collections.Hashtable

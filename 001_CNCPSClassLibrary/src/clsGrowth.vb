@@ -686,7 +686,7 @@ Public Class clsGrowth
         Me.DietNEgConc = DietNEgConc
         Me.DietMEngConc = DietMEngConc
         Dim X As AA
-        For X = AA.MET To AA.VAL
+        For X = AA.MET To AA.TRP
             Me.AA_Tissue(X) = AA_Tissue(X)
             Me.AA_Tissue(X) = AA_Tissue(X)
         Next X
@@ -720,7 +720,7 @@ Public Class clsGrowth
             Me._DietNEgConc = .DietNEgConc
             Me._DietMEngConc = .DietMEngConc
             Dim X As AA
-            For X = AA.MET To AA.VAL
+            For X = AA.MET To AA.TRP
                 Me._AA_Tissue(X) = .AA_Tissue(X)
                 Me._AA_Tissue(X) = .AA_Tissue(X)
             Next X
@@ -753,7 +753,7 @@ Public Class clsGrowth
         Me.DietNEgConc = DietNEgConc
         Me.DietMEngConc = DietMEngConc
         Dim X As AA
-        For X = AA.MET To AA.VAL
+        For X = AA.MET To AA.TRP
             Me.AA_Tissue(X) = AA_Tissue(X)
             Me.AA_Tissue(X) = AA_Tissue(X)
         Next X
@@ -893,7 +893,7 @@ Public Class clsGrowth
 
         'Animo Acids (Enhanced NRC 2001) (4J14 - Based on Chalupa and Sniffen 1993)
         Dim AAi As AA
-        For AAi = AA.MET To AA.VAL
+        For AAi = AA.MET To AA.TRP
             ' The net need scales the total NP_Req, so the mammogenesis NP is included here too.
             ' Example: NP_Req = 101 and a tissue fraction of 0.02 give 2.02.
             _Net_AA_Req(AAi) = _NP_Req * _AA_Tissue(AAi)

@@ -428,6 +428,15 @@ Public Class clsLocation
     End Property
 
     ''' <summary>
+    ''' The same lookup as Cattle(X), so that Locations(LocName)(CattleName) finds a group.
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal CattleName As String) As clsCattle
+        Get
+            Return _Cattle.Item(CattleName)
+        End Get
+    End Property
+
+    ''' <summary>
     ''' Returns the live list, not a copy. Its order is the order in which groups are evaluated and
     ''' totalled.
     ''' </summary>

@@ -49,6 +49,21 @@ Public Class clsRecipe
         End Set
     End Property
 
+    ''' <summary>
+    ''' The same as Feeds(x) and Feeds(Fd_ID), so that a recipe can be indexed directly.
+    ''' </summary>
+    Default ReadOnly Property Item(ByVal x As Integer) As Object
+        Get
+            Return Feeds(x)
+        End Get
+    End Property
+
+    Default ReadOnly Property Item(ByVal Fd_ID As String) As Object
+        Get
+            Return Feeds(Fd_ID)
+        End Get
+    End Property
+
     ReadOnly Property Feeds(ByVal Fd_ID As String) As Object
         Get
             If _Feeds.Count > 0 Then

@@ -82,7 +82,7 @@ Public Class clsReserves
     Private _Target_BCS_Gain_MP_Diff_PerDay As Single        'g/d
     ''' <summary>
     ''' Uses the same positions as _AA_Tissue. Evaluate writes only the positions from AA.MET to
-    ''' AA.VAL.
+    ''' AA.TRP.
     ''' </summary>
     Private _Target_BCS_Gain_Abs_AA As Single() = New Single(10) {}         'g/d
     Private _Target_BCS9_Loss As Single                     'points
@@ -364,9 +364,9 @@ Public Class clsReserves
             Me._Target_BCS_Gain_MP_Diff_PerDay = 0.0F
         End If
         'Target BCS Gain Metabolizable amino acid difference per day    g/d
-        For AA As AA = AA.MET To AA.VAL
+        For AA As AA = AA.MET To AA.TRP
             ' Each amino acid figure is its AA_Tissue entry times the MP per day, so it is zero
-            ' whenever that MP is zero. The bounds AA.MET and AA.VAL index the 11-element arrays
+            ' whenever that MP is zero. The bounds AA.MET and AA.TRP index the 11-element arrays
             ' directly, so every value between them must lie within 0 to 10; positions outside
             ' that span are never written.
             Me._Target_BCS_Gain_Abs_AA(AA) = Me._AA_Tissue(AA) * Me._Target_BCS_Gain_MP_Diff_PerDay
@@ -441,7 +441,7 @@ Public Class clsReserves
             Me._Target_BCS_Loss_MP_Diff_PerDay = 0.0F
         End If
         'Target BCS Loss Metabolizable amino acid difference per day g/d
-        For AA As AA = AA.MET To AA.VAL
+        For AA As AA = AA.MET To AA.TRP
             ' As on the gain side, zero MP gives zero for every amino acid in the span.
             Me._Target_BCS_Loss_Rel_AA(AA) = Me._AA_Tissue(AA) * Me._Target_BCS_Loss_MP_Diff_PerDay
         Next
@@ -1092,7 +1092,7 @@ Public Class clsReserves
         End Get
     End Property
     ''' <summary>
-    ''' X may be 0 to 10. Only positions in the AA.MET to AA.VAL span are ever written by Evaluate.
+    ''' X may be 0 to 10. Only positions in the AA.MET to AA.TRP span are ever written by Evaluate.
     ''' </summary>
     Public ReadOnly Property Target_BCS_Gain_Abs_AA(ByVal X As Integer) As Single
         'g/d
