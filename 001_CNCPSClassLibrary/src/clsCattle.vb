@@ -910,508 +910,510 @@ Partial Public Class clsCattle
     Private _CO2_g_Equiv_per_Unit As Single
 
     ''' <summary>
-    ''' Bound fields have no leading underscore, which sets them apart from the backing fields. Each
-    ''' pair starts at 0 until assigned.
+    ''' Bound fields have no leading underscore, which sets them apart from the backing fields. They
+    ''' are field initializers, in place before a constructor calls the setters: the location inputs
+    ''' take the ranges clsLocation checks, every other input 0 to 10,000,000; SetMinMaxValues then
+    ''' sets the limits of each animal type.
     ''' </summary>
-    Private NumAnimals_MIN As Integer
-    Private NumAnimals_MAX As Integer
-    Private DaysInCycle_MIN As Integer
-    Private DaysInCycle_MAX As Integer
-    Private Age_MIN As Single
-    Private Age_MAX As Single
-    Private DaysPreg_MIN As Integer
-    Private DaysPreg_MAX As Integer
-    Private DaysSinceCalving_MIN As Integer
-    Private DaysSinceCalving_MAX As Integer
+    Private NumAnimals_MIN As Integer = 0
+    Private NumAnimals_MAX As Integer = 10000000
+    Private DaysInCycle_MIN As Integer = 1
+    Private DaysInCycle_MAX As Integer = 1000
+    Private Age_MIN As Single = 0
+    Private Age_MAX As Single = 10000000
+    Private DaysPreg_MIN As Integer = 0
+    Private DaysPreg_MAX As Integer = 10000000
+    Private DaysSinceCalving_MIN As Integer = 0
+    Private DaysSinceCalving_MAX As Integer = 10000000
     ''' <summary>
     ''' These bounds are Integer while _CalvingInterval is Single. A fractional value stored here is
     ''' rounded half to even, so 12.5 becomes 12 and 13.5 becomes 14. In a comparison the bound is
     ''' widened back to Single.
     ''' </summary>
-    Private CalvingInterval_MIN As Integer
-    Private CalvingInterval_MAX As Integer
-    Private CBW_MIN As Single
-    Private CBW_MAX As Single
-    Private AOFC_MIN As Single
-    Private AOFC_MAX As Single
-    Private MilkProduction_MIN As Single
-    Private MilkProduction_MAX As Single
-    Private MilkFat_MIN As Single
-    Private MilkFat_MAX As Single
-    Private MilkProtein_MIN As Single
-    Private MilkProtein_MAX As Single
-    Private MilkLactose_MIN As Single
-    Private MilkLactose_MAX As Single
-    Private RelativeMilkProd_MIN As Integer
-    Private RelativeMilkProd_MAX As Integer
-    Private BCS9_MIN As Single
-    Private BCS9_MAX As Single
-    Private BCS5_MIN As Single
-    Private BCS5_MAX As Single
-    Private Target_BCS9_MIN As Single
-    Private Target_BCS9_MAX As Single
-    Private Target_BCS5_MIN As Single
-    Private Target_BCS5_MAX As Single
+    Private CalvingInterval_MIN As Integer = 0
+    Private CalvingInterval_MAX As Integer = 10000000
+    Private CBW_MIN As Single = 0
+    Private CBW_MAX As Single = 10000000
+    Private AOFC_MIN As Single = 0
+    Private AOFC_MAX As Single = 10000000
+    Private MilkProduction_MIN As Single = 0
+    Private MilkProduction_MAX As Single = 10000000
+    Private MilkFat_MIN As Single = 0
+    Private MilkFat_MAX As Single = 10000000
+    Private MilkProtein_MIN As Single = 0
+    Private MilkProtein_MAX As Single = 10000000
+    Private MilkLactose_MIN As Single = 0
+    Private MilkLactose_MAX As Single = 10000000
+    Private RelativeMilkProd_MIN As Integer = 0
+    Private RelativeMilkProd_MAX As Integer = 10000000
+    Private BCS9_MIN As Single = 0
+    Private BCS9_MAX As Single = 10000000
+    Private BCS5_MIN As Single = 0
+    Private BCS5_MAX As Single = 10000000
+    Private Target_BCS9_MIN As Single = 0
+    Private Target_BCS9_MAX As Single = 10000000
+    Private Target_BCS5_MIN As Single = 0
+    Private Target_BCS5_MAX As Single = 10000000
     ''' <summary>
     ''' No As clause is given, so this pair is typed Object, unlike the Integer
     ''' _DaysToReachTargetBCS it bounds. It starts as Nothing, and any arithmetic or comparison with
     ''' it is resolved at run time rather than at compile time.
     ''' </summary>
-    Private DaysToReachTargetBCS_MIN
-    Private DaysToReachTargetBCS_MAX
-    Private HairDepth_MIN As Single
-    Private HairDepth_MAX As Single
-    Private Temp_MIN As Single
-    Private Temp_MAX As Single
-    Private Prev_Temp_MIN As Single
-    Private Prev_Temp_MAX As Single
-    Private RH_MIN As Single
-    Private RH_MAX As Single
-    Private Prev_RH_MIN As Single
-    Private Prev_RH_MAX As Single
-    Private Wind_MIN As Single
-    Private Wind_MAX As Single
-    Private Prev_Wind_MIN As Single
-    Private Prev_Wind_MAX As Single
-    Private HrsInSun_MIN As Single
-    Private HrsInSun_MAX As Single
-    Private Prev_HrsInSun_MIN As Single
-    Private Prev_HrsInSun_MAX As Single
-    Private MinNightTemp_MIN As Single
-    Private MinNightTemp_MAX As Single
-    Private MeanSBW_MIN As Single
-    Private MeanSBW_MAX As Single
-    Private MeanFBW_MIN As Single
-    Private MeanFBW_MAX As Single
-    Private MatureSBW_MIN As Single
-    Private MatureSBW_MAX As Single
-    Private MatureFBW_MIN As Single
-    Private MatureFBW_MAX As Single
-    Private PeriodInSBW_MIN As Single
-    Private PeriodInSBW_MAX As Single
-    Private PeriodOutSBW_MIN As Single
-    Private PeriodOutSBW_MAX As Single
-    Private PeriodInFBW_MIN As Single
-    Private PeriodInFBW_MAX As Single
-    Private PeriodOutFBW_MIN As Single
-    Private PeriodOutFBW_MAX As Single
-    Private FinalSBW_MIN As Single
-    Private FinalSBW_MAX As Single
-    Private FinalFBW_MIN As Single
-    Private FinalFBW_MAX As Single
-    Private DaysInPeriod_MIN As Integer
-    Private DaysInPeriod_MAX As Integer
-    Private ADG_MIN As Single
-    Private ADG_MAX As Single
-    Private FinalBodyFat_MIN As Single
-    Private FinalBodyFat_MAX As Single
+    Private DaysToReachTargetBCS_MIN = 0
+    Private DaysToReachTargetBCS_MAX = 10000000
+    Private HairDepth_MIN As Single = 0
+    Private HairDepth_MAX As Single = 10000000
+    Private Temp_MIN As Single = -50.0
+    Private Temp_MAX As Single = 50.0
+    Private Prev_Temp_MIN As Single = -50.0
+    Private Prev_Temp_MAX As Single = 50.0
+    Private RH_MIN As Single = 0.0
+    Private RH_MAX As Single = 100.0
+    Private Prev_RH_MIN As Single = 0.0
+    Private Prev_RH_MAX As Single = 100.0
+    Private Wind_MIN As Single = 0.0
+    Private Wind_MAX As Single = 100.0
+    Private Prev_Wind_MIN As Single = 0.0
+    Private Prev_Wind_MAX As Single = 100.0
+    Private HrsInSun_MIN As Single = 0.0
+    Private HrsInSun_MAX As Single = 24.0
+    Private Prev_HrsInSun_MIN As Single = 0.0
+    Private Prev_HrsInSun_MAX As Single = 24.0
+    Private MinNightTemp_MIN As Single = -50.0
+    Private MinNightTemp_MAX As Single = 50.0
+    Private MeanSBW_MIN As Single = 0
+    Private MeanSBW_MAX As Single = 10000000
+    Private MeanFBW_MIN As Single = 0
+    Private MeanFBW_MAX As Single = 10000000
+    Private MatureSBW_MIN As Single = 0
+    Private MatureSBW_MAX As Single = 10000000
+    Private MatureFBW_MIN As Single = 0
+    Private MatureFBW_MAX As Single = 10000000
+    Private PeriodInSBW_MIN As Single = 0
+    Private PeriodInSBW_MAX As Single = 10000000
+    Private PeriodOutSBW_MIN As Single = 0
+    Private PeriodOutSBW_MAX As Single = 10000000
+    Private PeriodInFBW_MIN As Single = 0
+    Private PeriodInFBW_MAX As Single = 10000000
+    Private PeriodOutFBW_MIN As Single = 0
+    Private PeriodOutFBW_MAX As Single = 10000000
+    Private FinalSBW_MIN As Single = 0
+    Private FinalSBW_MAX As Single = 10000000
+    Private FinalFBW_MIN As Single = 0
+    Private FinalFBW_MAX As Single = 10000000
+    Private DaysInPeriod_MIN As Integer = 0
+    Private DaysInPeriod_MAX As Integer = 10000000
+    Private ADG_MIN As Single = 0
+    Private ADG_MAX As Single = 10000000
+    Private FinalBodyFat_MIN As Single = 0
+    Private FinalBodyFat_MAX As Single = 10000000
     ''' <summary>
     ''' This pair and the eight fields after it, through MudDepth_MAX, have no As clause and so are
     ''' typed Object, not Single or Integer like the inputs they bound. All of them start as Nothing
     ''' until assigned.
     ''' </summary>
-    Private HrsStanding_MIN
-    Private HrsStanding_MAX
-    Private NumPositionChanges_MIN
-    Private NumPositionChanges_MAX
-    Private FlatDistance_MIN
-    Private FlatDistance_MAX
-    Private SlopedDistance_MIN
-    Private SlopedDistance_MAX
-    Private MudDepth_MIN
-    Private MudDepth_MAX
-    Private km_FC_MIN As Single
-    Private km_FC_MAX As Single
-    Private km_NFC_MIN As Single
-    Private km_NFC_MAX As Single
-    Private Yld_FC_MIN As Single
-    Private Yld_FC_MAX As Single
-    Private Yld_NFC_MIN As Single
-    Private Yld_NFC_MAX As Single
-    Private N_Tissue_Constant_MIN As Single
-    Private N_Tissue_Constant_MAX As Single
-    Private N_Milk_Constant_MIN As Single
-    Private N_Milk_Constant_MAX As Single
-    Private N_Feed_Constant_MIN As Single
-    Private N_Feed_Constant_MAX As Single
-    Private N_Micro_Constant_MIN As Single
-    Private N_Micro_Constant_MAX As Single
-    Private Feed_ID_Ash_MIN As Single
-    Private Feed_ID_Ash_MAX As Single
-    Private Fat_TDN_Constant_MIN As Single
-    Private Fat_TDN_Constant_MAX As Single
-    Private DE_Constant_MIN As Single
-    Private DE_Constant_MAX As Single
-    Private ME_Lact_Dairy_Constant_MIN As Single
-    Private ME_Lact_Dairy_Constant_MAX As Single
-    Private ME_Lact_NonDairy_Constant_MIN As Single
-    Private ME_Lact_NonDairy_Constant_MAX As Single
-    Private NE_Lact_Constant_MIN As Single
-    Private NE_Lact_Constant_MAX As Single
-    Private FC_CP_MIN As Single
-    Private FC_CP_MAX As Single
-    Private FC_TP_MIN As Single
-    Private FC_TP_MAX As Single
-    Private FC_CW_MIN As Single
-    Private FC_CW_MAX As Single
-    Private FC_NA_MIN As Single
-    Private FC_NA_MAX As Single
-    Private FC_Sugar_MIN As Single
-    Private FC_Sugar_MAX As Single
-    Private FC_StarchLike_MIN As Single
-    Private FC_StarchLike_MAX As Single
-    Private FC_CHO_MIN As Single
-    Private FC_CHO_MAX As Single
-    Private FC_Fat_MIN As Single
-    Private FC_Fat_MAX As Single
-    Private FC_Ash_MIN As Single
-    Private FC_Ash_MAX As Single
-    Private FC_ID_TP_MIN As Single
-    Private FC_ID_TP_MAX As Single
-    Private FC_ID_BNA_MIN As Single
-    Private FC_ID_BNA_MAX As Single
-    Private FC_ID_CW_MIN As Single
-    Private FC_ID_CW_MAX As Single
-    Private FC_ID_CHO_MIN As Single
-    Private FC_ID_CHO_MAX As Single
-    Private FC_ID_Fat_MIN As Single
-    Private FC_ID_Fat_MAX As Single
-    Private FC_ID_Ash_MIN As Single
-    Private FC_ID_Ash_MAX As Single
-    Private NFC_CP_MIN As Single
-    Private NFC_CP_MAX As Single
-    Private NFC_TP_MIN As Single
-    Private NFC_TP_MAX As Single
-    Private NFC_CW_MIN As Single
-    Private NFC_CW_MAX As Single
-    Private NFC_NA_MIN As Single
-    Private NFC_NA_MAX As Single
-    Private NFC_Sugar_MIN As Single
-    Private NFC_Sugar_MAX As Single
-    Private NFC_StarchLike_MIN As Single
-    Private NFC_StarchLike_MAX As Single
-    Private NFC_CHO_MIN As Single
-    Private NFC_CHO_MAX As Single
-    Private NFC_Fat_MIN As Single
-    Private NFC_Fat_MAX As Single
-    Private NFC_Ash_MIN As Single
-    Private NFC_Ash_MAX As Single
-    Private NFC_ID_TP_MIN As Single
-    Private NFC_ID_TP_MAX As Single
-    Private NFC_ID_BNA_MIN As Single
-    Private NFC_ID_BNA_MAX As Single
-    Private NFC_ID_CW_MIN As Single
-    Private NFC_ID_CW_MAX As Single
-    Private NFC_ID_CHO_MIN As Single
-    Private NFC_ID_CHO_MAX As Single
-    Private NFC_ID_Fat_MIN As Single
-    Private NFC_ID_Fat_MAX As Single
-    Private NFC_ID_Ash_MIN As Single
-    Private NFC_ID_Ash_MAX As Single
-    Private ID_TP_MIN As Single
-    Private ID_TP_MAX As Single
-    Private ID_BNA_MIN As Single
-    Private ID_BNA_MAX As Single
-    Private ID_CW_MIN As Single
-    Private ID_CW_MAX As Single
-    Private ID_CHO_MIN As Single
-    Private ID_CHO_MAX As Single
-    Private ID_Fat_MIN As Single
-    Private ID_Fat_MAX As Single
-    Private ID_Ash_MIN As Single
-    Private ID_Ash_MAX As Single
-    Private MET_CW_MIN As Single
-    Private MET_CW_MAX As Single
-    Private LYS_CW_MIN As Single
-    Private LYS_CW_MAX As Single
-    Private ARG_CW_MIN As Single
-    Private ARG_CW_MAX As Single
-    Private THR_CW_MIN As Single
-    Private THR_CW_MAX As Single
-    Private LEU_CW_MIN As Single
-    Private LEU_CW_MAX As Single
-    Private ILE_CW_MIN As Single
-    Private ILE_CW_MAX As Single
-    Private VAL_CW_MIN As Single
-    Private VAL_CW_MAX As Single
-    Private HIS_CW_MIN As Single
-    Private HIS_CW_MAX As Single
-    Private PHE_CW_MIN As Single
-    Private PHE_CW_MAX As Single
-    Private TRP_CW_MIN As Single
-    Private TRP_CW_MAX As Single
-    Private MET_NCW_MIN As Single
-    Private MET_NCW_MAX As Single
-    Private LYS_NCW_MIN As Single
-    Private LYS_NCW_MAX As Single
-    Private ARG_NCW_MIN As Single
-    Private ARG_NCW_MAX As Single
-    Private THR_NCW_MIN As Single
-    Private THR_NCW_MAX As Single
-    Private LEU_NCW_MIN As Single
-    Private LEU_NCW_MAX As Single
-    Private ILE_NCW_MIN As Single
-    Private ILE_NCW_MAX As Single
-    Private VAL_NCW_MIN As Single
-    Private VAL_NCW_MAX As Single
-    Private HIS_NCW_MIN As Single
-    Private HIS_NCW_MAX As Single
-    Private PHE_NCW_MIN As Single
-    Private PHE_NCW_MAX As Single
-    Private TRP_NCW_MIN As Single
-    Private TRP_NCW_MAX As Single
-    Private MET_Avg_MIN As Single
-    Private MET_Avg_MAX As Single
-    Private LYS_Avg_MIN As Single
-    Private LYS_Avg_MAX As Single
-    Private ARG_Avg_MIN As Single
-    Private ARG_Avg_MAX As Single
-    Private THR_Avg_MIN As Single
-    Private THR_Avg_MAX As Single
-    Private LEU_Avg_MIN As Single
-    Private LEU_Avg_MAX As Single
-    Private ILE_Avg_MIN As Single
-    Private ILE_Avg_MAX As Single
-    Private VAL_Avg_MIN As Single
-    Private VAL_Avg_MAX As Single
-    Private HIS_Avg_MIN As Single
-    Private HIS_Avg_MAX As Single
-    Private PHE_Avg_MIN As Single
-    Private PHE_Avg_MAX As Single
-    Private TRP_Avg_MIN As Single
-    Private TRP_Avg_MAX As Single
-    Private AA_Digest_CW_MIN As Single
-    Private AA_Digest_CW_MAX As Single
-    Private AA_Digest_NCW_MIN As Single
-    Private AA_Digest_NCW_MAX As Single
-    Private Coeff_Standing_MIN As Single
-    Private Coeff_Standing_MAX As Single
-    Private Coeff_Position_MIN As Single
-    Private Coeff_Position_MAX As Single
-    Private Coeff_Flat_MIN As Single
-    Private Coeff_Flat_MAX As Single
-    Private Coeff_Slope_MIN As Single
-    Private Coeff_Slope_MAX As Single
-    Private Bell_Preg_NE_to_ME_MIN As Single
-    Private Bell_Preg_NE_to_ME_MAX As Single
-    Private Bell_Preg_NP_to_MP_MIN As Single
-    Private Bell_Preg_NP_to_MP_MAX As Single
-    Private BeefNRC_Preg_NE_to_ME_MIN As Single
-    Private BeefNRC_Preg_NE_to_ME_MAX As Single
-    Private BeefNRC_Preg_NP_to_MP_MIN As Single
-    Private BeefNRC_Preg_NP_to_MP_MAX As Single
-    Private Week_of_Peak_Lact_MIN As Single
-    Private Week_of_Peak_Lact_MAX As Single
-    Private Beef_Milk_Adj_24mo_MIN As Single
-    Private Beef_Milk_Adj_24mo_MAX As Single
-    Private Beef_Milk_Adj_36mo_MIN As Single
-    Private Beef_Milk_Adj_36mo_MAX As Single
-    Private NELact_to_MELact_Beef_MIN As Single
-    Private NELact_to_MELact_Beef_MAX As Single
-    Private NPLact_to_MPLact_Dairy_MIN As Single
-    Private NPLact_to_MPLact_Dairy_MAX As Single
-    Private NPLact_to_MPLact_Beef_MIN As Single
-    Private NPLact_to_MPLact_Beef_MAX As Single
-    Private MET_Tissue_MIN As Single
-    Private MET_Tissue_MAX As Single
-    Private LYS_Tissue_MIN As Single
-    Private LYS_Tissue_MAX As Single
-    Private ARG_Tissue_MIN As Single
-    Private ARG_Tissue_MAX As Single
-    Private THR_Tissue_MIN As Single
-    Private THR_Tissue_MAX As Single
-    Private LEU_Tissue_MIN As Single
-    Private LEU_Tissue_MAX As Single
-    Private ILE_Tissue_MIN As Single
-    Private ILE_Tissue_MAX As Single
-    Private VAL_Tissue_MIN As Single
-    Private VAL_Tissue_MAX As Single
-    Private HIS_Tissue_MIN As Single
-    Private HIS_Tissue_MAX As Single
-    Private PHE_Tissue_MIN As Single
-    Private PHE_Tissue_MAX As Single
-    Private TRP_Tissue_MIN As Single
-    Private TRP_Tissue_MAX As Single
-    Private MET_Milk_MIN As Single
-    Private MET_Milk_MAX As Single
-    Private LYS_Milk_MIN As Single
-    Private LYS_Milk_MAX As Single
-    Private ARG_Milk_MIN As Single
-    Private ARG_Milk_MAX As Single
-    Private THR_Milk_MIN As Single
-    Private THR_Milk_MAX As Single
-    Private LEU_Milk_MIN As Single
-    Private LEU_Milk_MAX As Single
-    Private ILE_Milk_MIN As Single
-    Private ILE_Milk_MAX As Single
-    Private VAL_Milk_MIN As Single
-    Private VAL_Milk_MAX As Single
-    Private HIS_Milk_MIN As Single
-    Private HIS_Milk_MAX As Single
-    Private PHE_Milk_MIN As Single
-    Private PHE_Milk_MAX As Single
-    Private TRP_Milk_MIN As Single
-    Private TRP_Milk_MAX As Single
-    Private MET_Maint_MIN As Single
-    Private MET_Maint_MAX As Single
-    Private LYS_Maint_MIN As Single
-    Private LYS_Maint_MAX As Single
-    Private ARG_Maint_MIN As Single
-    Private ARG_Maint_MAX As Single
-    Private THR_Maint_MIN As Single
-    Private THR_Maint_MAX As Single
-    Private LEU_Maint_MIN As Single
-    Private LEU_Maint_MAX As Single
-    Private ILE_Maint_MIN As Single
-    Private ILE_Maint_MAX As Single
-    Private VAL_Maint_MIN As Single
-    Private VAL_Maint_MAX As Single
-    Private HIS_Maint_MIN As Single
-    Private HIS_Maint_MAX As Single
-    Private PHE_Maint_MIN As Single
-    Private PHE_Maint_MAX As Single
-    Private TRP_Maint_MIN As Single
-    Private TRP_Maint_MAX As Single
-    Private MET_Preg_MIN As Single
-    Private MET_Preg_MAX As Single
-    Private LYS_Preg_MIN As Single
-    Private LYS_Preg_MAX As Single
-    Private ARG_Preg_MIN As Single
-    Private ARG_Preg_MAX As Single
-    Private THR_Preg_MIN As Single
-    Private THR_Preg_MAX As Single
-    Private LEU_Preg_MIN As Single
-    Private LEU_Preg_MAX As Single
-    Private ILE_Preg_MIN As Single
-    Private ILE_Preg_MAX As Single
-    Private VAL_Preg_MIN As Single
-    Private VAL_Preg_MAX As Single
-    Private HIS_Preg_MIN As Single
-    Private HIS_Preg_MAX As Single
-    Private PHE_Preg_MIN As Single
-    Private PHE_Preg_MAX As Single
-    Private TRP_Preg_MIN As Single
-    Private TRP_Preg_MAX As Single
-    Private MET_Lact_MIN As Single
-    Private MET_Lact_MAX As Single
-    Private LYS_Lact_MIN As Single
-    Private LYS_Lact_MAX As Single
-    Private ARG_Lact_MIN As Single
-    Private ARG_Lact_MAX As Single
-    Private THR_Lact_MIN As Single
-    Private THR_Lact_MAX As Single
-    Private LEU_Lact_MIN As Single
-    Private LEU_Lact_MAX As Single
-    Private ILE_Lact_MIN As Single
-    Private ILE_Lact_MAX As Single
-    Private VAL_Lact_MIN As Single
-    Private VAL_Lact_MAX As Single
-    Private HIS_Lact_MIN As Single
-    Private HIS_Lact_MAX As Single
-    Private PHE_Lact_MIN As Single
-    Private PHE_Lact_MAX As Single
-    Private TRP_Lact_MIN As Single
-    Private TRP_Lact_MAX As Single
-    Private Target_1st_Lact_Beef_MIN As Single
-    Private Target_1st_Lact_Beef_MAX As Single
-    Private Target_2nd_Lact_Beef_MIN As Single
-    Private Target_2nd_Lact_Beef_MAX As Single
-    Private Target_3rd_Lact_Beef_MIN As Single
-    Private Target_3rd_Lact_Beef_MAX As Single
-    Private Target_gt3rd_Lact_Beef_MIN As Single
-    Private Target_gt3rd_Lact_Beef_MAX As Single
-    Private Target_1st_Lact_Dairy_MIN As Single
-    Private Target_1st_Lact_Dairy_MAX As Single
-    Private Target_2nd_Lact_Dairy_MIN As Single
-    Private Target_2nd_Lact_Dairy_MAX As Single
-    Private Target_3rd_Lact_Dairy_MIN As Single
-    Private Target_3rd_Lact_Dairy_MAX As Single
-    Private Target_gt3rd_Lact_Dairy_MIN As Single
-    Private Target_gt3rd_Lact_Dairy_MAX As Single
-    Private Maint_NP_to_MP_MIN As Single
-    Private Maint_NP_to_MP_MAX As Single
-    Private FtCHO_C16_0_MIN As Single
-    Private FtCHO_C16_0_MAX As Single
-    Private FtCHO_C16_1_MIN As Single
-    Private FtCHO_C16_1_MAX As Single
-    Private FtCHO_C18_0_MIN As Single
-    Private FtCHO_C18_0_MAX As Single
-    Private FtCHO_C_Other_MIN As Single
-    Private FtCHO_C_Other_MAX As Single
-    Private RumenFA_C16_0_MIN As Single
-    Private RumenFA_C16_0_MAX As Single
-    Private RumenFA_C16_1_MIN As Single
-    Private RumenFA_C16_1_MAX As Single
-    Private RumenFA_C18_0_MIN As Single
-    Private RumenFA_C18_0_MAX As Single
-    Private RumenFA_C_Other_MIN As Single
-    Private RumenFA_C_Other_MAX As Single
-    Private Rumen_FFA_Digest_C12_MIN As Single
-    Private Rumen_FFA_Digest_C12_MAX As Single
-    Private Rumen_FFA_Digest_C14_MIN As Single
-    Private Rumen_FFA_Digest_C14_MAX As Single
-    Private Rumen_FFA_Digest_C16_0_MIN As Single
-    Private Rumen_FFA_Digest_C16_0_MAX As Single
-    Private Rumen_FFA_Digest_C16_1_MIN As Single
-    Private Rumen_FFA_Digest_C16_1_MAX As Single
-    Private Rumen_FFA_Digest_C18_0_MIN As Single
-    Private Rumen_FFA_Digest_C18_0_MAX As Single
-    Private Rumen_FFA_Digest_C18_1_Trans_MIN As Single
-    Private Rumen_FFA_Digest_C18_1_Trans_MAX As Single
-    Private Rumen_FFA_Digest_C18_1_Cis_MIN As Single
-    Private Rumen_FFA_Digest_C18_1_Cis_MAX As Single
-    Private Rumen_FFA_Digest_C18_2_MIN As Single
-    Private Rumen_FFA_Digest_C18_2_MAX As Single
-    Private Rumen_FFA_Digest_C18_3_MIN As Single
-    Private Rumen_FFA_Digest_C18_3_MAX As Single
-    Private Rumen_FFA_Digest_C_Other_MIN As Single
-    Private Rumen_FFA_Digest_C_Other_MAX As Single
-    Private Rumen_kd_Glycerol_MIN As Single
-    Private Rumen_kd_Glycerol_MAX As Single
-    Private Rumen_kd_Pigment_MIN As Single
-    Private Rumen_kd_Pigment_MAX As Single
-    Private ID_Glycerol_MIN As Single
-    Private ID_Glycerol_MAX As Single
-    Private ID_Pigment_MIN As Single
-    Private ID_Pigment_MAX As Single
-    Private Kb161_A_MIN As Single
-    Private Kb161_A_MAX As Single
-    Private Kb161_B_MIN As Single
-    Private Kb161_B_MAX As Single
-    Private Kb181_Trans_A_MIN As Single
-    Private Kb181_Trans_A_MAX As Single
-    Private Kb181_Trans_B_MIN As Single
-    Private Kb181_Trans_B_MAX As Single
-    Private Kb181_Cis_A_MIN As Single
-    Private Kb181_Cis_A_MAX As Single
-    Private Kb181_Cis_B_MIN As Single
-    Private Kb181_Cis_B_MAX As Single
-    Private Kb182_A_MIN As Single
-    Private Kb182_A_MAX As Single
-    Private Kb182_B_MIN As Single
-    Private Kb182_B_MAX As Single
-    Private Kb183_A_MIN As Single
-    Private Kb183_A_MAX As Single
-    Private Kb183_B_MIN As Single
-    Private Kb183_B_MAX As Single
+    Private HrsStanding_MIN = 0
+    Private HrsStanding_MAX = 24
+    Private NumPositionChanges_MIN = 0
+    Private NumPositionChanges_MAX = 25
+    Private FlatDistance_MIN = 0
+    Private FlatDistance_MAX = 20000
+    Private SlopedDistance_MIN = 0
+    Private SlopedDistance_MAX = 20000
+    Private MudDepth_MIN = 0
+    Private MudDepth_MAX = 61
+    Private km_FC_MIN As Single = 0
+    Private km_FC_MAX As Single = 10000000
+    Private km_NFC_MIN As Single = 0
+    Private km_NFC_MAX As Single = 10000000
+    Private Yld_FC_MIN As Single = 0
+    Private Yld_FC_MAX As Single = 10000000
+    Private Yld_NFC_MIN As Single = 0
+    Private Yld_NFC_MAX As Single = 10000000
+    Private N_Tissue_Constant_MIN As Single = 0
+    Private N_Tissue_Constant_MAX As Single = 10000000
+    Private N_Milk_Constant_MIN As Single = 0
+    Private N_Milk_Constant_MAX As Single = 10000000
+    Private N_Feed_Constant_MIN As Single = 0
+    Private N_Feed_Constant_MAX As Single = 10000000
+    Private N_Micro_Constant_MIN As Single = 0
+    Private N_Micro_Constant_MAX As Single = 10000000
+    Private Feed_ID_Ash_MIN As Single = 0
+    Private Feed_ID_Ash_MAX As Single = 10000000
+    Private Fat_TDN_Constant_MIN As Single = 0
+    Private Fat_TDN_Constant_MAX As Single = 10000000
+    Private DE_Constant_MIN As Single = 0
+    Private DE_Constant_MAX As Single = 10000000
+    Private ME_Lact_Dairy_Constant_MIN As Single = 0
+    Private ME_Lact_Dairy_Constant_MAX As Single = 10000000
+    Private ME_Lact_NonDairy_Constant_MIN As Single = 0
+    Private ME_Lact_NonDairy_Constant_MAX As Single = 10000000
+    Private NE_Lact_Constant_MIN As Single = 0
+    Private NE_Lact_Constant_MAX As Single = 10000000
+    Private FC_CP_MIN As Single = 0
+    Private FC_CP_MAX As Single = 10000000
+    Private FC_TP_MIN As Single = 0
+    Private FC_TP_MAX As Single = 10000000
+    Private FC_CW_MIN As Single = 0
+    Private FC_CW_MAX As Single = 10000000
+    Private FC_NA_MIN As Single = 0
+    Private FC_NA_MAX As Single = 10000000
+    Private FC_Sugar_MIN As Single = 0
+    Private FC_Sugar_MAX As Single = 10000000
+    Private FC_StarchLike_MIN As Single = 0
+    Private FC_StarchLike_MAX As Single = 10000000
+    Private FC_CHO_MIN As Single = 0
+    Private FC_CHO_MAX As Single = 10000000
+    Private FC_Fat_MIN As Single = 0
+    Private FC_Fat_MAX As Single = 10000000
+    Private FC_Ash_MIN As Single = 0
+    Private FC_Ash_MAX As Single = 10000000
+    Private FC_ID_TP_MIN As Single = 0
+    Private FC_ID_TP_MAX As Single = 10000000
+    Private FC_ID_BNA_MIN As Single = 0
+    Private FC_ID_BNA_MAX As Single = 10000000
+    Private FC_ID_CW_MIN As Single = 0
+    Private FC_ID_CW_MAX As Single = 10000000
+    Private FC_ID_CHO_MIN As Single = 0
+    Private FC_ID_CHO_MAX As Single = 10000000
+    Private FC_ID_Fat_MIN As Single = 0
+    Private FC_ID_Fat_MAX As Single = 10000000
+    Private FC_ID_Ash_MIN As Single = 0
+    Private FC_ID_Ash_MAX As Single = 10000000
+    Private NFC_CP_MIN As Single = 0
+    Private NFC_CP_MAX As Single = 10000000
+    Private NFC_TP_MIN As Single = 0
+    Private NFC_TP_MAX As Single = 10000000
+    Private NFC_CW_MIN As Single = 0
+    Private NFC_CW_MAX As Single = 10000000
+    Private NFC_NA_MIN As Single = 0
+    Private NFC_NA_MAX As Single = 10000000
+    Private NFC_Sugar_MIN As Single = 0
+    Private NFC_Sugar_MAX As Single = 10000000
+    Private NFC_StarchLike_MIN As Single = 0
+    Private NFC_StarchLike_MAX As Single = 10000000
+    Private NFC_CHO_MIN As Single = 0
+    Private NFC_CHO_MAX As Single = 10000000
+    Private NFC_Fat_MIN As Single = 0
+    Private NFC_Fat_MAX As Single = 10000000
+    Private NFC_Ash_MIN As Single = 0
+    Private NFC_Ash_MAX As Single = 10000000
+    Private NFC_ID_TP_MIN As Single = 0
+    Private NFC_ID_TP_MAX As Single = 10000000
+    Private NFC_ID_BNA_MIN As Single = 0
+    Private NFC_ID_BNA_MAX As Single = 10000000
+    Private NFC_ID_CW_MIN As Single = 0
+    Private NFC_ID_CW_MAX As Single = 10000000
+    Private NFC_ID_CHO_MIN As Single = 0
+    Private NFC_ID_CHO_MAX As Single = 10000000
+    Private NFC_ID_Fat_MIN As Single = 0
+    Private NFC_ID_Fat_MAX As Single = 10000000
+    Private NFC_ID_Ash_MIN As Single = 0
+    Private NFC_ID_Ash_MAX As Single = 10000000
+    Private ID_TP_MIN As Single = 0
+    Private ID_TP_MAX As Single = 10000000
+    Private ID_BNA_MIN As Single = 0
+    Private ID_BNA_MAX As Single = 10000000
+    Private ID_CW_MIN As Single = 0
+    Private ID_CW_MAX As Single = 10000000
+    Private ID_CHO_MIN As Single = 0
+    Private ID_CHO_MAX As Single = 10000000
+    Private ID_Fat_MIN As Single = 0
+    Private ID_Fat_MAX As Single = 10000000
+    Private ID_Ash_MIN As Single = 0
+    Private ID_Ash_MAX As Single = 10000000
+    Private MET_CW_MIN As Single = 0
+    Private MET_CW_MAX As Single = 10000000
+    Private LYS_CW_MIN As Single = 0
+    Private LYS_CW_MAX As Single = 10000000
+    Private ARG_CW_MIN As Single = 0
+    Private ARG_CW_MAX As Single = 10000000
+    Private THR_CW_MIN As Single = 0
+    Private THR_CW_MAX As Single = 10000000
+    Private LEU_CW_MIN As Single = 0
+    Private LEU_CW_MAX As Single = 10000000
+    Private ILE_CW_MIN As Single = 0
+    Private ILE_CW_MAX As Single = 10000000
+    Private VAL_CW_MIN As Single = 0
+    Private VAL_CW_MAX As Single = 10000000
+    Private HIS_CW_MIN As Single = 0
+    Private HIS_CW_MAX As Single = 10000000
+    Private PHE_CW_MIN As Single = 0
+    Private PHE_CW_MAX As Single = 10000000
+    Private TRP_CW_MIN As Single = 0
+    Private TRP_CW_MAX As Single = 10000000
+    Private MET_NCW_MIN As Single = 0
+    Private MET_NCW_MAX As Single = 10000000
+    Private LYS_NCW_MIN As Single = 0
+    Private LYS_NCW_MAX As Single = 10000000
+    Private ARG_NCW_MIN As Single = 0
+    Private ARG_NCW_MAX As Single = 10000000
+    Private THR_NCW_MIN As Single = 0
+    Private THR_NCW_MAX As Single = 10000000
+    Private LEU_NCW_MIN As Single = 0
+    Private LEU_NCW_MAX As Single = 10000000
+    Private ILE_NCW_MIN As Single = 0
+    Private ILE_NCW_MAX As Single = 10000000
+    Private VAL_NCW_MIN As Single = 0
+    Private VAL_NCW_MAX As Single = 10000000
+    Private HIS_NCW_MIN As Single = 0
+    Private HIS_NCW_MAX As Single = 10000000
+    Private PHE_NCW_MIN As Single = 0
+    Private PHE_NCW_MAX As Single = 10000000
+    Private TRP_NCW_MIN As Single = 0
+    Private TRP_NCW_MAX As Single = 10000000
+    Private MET_Avg_MIN As Single = 0
+    Private MET_Avg_MAX As Single = 10000000
+    Private LYS_Avg_MIN As Single = 0
+    Private LYS_Avg_MAX As Single = 10000000
+    Private ARG_Avg_MIN As Single = 0
+    Private ARG_Avg_MAX As Single = 10000000
+    Private THR_Avg_MIN As Single = 0
+    Private THR_Avg_MAX As Single = 10000000
+    Private LEU_Avg_MIN As Single = 0
+    Private LEU_Avg_MAX As Single = 10000000
+    Private ILE_Avg_MIN As Single = 0
+    Private ILE_Avg_MAX As Single = 10000000
+    Private VAL_Avg_MIN As Single = 0
+    Private VAL_Avg_MAX As Single = 10000000
+    Private HIS_Avg_MIN As Single = 0
+    Private HIS_Avg_MAX As Single = 10000000
+    Private PHE_Avg_MIN As Single = 0
+    Private PHE_Avg_MAX As Single = 10000000
+    Private TRP_Avg_MIN As Single = 0
+    Private TRP_Avg_MAX As Single = 10000000
+    Private AA_Digest_CW_MIN As Single = 0
+    Private AA_Digest_CW_MAX As Single = 10000000
+    Private AA_Digest_NCW_MIN As Single = 0
+    Private AA_Digest_NCW_MAX As Single = 10000000
+    Private Coeff_Standing_MIN As Single = 0
+    Private Coeff_Standing_MAX As Single = 10000000
+    Private Coeff_Position_MIN As Single = 0
+    Private Coeff_Position_MAX As Single = 10000000
+    Private Coeff_Flat_MIN As Single = 0
+    Private Coeff_Flat_MAX As Single = 10000000
+    Private Coeff_Slope_MIN As Single = 0
+    Private Coeff_Slope_MAX As Single = 10000000
+    Private Bell_Preg_NE_to_ME_MIN As Single = 0
+    Private Bell_Preg_NE_to_ME_MAX As Single = 10000000
+    Private Bell_Preg_NP_to_MP_MIN As Single = 0
+    Private Bell_Preg_NP_to_MP_MAX As Single = 10000000
+    Private BeefNRC_Preg_NE_to_ME_MIN As Single = 0
+    Private BeefNRC_Preg_NE_to_ME_MAX As Single = 10000000
+    Private BeefNRC_Preg_NP_to_MP_MIN As Single = 0
+    Private BeefNRC_Preg_NP_to_MP_MAX As Single = 10000000
+    Private Week_of_Peak_Lact_MIN As Single = 0
+    Private Week_of_Peak_Lact_MAX As Single = 10000000
+    Private Beef_Milk_Adj_24mo_MIN As Single = 0
+    Private Beef_Milk_Adj_24mo_MAX As Single = 10000000
+    Private Beef_Milk_Adj_36mo_MIN As Single = 0
+    Private Beef_Milk_Adj_36mo_MAX As Single = 10000000
+    Private NELact_to_MELact_Beef_MIN As Single = 0
+    Private NELact_to_MELact_Beef_MAX As Single = 10000000
+    Private NPLact_to_MPLact_Dairy_MIN As Single = 0
+    Private NPLact_to_MPLact_Dairy_MAX As Single = 10000000
+    Private NPLact_to_MPLact_Beef_MIN As Single = 0
+    Private NPLact_to_MPLact_Beef_MAX As Single = 10000000
+    Private MET_Tissue_MIN As Single = 0
+    Private MET_Tissue_MAX As Single = 10000000
+    Private LYS_Tissue_MIN As Single = 0
+    Private LYS_Tissue_MAX As Single = 10000000
+    Private ARG_Tissue_MIN As Single = 0
+    Private ARG_Tissue_MAX As Single = 10000000
+    Private THR_Tissue_MIN As Single = 0
+    Private THR_Tissue_MAX As Single = 10000000
+    Private LEU_Tissue_MIN As Single = 0
+    Private LEU_Tissue_MAX As Single = 10000000
+    Private ILE_Tissue_MIN As Single = 0
+    Private ILE_Tissue_MAX As Single = 10000000
+    Private VAL_Tissue_MIN As Single = 0
+    Private VAL_Tissue_MAX As Single = 10000000
+    Private HIS_Tissue_MIN As Single = 0
+    Private HIS_Tissue_MAX As Single = 10000000
+    Private PHE_Tissue_MIN As Single = 0
+    Private PHE_Tissue_MAX As Single = 10000000
+    Private TRP_Tissue_MIN As Single = 0
+    Private TRP_Tissue_MAX As Single = 10000000
+    Private MET_Milk_MIN As Single = 0
+    Private MET_Milk_MAX As Single = 10000000
+    Private LYS_Milk_MIN As Single = 0
+    Private LYS_Milk_MAX As Single = 10000000
+    Private ARG_Milk_MIN As Single = 0
+    Private ARG_Milk_MAX As Single = 10000000
+    Private THR_Milk_MIN As Single = 0
+    Private THR_Milk_MAX As Single = 10000000
+    Private LEU_Milk_MIN As Single = 0
+    Private LEU_Milk_MAX As Single = 10000000
+    Private ILE_Milk_MIN As Single = 0
+    Private ILE_Milk_MAX As Single = 10000000
+    Private VAL_Milk_MIN As Single = 0
+    Private VAL_Milk_MAX As Single = 10000000
+    Private HIS_Milk_MIN As Single = 0
+    Private HIS_Milk_MAX As Single = 10000000
+    Private PHE_Milk_MIN As Single = 0
+    Private PHE_Milk_MAX As Single = 10000000
+    Private TRP_Milk_MIN As Single = 0
+    Private TRP_Milk_MAX As Single = 10000000
+    Private MET_Maint_MIN As Single = 0
+    Private MET_Maint_MAX As Single = 10000000
+    Private LYS_Maint_MIN As Single = 0
+    Private LYS_Maint_MAX As Single = 10000000
+    Private ARG_Maint_MIN As Single = 0
+    Private ARG_Maint_MAX As Single = 10000000
+    Private THR_Maint_MIN As Single = 0
+    Private THR_Maint_MAX As Single = 10000000
+    Private LEU_Maint_MIN As Single = 0
+    Private LEU_Maint_MAX As Single = 10000000
+    Private ILE_Maint_MIN As Single = 0
+    Private ILE_Maint_MAX As Single = 10000000
+    Private VAL_Maint_MIN As Single = 0
+    Private VAL_Maint_MAX As Single = 10000000
+    Private HIS_Maint_MIN As Single = 0
+    Private HIS_Maint_MAX As Single = 10000000
+    Private PHE_Maint_MIN As Single = 0
+    Private PHE_Maint_MAX As Single = 10000000
+    Private TRP_Maint_MIN As Single = 0
+    Private TRP_Maint_MAX As Single = 10000000
+    Private MET_Preg_MIN As Single = 0
+    Private MET_Preg_MAX As Single = 10000000
+    Private LYS_Preg_MIN As Single = 0
+    Private LYS_Preg_MAX As Single = 10000000
+    Private ARG_Preg_MIN As Single = 0
+    Private ARG_Preg_MAX As Single = 10000000
+    Private THR_Preg_MIN As Single = 0
+    Private THR_Preg_MAX As Single = 10000000
+    Private LEU_Preg_MIN As Single = 0
+    Private LEU_Preg_MAX As Single = 10000000
+    Private ILE_Preg_MIN As Single = 0
+    Private ILE_Preg_MAX As Single = 10000000
+    Private VAL_Preg_MIN As Single = 0
+    Private VAL_Preg_MAX As Single = 10000000
+    Private HIS_Preg_MIN As Single = 0
+    Private HIS_Preg_MAX As Single = 10000000
+    Private PHE_Preg_MIN As Single = 0
+    Private PHE_Preg_MAX As Single = 10000000
+    Private TRP_Preg_MIN As Single = 0
+    Private TRP_Preg_MAX As Single = 10000000
+    Private MET_Lact_MIN As Single = 0
+    Private MET_Lact_MAX As Single = 10000000
+    Private LYS_Lact_MIN As Single = 0
+    Private LYS_Lact_MAX As Single = 10000000
+    Private ARG_Lact_MIN As Single = 0
+    Private ARG_Lact_MAX As Single = 10000000
+    Private THR_Lact_MIN As Single = 0
+    Private THR_Lact_MAX As Single = 10000000
+    Private LEU_Lact_MIN As Single = 0
+    Private LEU_Lact_MAX As Single = 10000000
+    Private ILE_Lact_MIN As Single = 0
+    Private ILE_Lact_MAX As Single = 10000000
+    Private VAL_Lact_MIN As Single = 0
+    Private VAL_Lact_MAX As Single = 10000000
+    Private HIS_Lact_MIN As Single = 0
+    Private HIS_Lact_MAX As Single = 10000000
+    Private PHE_Lact_MIN As Single = 0
+    Private PHE_Lact_MAX As Single = 10000000
+    Private TRP_Lact_MIN As Single = 0
+    Private TRP_Lact_MAX As Single = 10000000
+    Private Target_1st_Lact_Beef_MIN As Single = 0
+    Private Target_1st_Lact_Beef_MAX As Single = 10000000
+    Private Target_2nd_Lact_Beef_MIN As Single = 0
+    Private Target_2nd_Lact_Beef_MAX As Single = 10000000
+    Private Target_3rd_Lact_Beef_MIN As Single = 0
+    Private Target_3rd_Lact_Beef_MAX As Single = 10000000
+    Private Target_gt3rd_Lact_Beef_MIN As Single = 0
+    Private Target_gt3rd_Lact_Beef_MAX As Single = 10000000
+    Private Target_1st_Lact_Dairy_MIN As Single = 0
+    Private Target_1st_Lact_Dairy_MAX As Single = 10000000
+    Private Target_2nd_Lact_Dairy_MIN As Single = 0
+    Private Target_2nd_Lact_Dairy_MAX As Single = 10000000
+    Private Target_3rd_Lact_Dairy_MIN As Single = 0
+    Private Target_3rd_Lact_Dairy_MAX As Single = 10000000
+    Private Target_gt3rd_Lact_Dairy_MIN As Single = 0
+    Private Target_gt3rd_Lact_Dairy_MAX As Single = 10000000
+    Private Maint_NP_to_MP_MIN As Single = 0
+    Private Maint_NP_to_MP_MAX As Single = 10000000
+    Private FtCHO_C16_0_MIN As Single = 0
+    Private FtCHO_C16_0_MAX As Single = 10000000
+    Private FtCHO_C16_1_MIN As Single = 0
+    Private FtCHO_C16_1_MAX As Single = 10000000
+    Private FtCHO_C18_0_MIN As Single = 0
+    Private FtCHO_C18_0_MAX As Single = 10000000
+    Private FtCHO_C_Other_MIN As Single = 0
+    Private FtCHO_C_Other_MAX As Single = 10000000
+    Private RumenFA_C16_0_MIN As Single = 0
+    Private RumenFA_C16_0_MAX As Single = 10000000
+    Private RumenFA_C16_1_MIN As Single = 0
+    Private RumenFA_C16_1_MAX As Single = 10000000
+    Private RumenFA_C18_0_MIN As Single = 0
+    Private RumenFA_C18_0_MAX As Single = 10000000
+    Private RumenFA_C_Other_MIN As Single = 0
+    Private RumenFA_C_Other_MAX As Single = 10000000
+    Private Rumen_FFA_Digest_C12_MIN As Single = 0
+    Private Rumen_FFA_Digest_C12_MAX As Single = 10000000
+    Private Rumen_FFA_Digest_C14_MIN As Single = 0
+    Private Rumen_FFA_Digest_C14_MAX As Single = 10000000
+    Private Rumen_FFA_Digest_C16_0_MIN As Single = 0
+    Private Rumen_FFA_Digest_C16_0_MAX As Single = 10000000
+    Private Rumen_FFA_Digest_C16_1_MIN As Single = 0
+    Private Rumen_FFA_Digest_C16_1_MAX As Single = 10000000
+    Private Rumen_FFA_Digest_C18_0_MIN As Single = 0
+    Private Rumen_FFA_Digest_C18_0_MAX As Single = 10000000
+    Private Rumen_FFA_Digest_C18_1_Trans_MIN As Single = 0
+    Private Rumen_FFA_Digest_C18_1_Trans_MAX As Single = 10000000
+    Private Rumen_FFA_Digest_C18_1_Cis_MIN As Single = 0
+    Private Rumen_FFA_Digest_C18_1_Cis_MAX As Single = 10000000
+    Private Rumen_FFA_Digest_C18_2_MIN As Single = 0
+    Private Rumen_FFA_Digest_C18_2_MAX As Single = 10000000
+    Private Rumen_FFA_Digest_C18_3_MIN As Single = 0
+    Private Rumen_FFA_Digest_C18_3_MAX As Single = 10000000
+    Private Rumen_FFA_Digest_C_Other_MIN As Single = 0
+    Private Rumen_FFA_Digest_C_Other_MAX As Single = 10000000
+    Private Rumen_kd_Glycerol_MIN As Single = 0
+    Private Rumen_kd_Glycerol_MAX As Single = 10000000
+    Private Rumen_kd_Pigment_MIN As Single = 0
+    Private Rumen_kd_Pigment_MAX As Single = 10000000
+    Private ID_Glycerol_MIN As Single = 0
+    Private ID_Glycerol_MAX As Single = 10000000
+    Private ID_Pigment_MIN As Single = 0
+    Private ID_Pigment_MAX As Single = 10000000
+    Private Kb161_A_MIN As Single = 0
+    Private Kb161_A_MAX As Single = 10000000
+    Private Kb161_B_MIN As Single = 0
+    Private Kb161_B_MAX As Single = 10000000
+    Private Kb181_Trans_A_MIN As Single = 0
+    Private Kb181_Trans_A_MAX As Single = 10000000
+    Private Kb181_Trans_B_MIN As Single = 0
+    Private Kb181_Trans_B_MAX As Single = 10000000
+    Private Kb181_Cis_A_MIN As Single = 0
+    Private Kb181_Cis_A_MAX As Single = 10000000
+    Private Kb181_Cis_B_MIN As Single = 0
+    Private Kb181_Cis_B_MAX As Single = 10000000
+    Private Kb182_A_MIN As Single = 0
+    Private Kb182_A_MAX As Single = 10000000
+    Private Kb182_B_MIN As Single = 0
+    Private Kb182_B_MAX As Single = 10000000
+    Private Kb183_A_MIN As Single = 0
+    Private Kb183_A_MAX As Single = 10000000
+    Private Kb183_B_MIN As Single = 0
+    Private Kb183_B_MAX As Single = 10000000
     ''' <summary>
     ''' Only one bound pair per quantity is declared for the breed table values, although each
     ''' quantity has three fields: _Breed_1_Table, _Breed_2_Table and _Breed_3_Table.
     ''' </summary>
-    Private Table_Breed_NEm_MIN As Single
-    Private Table_Breed_NEm_MAX As Single
-    Private Table_Breed_BirthWt_MIN As Single
-    Private Table_Breed_BirthWt_MAX As Single
-    Private Table_Breed_PeakMilk_MIN As Single
-    Private Table_Breed_PeakMilk_MAX As Single
-    Private Table_Breed_MilkFat_MIN As Single
-    Private Table_Breed_MilkFat_MAX As Single
-    Private Table_Breed_MilkProtein_MIN As Single
-    Private Table_Breed_MilkProtein_MAX As Single
-    Private Table_Breed_Target_1st_Breeding_MIN As Single
-    Private Table_Breed_Target_1st_Breeding_MAX As Single
-    Private Table_Breed_HideThickness_MIN As Single
-    Private Table_Breed_HideThickness_MAX As Single
+    Private Table_Breed_NEm_MIN As Single = 0
+    Private Table_Breed_NEm_MAX As Single = 10000000
+    Private Table_Breed_BirthWt_MIN As Single = 0
+    Private Table_Breed_BirthWt_MAX As Single = 10000000
+    Private Table_Breed_PeakMilk_MIN As Single = 0
+    Private Table_Breed_PeakMilk_MAX As Single = 10000000
+    Private Table_Breed_MilkFat_MIN As Single = 0
+    Private Table_Breed_MilkFat_MAX As Single = 10000000
+    Private Table_Breed_MilkProtein_MIN As Single = 0
+    Private Table_Breed_MilkProtein_MAX As Single = 10000000
+    Private Table_Breed_Target_1st_Breeding_MIN As Single = 0
+    Private Table_Breed_Target_1st_Breeding_MAX As Single = 10000000
+    Private Table_Breed_HideThickness_MIN As Single = 0
+    Private Table_Breed_HideThickness_MAX As Single = 10000000
 
     ''' <summary>
     ''' Nothing until assigned, as with every String field in this class.

@@ -20,6 +20,7 @@ Partial Public Class clsGIT
         ' Cleared first so the check before the pools are built sees only messages added while
         ' this instance is constructed.
         BadInputs = ""
+        SetLimits()
 
         With ExistingGIT
 

@@ -80,12 +80,11 @@ Partial Public Class clsGIT
     Private _UseBactAshAdjust As Boolean            'Use Bacterial Ash Adjustment (*,N)
     Private _UseAvgBactAAComp As Boolean            'Use Average Bacterial AA Composition (*,N)
     ''' <summary>
-    ''' This array is declared without a size, so it is Nothing until an array is assigned. Check
-    ''' for Nothing, or size it, before indexing it.
+    ''' One entry for each amino acid, MET to TRP (indexes 0 to 9), in the order of the AA enum.
     ''' </summary>
-    Private _AA_CW_Comp() As Single                 'Cell Wall Amino Acid Composition (%CP by AA) (*,N)
-    Private _AA_NCW_Comp() As Single                'Non-Cell Wall Amino Acid Composition (%CP by AA) (*,N)
-    Private _AA_Avg_Bact_Comp() As Single           'Overall Average Bacterial Amino Acid Composition (%CP by AA) (*,N)
+    Private _AA_CW_Comp(9) As Single                'Cell Wall Amino Acid Composition (%CP by AA) (*,N)
+    Private _AA_NCW_Comp(9) As Single               'Non-Cell Wall Amino Acid Composition (%CP by AA) (*,N)
+    Private _AA_Avg_Bact_Comp(9) As Single          'Overall Average Bacterial Amino Acid Composition (%CP by AA) (*,N)
     Private _AA_CW_Digestibility As Single          'Cell Wall Amino Acid Digestibility (%, 0-1.0) (*,N)
     Private _AA_NCW_Digestibility As Single         'Non-Cell Wall Amino Acid Digestibility (%, 0-1.0) (*,N)
     Private _Rumen_FFA_Digestibility_C12_0 As Single

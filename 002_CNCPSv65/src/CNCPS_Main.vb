@@ -5,7 +5,7 @@ Imports CNCPS_Class_Library
 
 ''' <summary>
 ''' Starts the program and holds the state its forms share. Main runs a fixed sequence: the splash
-''' dialog, the settings object, a one-time settings upgrade, the teaching-licence check, creation
+''' dialog, the settings object and its stored program settings, a one-time settings upgrade, the teaching-licence check, creation
 ''' of the farm folders, a one-time move of old farm folders from the install folder into Documents,
 ''' loading or first-time creation of the user settings database, grid number formats, and finally
 ''' the main MDI window. Any failure before the main window runs shows a report built by ErrMsg and
@@ -139,6 +139,18 @@ Module CNCPS_Main
             MsgBox(ErrMsg(ex, "Error Creating Settings Object"), vbCritical, "Error")
             End
         End Try
+
+        'Load the advanced inputs and breed defaults stored in the program settings database.
+        If System.IO.File.Exists(ProgramSettingsFilePathName) Then
+            Try
+                Call LoadProgramSettings(New OleDb.OleDbConnection(DB_Provider & "Data Source=" & ProgramSettingsFilePathName & ";Jet OLEDB:Database Password=" & SettingsDBsPwd))
+                ' A file with no stored breeds keeps the built-in breed table.
+                If Settings.BreedDefaults.Count = 0 Then Settings.CreateBreedDefaults()
+            Catch ex As Exception
+                MsgBox(ErrMsg(ex, "Error Loading Program Settings"), vbCritical, "Error")
+                End
+            End Try
+        End If
 
         Try
             ' The flag makes Upgrade run once: it is cleared and saved right after, so later

@@ -53,9 +53,7 @@ Partial Module DatabaseOperations
         ' ToArgb packs alpha, red, green and blue into one signed Integer.
         AddVarValRow(objConnection, "User_Settings", "OddRowColor", Settings.OddRowColor.ToArgb)
         AddVarValRow(objConnection, "User_Settings", "EvenRowColor", Settings.EvenRowColor.ToArgb)
-        ' Invariant culture keeps the decimal point as "." whatever the regional settings, so 1.5
-        ' is never saved as "1,5".
-        AddVarValRow(objConnection, "User_Settings", "DefaultZoom", Settings.DefaultZoom.ToString(System.Globalization.CultureInfo.InvariantCulture))
+        AddVarValRow(objConnection, "User_Settings", "DefaultZoom", Settings.DefaultZoom)
 
         ' close connection
         objConnection.Close()

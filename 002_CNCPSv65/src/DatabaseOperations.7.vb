@@ -405,7 +405,7 @@ Partial Module DatabaseOperations
                 ' Each recipe is created with an empty second argument, given its saved
                 ' formulator, dates and comments, and added with True. Its feeds are attached in
                 ' the next loop.
-                temp_recipe_composite = New CNCPS_Class_Library.clsRecipe(Recipe_Names.Item(i), "")
+                temp_recipe_composite = New CNCPS_Class_Library.clsRecipe(CStr(Recipe_Names.Item(i)), "")
                 temp_recipe_composite.Formulator = RecipeFormulators.Item(i)
                 temp_recipe_composite.DateFormulated = CDate(RecipeDateFormulated.Item(i))
                 temp_recipe_composite.DateLastEdited = CDate(RecipeDateLastEdited.Item(i))
@@ -474,7 +474,7 @@ Partial Module DatabaseOperations
 
                         'Get the global feed.
 
-                        Feed = New clsFeed(Farm.Feeds(FeedID))
+                        Feed = New clsFeed(CType(Farm.Feeds(FeedID), clsFeed))
 
                         ' The feed object and its perDM value are added together, so index i of
                         ' temp_arraylist and index i of RecipeFeedsPerDM refer to the same feed.
@@ -566,7 +566,7 @@ Partial Module DatabaseOperations
 
             ' A clsLocation is built from the name and given every stored column before it is
             ' added to the farm.
-            Location = New clsLocation(Loc_DR("LocationName"))
+            Location = New clsLocation(CStr(Loc_DR("LocationName")))
 
             ' Every location column is read without a null check, so each Locations row needs a
             ' value in all of them.

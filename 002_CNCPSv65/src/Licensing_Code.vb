@@ -251,5 +251,14 @@ Module Licensing_Code
         My.Computer.FileSystem.DeleteFile(LicBackupPathName)
     End Sub
 
+    ''' <summary>
+    ''' Decides whether this copy is the teaching version. This build carries no teaching-licence
+    ''' data, so no file, setting or date can turn it on: TeachingVersion stays False and the full
+    ''' licence check in frmMain_Load always runs.
+    ''' </summary>
+    Public Sub Check_For_Teaching_Version()
+        CNCPS_Main.TeachingVersion = False
+    End Sub
+
 
 End Module

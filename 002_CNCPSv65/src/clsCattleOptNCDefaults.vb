@@ -116,6 +116,14 @@ Public Class clsCattleOptNCDefaults
 		End Set
 	End Property
 	''' <summary>
+	''' The default indexer, so Settings.OptNutrientConstraints(AT)("DMI") reads NCs("DMI").
+	''' </summary>
+	Default Public ReadOnly Property Item(ByVal Nutr As String) As OptNutrientConstraintDefault
+		Get
+			Return NCs(Nutr)
+		End Get
+	End Property
+	''' <summary>
 	''' The getter hands out the live Hashtable, so callers that add, remove or replace entries
 	''' change this object's state directly.
 	''' </summary>

@@ -124,7 +124,7 @@ Partial Public Class clsOptimizer
             Me.Fds = New ArrayList
             If .Fds.Count > 0 Then
                 For i = 0 To .Fds.Count - 1
-                    Me.Fds.Add(.Item(i))
+                    Me.Fds.Add(.Fds(i))
                 Next
             End If
 

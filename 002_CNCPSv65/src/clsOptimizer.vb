@@ -129,25 +129,6 @@ Partial Public Class clsOptimizer
     Private SelFCs As New ArrayList
     Private NCmatrix As Array
 
-    Private curTotalME As Single
-    Private curTotalMP As Single
-
-    Private curTotalNDF As Single
-    Private curTotalpeNDF As Single
-    Private curTotalNFC As Single
-    Private curTotalStarch As Single
-    Private curTotalSugar As Single
-    Private curTotalForage As Single
-    Private curTotalEE As Single
-
-    Private curTotalPept As Single
-    Private curTotalNH3 As Single
-
-    Private curTotalMet As Single
-    Private curTotalLys As Single
-
-    Private curTotalCa As Single
-    Private curTotalP As Single
 
 
     ''' <summary>

@@ -178,6 +178,35 @@ Partial Public Class clsSettings
 #End Region
 
 #Region "Public Methods"
+    ''' <summary>
+    ''' The user settings a first run saves before any User Settings database exists. A later run
+    ''' overwrites them with the stored values in LoadUserSettings.
+    ''' </summary>
+    Public Sub CreateUserDefaults()
+        UserID = ""
+        Metric = False
+        EnergyUnits = "Mcal"
+        CurrencyUnits = "$"
+        ForagesDecimalStr = "0.0"
+        ConcDecimalStr = "0.00"
+        MinVitDecimalStr = "0.000"
+        ' At least one of each pair must stay shown (EditSetting keeps that rule).
+        Show_SBW_Variables = True
+        Show_FBW_Variables = True
+        Show_Recipes_Amt_DM = True
+        Show_Recipes_Amt_AF = True
+        ShowToolbar = True
+        ShowStatusbar = True
+        ' The same font LoadUserSettings falls back to when no font rows are stored.
+        ProgramFont = New Font("Bitstream Vera Serif", 10)
+        OddRowColor = Color.White
+        EvenRowColor = Color.AliceBlue
+        DefaultZoom = 100
+        ReportHeader = ""
+        ReportFooter = ""
+        Disclaimer = ""
+        UseDisclaimer = False
+    End Sub
 
 #End Region
 
@@ -237,6 +266,7 @@ Partial Public Class clsSettings
         ' This call comes last, when all three tables already exist, so anything it reads from
         ' them is in place.
         Me.CreateGeneralDefaults()
+        Me.CreateUserDefaults()
 
     End Sub
 

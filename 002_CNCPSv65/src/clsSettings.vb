@@ -313,380 +313,380 @@ Partial Public Class clsSettings
 #Region " Members - Limits "
     ''' <summary>
     ''' Each limit is a Single named after the field it brackets, without the leading underscore and
-    ''' with _MIN or _MAX added, so km_FC_MIN and km_FC_MAX go with _km_FC. Until assigned, both
-    ''' bounds of every pair are 0.
+    ''' with _MIN or _MAX added, so km_FC_MIN and km_FC_MAX go with _km_FC. Every lower bound is 0;
+    ''' shares, digestibilities, efficiencies and amino-acid fractions have the upper bound 1.
     ''' </summary>
     Private km_FC_MIN As Single
-    Private km_FC_MAX As Single
+    Private km_FC_MAX As Single = 1
     Private km_NFC_MIN As Single
-    Private km_NFC_MAX As Single
+    Private km_NFC_MAX As Single = 1
     Private Yld_FC_MIN As Single
-    Private Yld_FC_MAX As Single
+    Private Yld_FC_MAX As Single = 1
     Private Yld_NFC_MIN As Single
-    Private Yld_NFC_MAX As Single
+    Private Yld_NFC_MAX As Single = 1
     Private N_Tissue_Constant_MIN As Single
-    Private N_Tissue_Constant_MAX As Single
+    Private N_Tissue_Constant_MAX As Single = 10
     Private N_Milk_Constant_MIN As Single
-    Private N_Milk_Constant_MAX As Single
+    Private N_Milk_Constant_MAX As Single = 10
     Private N_Feed_Constant_MIN As Single
-    Private N_Feed_Constant_MAX As Single
+    Private N_Feed_Constant_MAX As Single = 10
     Private N_Micro_Constant_MIN As Single
-    Private N_Micro_Constant_MAX As Single
+    Private N_Micro_Constant_MAX As Single = 10
     Private Feed_ID_Ash_MIN As Single
-    Private Feed_ID_Ash_MAX As Single
+    Private Feed_ID_Ash_MAX As Single = 1
     Private Fat_TDN_Constant_MIN As Single
-    Private Fat_TDN_Constant_MAX As Single
+    Private Fat_TDN_Constant_MAX As Single = 10
     Private DE_Constant_MIN As Single
-    Private DE_Constant_MAX As Single
+    Private DE_Constant_MAX As Single = 10
     Private ME_Lact_Dairy_Constant_MIN As Single
-    Private ME_Lact_Dairy_Constant_MAX As Single
+    Private ME_Lact_Dairy_Constant_MAX As Single = 10
     Private ME_Lact_NonDairy_Constant_MIN As Single
-    Private ME_Lact_NonDairy_Constant_MAX As Single
+    Private ME_Lact_NonDairy_Constant_MAX As Single = 10
     Private NE_Lact_Constant_MIN As Single
-    Private NE_Lact_Constant_MAX As Single
+    Private NE_Lact_Constant_MAX As Single = 1
     Private FC_CP_MIN As Single
-    Private FC_CP_MAX As Single
+    Private FC_CP_MAX As Single = 1
     Private FC_TP_MIN As Single
-    Private FC_TP_MAX As Single
+    Private FC_TP_MAX As Single = 1
     Private FC_CW_MIN As Single
-    Private FC_CW_MAX As Single
+    Private FC_CW_MAX As Single = 1
     Private FC_NA_MIN As Single
-    Private FC_NA_MAX As Single
+    Private FC_NA_MAX As Single = 1
     Private FC_Sugar_MIN As Single
-    Private FC_Sugar_MAX As Single
+    Private FC_Sugar_MAX As Single = 1
     Private FC_StarchLike_MIN As Single
-    Private FC_StarchLike_MAX As Single
+    Private FC_StarchLike_MAX As Single = 1
     Private FC_CHO_MIN As Single
-    Private FC_CHO_MAX As Single
+    Private FC_CHO_MAX As Single = 1
     Private FC_Fat_MIN As Single
-    Private FC_Fat_MAX As Single
+    Private FC_Fat_MAX As Single = 1
     Private FC_Ash_MIN As Single
-    Private FC_Ash_MAX As Single
+    Private FC_Ash_MAX As Single = 1
     Private FC_ID_TP_MIN As Single
-    Private FC_ID_TP_MAX As Single
+    Private FC_ID_TP_MAX As Single = 1
     Private FC_ID_BNA_MIN As Single
-    Private FC_ID_BNA_MAX As Single
+    Private FC_ID_BNA_MAX As Single = 1
     Private FC_ID_CW_MIN As Single
-    Private FC_ID_CW_MAX As Single
+    Private FC_ID_CW_MAX As Single = 1
     Private FC_ID_CHO_MIN As Single
-    Private FC_ID_CHO_MAX As Single
+    Private FC_ID_CHO_MAX As Single = 1
     Private FC_ID_Fat_MIN As Single
-    Private FC_ID_Fat_MAX As Single
+    Private FC_ID_Fat_MAX As Single = 1
     Private FC_ID_Ash_MIN As Single
-    Private FC_ID_Ash_MAX As Single
+    Private FC_ID_Ash_MAX As Single = 1
     Private NFC_CP_MIN As Single
-    Private NFC_CP_MAX As Single
+    Private NFC_CP_MAX As Single = 1
     Private NFC_TP_MIN As Single
-    Private NFC_TP_MAX As Single
+    Private NFC_TP_MAX As Single = 1
     Private NFC_CW_MIN As Single
-    Private NFC_CW_MAX As Single
+    Private NFC_CW_MAX As Single = 1
     Private NFC_NA_MIN As Single
-    Private NFC_NA_MAX As Single
+    Private NFC_NA_MAX As Single = 1
     Private NFC_Sugar_MIN As Single
-    Private NFC_Sugar_MAX As Single
+    Private NFC_Sugar_MAX As Single = 1
     Private NFC_StarchLike_MIN As Single
-    Private NFC_StarchLike_MAX As Single
+    Private NFC_StarchLike_MAX As Single = 1
     Private NFC_CHO_MIN As Single
-    Private NFC_CHO_MAX As Single
+    Private NFC_CHO_MAX As Single = 1
     Private NFC_Fat_MIN As Single
-    Private NFC_Fat_MAX As Single
+    Private NFC_Fat_MAX As Single = 1
     Private NFC_Ash_MIN As Single
-    Private NFC_Ash_MAX As Single
+    Private NFC_Ash_MAX As Single = 1
     Private NFC_ID_TP_MIN As Single
-    Private NFC_ID_TP_MAX As Single
+    Private NFC_ID_TP_MAX As Single = 1
     Private NFC_ID_BNA_MIN As Single
-    Private NFC_ID_BNA_MAX As Single
+    Private NFC_ID_BNA_MAX As Single = 1
     Private NFC_ID_CW_MIN As Single
-    Private NFC_ID_CW_MAX As Single
+    Private NFC_ID_CW_MAX As Single = 1
     Private NFC_ID_CHO_MIN As Single
-    Private NFC_ID_CHO_MAX As Single
+    Private NFC_ID_CHO_MAX As Single = 1
     Private NFC_ID_Fat_MIN As Single
-    Private NFC_ID_Fat_MAX As Single
+    Private NFC_ID_Fat_MAX As Single = 1
     Private NFC_ID_Ash_MIN As Single
-    Private NFC_ID_Ash_MAX As Single
+    Private NFC_ID_Ash_MAX As Single = 1
     Private ID_TP_MIN As Single
-    Private ID_TP_MAX As Single
+    Private ID_TP_MAX As Single = 1
     Private ID_BNA_MIN As Single
-    Private ID_BNA_MAX As Single
+    Private ID_BNA_MAX As Single = 1
     Private ID_CW_MIN As Single
-    Private ID_CW_MAX As Single
+    Private ID_CW_MAX As Single = 1
     Private ID_CHO_MIN As Single
-    Private ID_CHO_MAX As Single
+    Private ID_CHO_MAX As Single = 1
     Private ID_Fat_MIN As Single
-    Private ID_Fat_MAX As Single
+    Private ID_Fat_MAX As Single = 1
     Private ID_Ash_MIN As Single
-    Private ID_Ash_MAX As Single
+    Private ID_Ash_MAX As Single = 1
     ''' <summary>
     ''' The amino-acid-prefixed limit pairs are grouped by suffix (CW, NCW, Avg, then Tissue, Milk,
     ''' Maint, Preg, Lact), not alphabetically like the model fields. Search by full name rather
     ''' than by position.
     ''' </summary>
     Private MET_CW_MIN As Single
-    Private MET_CW_MAX As Single
+    Private MET_CW_MAX As Single = 1
     Private LYS_CW_MIN As Single
-    Private LYS_CW_MAX As Single
+    Private LYS_CW_MAX As Single = 1
     Private ARG_CW_MIN As Single
-    Private ARG_CW_MAX As Single
+    Private ARG_CW_MAX As Single = 1
     Private THR_CW_MIN As Single
-    Private THR_CW_MAX As Single
+    Private THR_CW_MAX As Single = 1
     Private LEU_CW_MIN As Single
-    Private LEU_CW_MAX As Single
+    Private LEU_CW_MAX As Single = 1
     Private ILE_CW_MIN As Single
-    Private ILE_CW_MAX As Single
+    Private ILE_CW_MAX As Single = 1
     Private VAL_CW_MIN As Single
-    Private VAL_CW_MAX As Single
+    Private VAL_CW_MAX As Single = 1
     Private HIS_CW_MIN As Single
-    Private HIS_CW_MAX As Single
+    Private HIS_CW_MAX As Single = 1
     Private PHE_CW_MIN As Single
-    Private PHE_CW_MAX As Single
+    Private PHE_CW_MAX As Single = 1
     Private TRP_CW_MIN As Single
-    Private TRP_CW_MAX As Single
+    Private TRP_CW_MAX As Single = 1
     Private MET_NCW_MIN As Single
-    Private MET_NCW_MAX As Single
+    Private MET_NCW_MAX As Single = 1
     Private LYS_NCW_MIN As Single
-    Private LYS_NCW_MAX As Single
+    Private LYS_NCW_MAX As Single = 1
     Private ARG_NCW_MIN As Single
-    Private ARG_NCW_MAX As Single
+    Private ARG_NCW_MAX As Single = 1
     Private THR_NCW_MIN As Single
-    Private THR_NCW_MAX As Single
+    Private THR_NCW_MAX As Single = 1
     Private LEU_NCW_MIN As Single
-    Private LEU_NCW_MAX As Single
+    Private LEU_NCW_MAX As Single = 1
     Private ILE_NCW_MIN As Single
-    Private ILE_NCW_MAX As Single
+    Private ILE_NCW_MAX As Single = 1
     Private VAL_NCW_MIN As Single
-    Private VAL_NCW_MAX As Single
+    Private VAL_NCW_MAX As Single = 1
     Private HIS_NCW_MIN As Single
-    Private HIS_NCW_MAX As Single
+    Private HIS_NCW_MAX As Single = 1
     Private PHE_NCW_MIN As Single
-    Private PHE_NCW_MAX As Single
+    Private PHE_NCW_MAX As Single = 1
     Private TRP_NCW_MIN As Single
-    Private TRP_NCW_MAX As Single
+    Private TRP_NCW_MAX As Single = 1
     Private MET_Avg_MIN As Single
-    Private MET_Avg_MAX As Single
+    Private MET_Avg_MAX As Single = 1
     Private LYS_Avg_MIN As Single
-    Private LYS_Avg_MAX As Single
+    Private LYS_Avg_MAX As Single = 1
     Private ARG_Avg_MIN As Single
-    Private ARG_Avg_MAX As Single
+    Private ARG_Avg_MAX As Single = 1
     Private THR_Avg_MIN As Single
-    Private THR_Avg_MAX As Single
+    Private THR_Avg_MAX As Single = 1
     Private LEU_Avg_MIN As Single
-    Private LEU_Avg_MAX As Single
+    Private LEU_Avg_MAX As Single = 1
     Private ILE_Avg_MIN As Single
-    Private ILE_Avg_MAX As Single
+    Private ILE_Avg_MAX As Single = 1
     Private VAL_Avg_MIN As Single
-    Private VAL_Avg_MAX As Single
+    Private VAL_Avg_MAX As Single = 1
     Private HIS_Avg_MIN As Single
-    Private HIS_Avg_MAX As Single
+    Private HIS_Avg_MAX As Single = 1
     Private PHE_Avg_MIN As Single
-    Private PHE_Avg_MAX As Single
+    Private PHE_Avg_MAX As Single = 1
     Private TRP_Avg_MIN As Single
-    Private TRP_Avg_MAX As Single
+    Private TRP_Avg_MAX As Single = 1
     ''' <summary>
     ''' Limit pairs for the single-name coefficients follow, one _MIN and one _MAX per model field,
     ''' in the same naming pattern.
     ''' </summary>
     Private AA_Digest_CW_MIN As Single
-    Private AA_Digest_CW_MAX As Single
+    Private AA_Digest_CW_MAX As Single = 1
     Private AA_Digest_NCW_MIN As Single
-    Private AA_Digest_NCW_MAX As Single
+    Private AA_Digest_NCW_MAX As Single = 1
     Private Coeff_Standing_MIN As Single
-    Private Coeff_Standing_MAX As Single
+    Private Coeff_Standing_MAX As Single = 100
     Private Coeff_Position_MIN As Single
-    Private Coeff_Position_MAX As Single
+    Private Coeff_Position_MAX As Single = 100
     Private Coeff_Flat_MIN As Single
-    Private Coeff_Flat_MAX As Single
+    Private Coeff_Flat_MAX As Single = 100
     Private Coeff_Slope_MIN As Single
-    Private Coeff_Slope_MAX As Single
+    Private Coeff_Slope_MAX As Single = 100
     Private Bell_Preg_NE_to_ME_MIN As Single
-    Private Bell_Preg_NE_to_ME_MAX As Single
+    Private Bell_Preg_NE_to_ME_MAX As Single = 1
     Private Bell_Preg_NP_to_MP_MIN As Single
-    Private Bell_Preg_NP_to_MP_MAX As Single
+    Private Bell_Preg_NP_to_MP_MAX As Single = 1
     Private BeefNRC_Preg_NE_to_ME_MIN As Single
-    Private BeefNRC_Preg_NE_to_ME_MAX As Single
+    Private BeefNRC_Preg_NE_to_ME_MAX As Single = 1
     Private BeefNRC_Preg_NP_to_MP_MIN As Single
-    Private BeefNRC_Preg_NP_to_MP_MAX As Single
+    Private BeefNRC_Preg_NP_to_MP_MAX As Single = 1
     Private Week_of_Peak_Lact_MIN As Single
-    Private Week_of_Peak_Lact_MAX As Single
+    Private Week_of_Peak_Lact_MAX As Single = 52
     Private Beef_Milk_Adj_24mo_MIN As Single
-    Private Beef_Milk_Adj_24mo_MAX As Single
+    Private Beef_Milk_Adj_24mo_MAX As Single = 1
     Private Beef_Milk_Adj_36mo_MIN As Single
-    Private Beef_Milk_Adj_36mo_MAX As Single
+    Private Beef_Milk_Adj_36mo_MAX As Single = 1
     Private NELact_to_MELact_Beef_MIN As Single
-    Private NELact_to_MELact_Beef_MAX As Single
+    Private NELact_to_MELact_Beef_MAX As Single = 1
     Private NPLact_to_MPLact_Dairy_MIN As Single
-    Private NPLact_to_MPLact_Dairy_MAX As Single
+    Private NPLact_to_MPLact_Dairy_MAX As Single = 1
     Private NPLact_to_MPLact_Beef_MIN As Single
-    Private NPLact_to_MPLact_Beef_MAX As Single
+    Private NPLact_to_MPLact_Beef_MAX As Single = 1
     Private MET_Tissue_MIN As Single
-    Private MET_Tissue_MAX As Single
+    Private MET_Tissue_MAX As Single = 1
     Private LYS_Tissue_MIN As Single
-    Private LYS_Tissue_MAX As Single
+    Private LYS_Tissue_MAX As Single = 1
     Private ARG_Tissue_MIN As Single
-    Private ARG_Tissue_MAX As Single
+    Private ARG_Tissue_MAX As Single = 1
     Private THR_Tissue_MIN As Single
-    Private THR_Tissue_MAX As Single
+    Private THR_Tissue_MAX As Single = 1
     Private LEU_Tissue_MIN As Single
-    Private LEU_Tissue_MAX As Single
+    Private LEU_Tissue_MAX As Single = 1
     Private ILE_Tissue_MIN As Single
-    Private ILE_Tissue_MAX As Single
+    Private ILE_Tissue_MAX As Single = 1
     Private VAL_Tissue_MIN As Single
-    Private VAL_Tissue_MAX As Single
+    Private VAL_Tissue_MAX As Single = 1
     Private HIS_Tissue_MIN As Single
-    Private HIS_Tissue_MAX As Single
+    Private HIS_Tissue_MAX As Single = 1
     Private PHE_Tissue_MIN As Single
-    Private PHE_Tissue_MAX As Single
+    Private PHE_Tissue_MAX As Single = 1
     Private TRP_Tissue_MIN As Single
-    Private TRP_Tissue_MAX As Single
+    Private TRP_Tissue_MAX As Single = 1
     Private MET_Milk_MIN As Single
-    Private MET_Milk_MAX As Single
+    Private MET_Milk_MAX As Single = 1
     Private LYS_Milk_MIN As Single
-    Private LYS_Milk_MAX As Single
+    Private LYS_Milk_MAX As Single = 1
     Private ARG_Milk_MIN As Single
-    Private ARG_Milk_MAX As Single
+    Private ARG_Milk_MAX As Single = 1
     Private THR_Milk_MIN As Single
-    Private THR_Milk_MAX As Single
+    Private THR_Milk_MAX As Single = 1
     Private LEU_Milk_MIN As Single
-    Private LEU_Milk_MAX As Single
+    Private LEU_Milk_MAX As Single = 1
     Private ILE_Milk_MIN As Single
-    Private ILE_Milk_MAX As Single
+    Private ILE_Milk_MAX As Single = 1
     Private VAL_Milk_MIN As Single
-    Private VAL_Milk_MAX As Single
+    Private VAL_Milk_MAX As Single = 1
     Private HIS_Milk_MIN As Single
-    Private HIS_Milk_MAX As Single
+    Private HIS_Milk_MAX As Single = 1
     Private PHE_Milk_MIN As Single
-    Private PHE_Milk_MAX As Single
+    Private PHE_Milk_MAX As Single = 1
     Private TRP_Milk_MIN As Single
-    Private TRP_Milk_MAX As Single
+    Private TRP_Milk_MAX As Single = 1
     Private MET_Maint_MIN As Single
-    Private MET_Maint_MAX As Single
+    Private MET_Maint_MAX As Single = 1
     Private LYS_Maint_MIN As Single
-    Private LYS_Maint_MAX As Single
+    Private LYS_Maint_MAX As Single = 1
     Private ARG_Maint_MIN As Single
-    Private ARG_Maint_MAX As Single
+    Private ARG_Maint_MAX As Single = 1
     Private THR_Maint_MIN As Single
-    Private THR_Maint_MAX As Single
+    Private THR_Maint_MAX As Single = 1
     Private LEU_Maint_MIN As Single
-    Private LEU_Maint_MAX As Single
+    Private LEU_Maint_MAX As Single = 1
     Private ILE_Maint_MIN As Single
-    Private ILE_Maint_MAX As Single
+    Private ILE_Maint_MAX As Single = 1
     Private VAL_Maint_MIN As Single
-    Private VAL_Maint_MAX As Single
+    Private VAL_Maint_MAX As Single = 1
     Private HIS_Maint_MIN As Single
-    Private HIS_Maint_MAX As Single
+    Private HIS_Maint_MAX As Single = 1
     Private PHE_Maint_MIN As Single
-    Private PHE_Maint_MAX As Single
+    Private PHE_Maint_MAX As Single = 1
     Private TRP_Maint_MIN As Single
-    Private TRP_Maint_MAX As Single
+    Private TRP_Maint_MAX As Single = 1
     Private MET_Preg_MIN As Single
-    Private MET_Preg_MAX As Single
+    Private MET_Preg_MAX As Single = 1
     Private LYS_Preg_MIN As Single
-    Private LYS_Preg_MAX As Single
+    Private LYS_Preg_MAX As Single = 1
     Private ARG_Preg_MIN As Single
-    Private ARG_Preg_MAX As Single
+    Private ARG_Preg_MAX As Single = 1
     Private THR_Preg_MIN As Single
-    Private THR_Preg_MAX As Single
+    Private THR_Preg_MAX As Single = 1
     Private LEU_Preg_MIN As Single
-    Private LEU_Preg_MAX As Single
+    Private LEU_Preg_MAX As Single = 1
     Private ILE_Preg_MIN As Single
-    Private ILE_Preg_MAX As Single
+    Private ILE_Preg_MAX As Single = 1
     Private VAL_Preg_MIN As Single
-    Private VAL_Preg_MAX As Single
+    Private VAL_Preg_MAX As Single = 1
     Private HIS_Preg_MIN As Single
-    Private HIS_Preg_MAX As Single
+    Private HIS_Preg_MAX As Single = 1
     Private PHE_Preg_MIN As Single
-    Private PHE_Preg_MAX As Single
+    Private PHE_Preg_MAX As Single = 1
     Private TRP_Preg_MIN As Single
-    Private TRP_Preg_MAX As Single
+    Private TRP_Preg_MAX As Single = 1
     Private MET_Lact_MIN As Single
-    Private MET_Lact_MAX As Single
+    Private MET_Lact_MAX As Single = 1
     Private LYS_Lact_MIN As Single
-    Private LYS_Lact_MAX As Single
+    Private LYS_Lact_MAX As Single = 1
     Private ARG_Lact_MIN As Single
-    Private ARG_Lact_MAX As Single
+    Private ARG_Lact_MAX As Single = 1
     Private THR_Lact_MIN As Single
-    Private THR_Lact_MAX As Single
+    Private THR_Lact_MAX As Single = 1
     Private LEU_Lact_MIN As Single
-    Private LEU_Lact_MAX As Single
+    Private LEU_Lact_MAX As Single = 1
     Private ILE_Lact_MIN As Single
-    Private ILE_Lact_MAX As Single
+    Private ILE_Lact_MAX As Single = 1
     Private VAL_Lact_MIN As Single
-    Private VAL_Lact_MAX As Single
+    Private VAL_Lact_MAX As Single = 1
     Private HIS_Lact_MIN As Single
-    Private HIS_Lact_MAX As Single
+    Private HIS_Lact_MAX As Single = 1
     Private PHE_Lact_MIN As Single
-    Private PHE_Lact_MAX As Single
+    Private PHE_Lact_MAX As Single = 1
     Private TRP_Lact_MIN As Single
-    Private TRP_Lact_MAX As Single
+    Private TRP_Lact_MAX As Single = 1
     Private Target_1st_Lact_Beef_MIN As Single
-    Private Target_1st_Lact_Beef_MAX As Single
+    Private Target_1st_Lact_Beef_MAX As Single = 1
     Private Target_2nd_Lact_Beef_MIN As Single
-    Private Target_2nd_Lact_Beef_MAX As Single
+    Private Target_2nd_Lact_Beef_MAX As Single = 1
     Private Target_3rd_Lact_Beef_MIN As Single
-    Private Target_3rd_Lact_Beef_MAX As Single
+    Private Target_3rd_Lact_Beef_MAX As Single = 1
     Private Target_gt3rd_Lact_Beef_MIN As Single
-    Private Target_gt3rd_Lact_Beef_MAX As Single
+    Private Target_gt3rd_Lact_Beef_MAX As Single = 1
     Private Target_1st_Lact_Dairy_MIN As Single
-    Private Target_1st_Lact_Dairy_MAX As Single
+    Private Target_1st_Lact_Dairy_MAX As Single = 1
     Private Target_2nd_Lact_Dairy_MIN As Single
-    Private Target_2nd_Lact_Dairy_MAX As Single
+    Private Target_2nd_Lact_Dairy_MAX As Single = 1
     Private Target_3rd_Lact_Dairy_MIN As Single
-    Private Target_3rd_Lact_Dairy_MAX As Single
+    Private Target_3rd_Lact_Dairy_MAX As Single = 1
     Private Target_gt3rd_Lact_Dairy_MIN As Single
-    Private Target_gt3rd_Lact_Dairy_MAX As Single
+    Private Target_gt3rd_Lact_Dairy_MAX As Single = 1
     Private Maint_NP_to_MP_MIN As Single
-    Private Maint_NP_to_MP_MAX As Single
+    Private Maint_NP_to_MP_MAX As Single = 1
     ''' <summary>
     ''' The fat-related limit pairs (FtCHO, RumenFA, Rumen_FFA_Digest, Rumen_kd, the ID_ pair for
     ''' Glycerol and Pigment, and Kb) run to the end of the region in that order.
     ''' </summary>
     Private FtCHO_C16_0_MIN As Single
-    Private FtCHO_C16_0_MAX As Single
+    Private FtCHO_C16_0_MAX As Single = 100
     Private FtCHO_C16_1_MIN As Single
-    Private FtCHO_C16_1_MAX As Single
+    Private FtCHO_C16_1_MAX As Single = 100
     Private FtCHO_C18_0_MIN As Single
-    Private FtCHO_C18_0_MAX As Single
+    Private FtCHO_C18_0_MAX As Single = 100
     Private FtCHO_C_Other_MIN As Single
-    Private FtCHO_C_Other_MAX As Single
+    Private FtCHO_C_Other_MAX As Single = 100
     Private RumenFA_C16_0_MIN As Single
-    Private RumenFA_C16_0_MAX As Single
+    Private RumenFA_C16_0_MAX As Single = 100
     Private RumenFA_C16_1_MIN As Single
-    Private RumenFA_C16_1_MAX As Single
+    Private RumenFA_C16_1_MAX As Single = 100
     Private RumenFA_C18_0_MIN As Single
-    Private RumenFA_C18_0_MAX As Single
+    Private RumenFA_C18_0_MAX As Single = 100
     Private RumenFA_C_Other_MIN As Single
-    Private RumenFA_C_Other_MAX As Single
+    Private RumenFA_C_Other_MAX As Single = 100
     Private Rumen_FFA_Digest_C12_MIN As Single
-    Private Rumen_FFA_Digest_C12_MAX As Single
+    Private Rumen_FFA_Digest_C12_MAX As Single = 1
     Private Rumen_FFA_Digest_C14_MIN As Single
-    Private Rumen_FFA_Digest_C14_MAX As Single
+    Private Rumen_FFA_Digest_C14_MAX As Single = 1
     Private Rumen_FFA_Digest_C16_0_MIN As Single
-    Private Rumen_FFA_Digest_C16_0_MAX As Single
+    Private Rumen_FFA_Digest_C16_0_MAX As Single = 1
     Private Rumen_FFA_Digest_C16_1_MIN As Single
-    Private Rumen_FFA_Digest_C16_1_MAX As Single
+    Private Rumen_FFA_Digest_C16_1_MAX As Single = 1
     Private Rumen_FFA_Digest_C18_0_MIN As Single
-    Private Rumen_FFA_Digest_C18_0_MAX As Single
+    Private Rumen_FFA_Digest_C18_0_MAX As Single = 1
     Private Rumen_FFA_Digest_C18_1_Trans_MIN As Single
-    Private Rumen_FFA_Digest_C18_1_Trans_MAX As Single
+    Private Rumen_FFA_Digest_C18_1_Trans_MAX As Single = 1
     Private Rumen_FFA_Digest_C18_1_Cis_MIN As Single
-    Private Rumen_FFA_Digest_C18_1_Cis_MAX As Single
+    Private Rumen_FFA_Digest_C18_1_Cis_MAX As Single = 1
     Private Rumen_FFA_Digest_C18_2_MIN As Single
-    Private Rumen_FFA_Digest_C18_2_MAX As Single
+    Private Rumen_FFA_Digest_C18_2_MAX As Single = 1
     Private Rumen_FFA_Digest_C18_3_MIN As Single
-    Private Rumen_FFA_Digest_C18_3_MAX As Single
+    Private Rumen_FFA_Digest_C18_3_MAX As Single = 1
     Private Rumen_FFA_Digest_C_Other_MIN As Single
-    Private Rumen_FFA_Digest_C_Other_MAX As Single
+    Private Rumen_FFA_Digest_C_Other_MAX As Single = 1
     Private Rumen_kd_Glycerol_MIN As Single
-    Private Rumen_kd_Glycerol_MAX As Single
+    Private Rumen_kd_Glycerol_MAX As Single = 100
     Private Rumen_kd_Pigment_MIN As Single
-    Private Rumen_kd_Pigment_MAX As Single
+    Private Rumen_kd_Pigment_MAX As Single = 100
     Private ID_Glycerol_MIN As Single
-    Private ID_Glycerol_MAX As Single
+    Private ID_Glycerol_MAX As Single = 1
     Private ID_Pigment_MIN As Single
-    Private ID_Pigment_MAX As Single
+    Private ID_Pigment_MAX As Single = 1
     Private Kb161_A_MIN As Single
-    Private Kb161_A_MAX As Single
+    Private Kb161_A_MAX As Single = 1000
     Private Kb161_B_MIN As Single
-    Private Kb161_B_MAX As Single
+    Private Kb161_B_MAX As Single = 1
 #End Region
 
 #Region " Properties "
@@ -987,6 +987,24 @@ Partial Public Class clsSettings
                 Me._BreedDefaults.Add(Breed, Value)
             End If
         End Set
+    End Property
+    ''' <summary>
+    ''' The default indexer, so Settings(Breed) reads BreedDefaults(Breed): Nothing for an unknown
+    ''' breed.
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal Breed As String) As clsBreedDefaults
+        Get
+            Return BreedDefaults(Breed)
+        End Get
+    End Property
+    ''' <summary>
+    ''' The name the cattle code uses for BreedDefaults(Name); Nothing for an unknown breed, so the
+    ''' caller falls back to Holstein.
+    ''' </summary>
+    Public ReadOnly Property Breed(ByVal Name As String) As clsBreedDefaults
+        Get
+            Return BreedDefaults(Name)
+        End Get
     End Property
     ''' <summary>
     ''' Works like the whole-table BreedDefaults: it returns the live table and refills the same

@@ -769,7 +769,7 @@ Public Class frmCompositeFeeds
             Comp.Decompose(TotalAmt, Feeds2, Prop)
 
             If TypeOf (Farm.Feeds(FeedID)) Is clsFeed Then
-                Dim Feed As clsFeed = New clsFeed(Farm.Feeds(FeedID))
+                Dim Feed As clsFeed = New clsFeed(CType(Farm.Feeds(FeedID), clsFeed))
                 Feeds2.Add(Feed)
                 ' A feed added to an empty composite gets 100 so that it makes up the whole blend.
                 ' A feed added beside existing components starts at 0, to be set later with the

@@ -86,7 +86,7 @@ Public Class frmCreateComposite
                 sngDM = farm.Recipes.Item(curRecipe).perDM(strCheckedID)
                 If (sngDM > 0.0F) Then
                     If TypeOf Farm.Feeds(strCheckedID) Is clsFeed Then
-                        tmpArray.Add(New clsFeed(farm.Feeds(strCheckedID)))
+                        tmpArray.Add(New clsFeed(CType(farm.Feeds(strCheckedID), clsFeed)))
                     ElseIf TypeOf Farm.Feeds(strCheckedID) Is clsComposite Then
                         tmpArray.Add(New clsComposite(farm.Feeds(strCheckedID)))
                     End If

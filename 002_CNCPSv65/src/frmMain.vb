@@ -203,8 +203,8 @@ Public Class frmMain
         ToolStrip.Visible = ToolBarToolStripMenuItem.Checked
         ' CheckOnClick has already flipped Checked before this handler runs, so Checked holds the
         ' new state. The same value drives the toolbar's visibility and is stored as the
-        ' ShowToolBar setting, so the choice outlives this session.
-        OpCenter.EditSetting("ShowToolBar", ToolBarToolStripMenuItem.Checked)
+        ' ShowToolbar setting, so the choice outlives this session.
+        OpCenter.EditSetting("ShowToolbar", ToolBarToolStripMenuItem.Checked)
 
     End Sub
 
@@ -764,7 +764,7 @@ Public Class frmMain
     ''' </summary>
     ''' <param name="amt">The increment that the progress bar should be updated.</param>
     ''' <remarks></remarks>
-    Public Sub IncrementProgress(ByVal amt As Integer)
+    Public Sub IncrementProgress(Optional ByVal amt As Integer = 5)
         '---------------------------------------------------
         'This function increments the progress bar on the
         'status bar.  It is called from the code whenever 

@@ -1,6 +1,4 @@
 #Region "Recipes Form--Part 3 (RECIPES)"
-Imports CNCPSCL
-Imports CNCPSRuleCL
 Imports FarPoint.Win.Spread.CellType
 Imports NMath.NMathFunctions
 Imports System.Math
@@ -22,19 +20,6 @@ Partial Public Class frmRecipes
     ''' The flag is Public, so code outside this form can also read or set it. It starts as False.
     ''' </summary>
     Public rtMouseBtn As Boolean = False        ' Set the right mouse button flag for selecting multiple rows
-    ''' <summary>
-    ''' The array stays Nothing until some code assigns it, so any code that reads Levels before
-    ''' then must handle Nothing.
-    ''' </summary>
-    Public Levels() As DataSet.NutLevel         ' Create an array of NutLevel instances
-    ''' <summary>
-    ''' CurrRecipe, currDC, CurrAnimal and CurrNDS all start as Nothing. Code that uses their
-    ''' members has to run only after they have been assigned.
-    ''' </summary>
-    Private CurrRecipe As REC                   ' Declare a CurrRecipe Recipe object
-    Private currDC As DC                        ' Declare a DC (Diet Component) object
-    Private CurrAnimal As ANM                   ' Declare a Animal object
-    Private CurrNDS As NDS                      ' Declare a NDS (Nutrient Requirement) object
     ''' <summary>
     ''' As String fields, these three keys start as Nothing, not as an empty string.
     ''' </summary>

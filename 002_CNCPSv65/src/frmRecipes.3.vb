@@ -483,7 +483,7 @@ Partial Public Class frmRecipes
         FeedList = Farm.Recipes(RecipeName).Get_DMamts(TotalDMFed)
         FeedIDs = Farm.Recipes(RecipeName).Get_AFamts(TotalDMFed)
         For i = 0 To Farm.Recipes(RecipeName).Feeds.Count - 1
-            FeedID = Farm.Recipes(RecipeName).get_FeedID(i)
+            FeedID = Farm.Recipes(RecipeName).FeedID(i)
 
             ' A clsFeed whose type contains "Forage" counts as Forage, one containing "Min/Vit" or
             ' "Additive" counts as MinVit, and any other clsFeed counts as Conc. A feed entry that

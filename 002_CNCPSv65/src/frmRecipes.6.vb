@@ -128,7 +128,7 @@ Partial Public Class frmRecipes
 
     End Sub
 
-    Private Sub tsmCloseForm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmCloseForm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmCloseForm.Click
         Me.Close()
     End Sub
 
