@@ -977,6 +977,9 @@ Partial Module DatabaseOperations
 
                 '###########################  Breed Table ########################################
 
+                ' A Breed_1 that Settings does not know, such as "-", is read as Holstein, whose
+                ' defaults EditCattle gave the group for it.
+                If CNCPS_Main.Settings(Cattle_Inputs_ht("Breed_1")) Is Nothing Then Cattle_Inputs_ht("Breed_1") = "Holstein"
                 Cattle_Inputs_ht.Add("Breed_1_Table_NEm", CNCPS_Main.Settings(Cattle_Inputs_ht("Breed_1")).NEm)
                 ' Indexing Settings with a breed name gives that breed's table values. Breed_1 is
                 ' always looked up, so it must name a breed that Settings knows.

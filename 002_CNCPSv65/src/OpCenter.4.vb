@@ -113,6 +113,8 @@ Partial Module OpCenter
         ' Breed_1_Table fields, one call each. If one call fails, the breed and the fields already
         ' written stay changed.
         Dim tempBreeddefaults As clsBreedDefaults = Settings(CStr(Value))
+        ' A name Settings does not know, such as "-", takes the Holstein defaults, as in CreateNewCattle.
+        If IsNothing(tempBreeddefaults) Then tempBreeddefaults = Settings.Breed("Holstein")
         Try
           Farm.EditCattle(LocationName, CattleName, "Breed_1_Table_NEm", tempBreeddefaults.NEm)
         Catch e As Exception
@@ -157,6 +159,8 @@ Partial Module OpCenter
         ' Same copy as for the primary breed, but into the Breed_2_Table fields, so the second
         ' breed's defaults never overwrite the first's.
         Dim tempBreeddefaults As clsBreedDefaults = Settings(CStr(Value))
+        ' A name Settings does not know, such as "-", takes the Holstein defaults, as in CreateNewCattle.
+        If IsNothing(tempBreeddefaults) Then tempBreeddefaults = Settings.Breed("Holstein")
         Try
           Farm.EditCattle(LocationName, CattleName, "Breed_2_Table_NEm", tempBreeddefaults.NEm)
         Catch e As Exception
@@ -201,6 +205,8 @@ Partial Module OpCenter
         ' The third breed slot is filled into the Breed_3_Table fields in the same order as the
         ' other two.
         Dim tempBreeddefaults As clsBreedDefaults = Settings(CStr(Value))
+        ' A name Settings does not know, such as "-", takes the Holstein defaults, as in CreateNewCattle.
+        If IsNothing(tempBreeddefaults) Then tempBreeddefaults = Settings.Breed("Holstein")
         Try
           Farm.EditCattle(LocationName, CattleName, "Breed_3_Table_NEm", tempBreeddefaults.NEm)
         Catch e As Exception

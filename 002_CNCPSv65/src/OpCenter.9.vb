@@ -605,11 +605,11 @@ Partial Module OpCenter
 	''' <returns>Ending folder</returns>
 	''' <remarks>Is useful when one wants a list of farms paired with files</remarks>
 	Public Function GetFolderName(ByVal DirectoryPath As String) As String
-		' The last backslash-separated segment is returned trimmed, so "Farms\North" gives
-		' "North", while a path ending in a backslash gives an empty string.
+		' The last segment after a backslash or slash is returned trimmed, so "Farms\North" gives
+		' "North", while a path ending in a separator gives an empty string.
 		Dim FolderName As String = ""
 
-		Dim delim() As Char = {"\"c}
+		Dim delim() As Char = {"\"c, "/"c}
 
 		'Split into each of its component folders/file
 		Dim SplitStrings() As String = DirectoryPath.Split(delim)
@@ -656,7 +656,7 @@ Partial Module OpCenter
 		'Take the left most string.
 
 		' Strip off the path if it exists.
-		Dim delim() As Char = {"\"c}
+		Dim delim() As Char = {"\"c, "/"c}
 
 		'Split into each of its component folders/file
 		Dim SplitStrings() As String = CleanFarmName.Split(delim)
@@ -690,7 +690,7 @@ Partial Module OpCenter
 		Dim CleanFarmName As String = ""
 
 		' Strip off the path if it exists.
-		Dim delim() As Char = {"\"c}
+		Dim delim() As Char = {"\"c, "/"c}
 
 		'Split into each of its component folders/file
 		Dim SplitStrings() As String = FullFarmName.Split(delim)

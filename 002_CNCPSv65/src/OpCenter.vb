@@ -34,8 +34,8 @@ Partial Module OpCenter
     Public clipCattle As clsCattle = Nothing
 
     ''' <summary>
-    ''' LoadFarm and SaveFarmAs store a full path here, while CreateFarm stores only the stamped
-    ''' file name. An empty string means no farm is open, and SaveFarmAs and SaveCopyOfFarmTo test
+    ''' CreateFarm, LoadFarm and SaveFarmAs store the full path of the working file here. An
+    ''' empty string means no farm is open, and SaveFarmAs and SaveCopyOfFarmTo test
     ''' for that before doing anything.
     ''' </summary>
     Public currentFarm As String '---current farm file including farm name and time-date stamp which was loaded
@@ -221,7 +221,7 @@ Partial Module OpCenter
 
         Dim sFarmDBName As String = OpCenter.AddTimeDateStampToFarmName(FarmName, True)
         ' This path is joined with a forward slash, while LoadFarm and SaveFarmAs join with a
-        ' backslash. The equality checks in LoadFarm compare such strings literally.
+        ' backslash. The equality checks in LoadFarm treat both separators alike.
         Dim sDestinationFarmFilePath As String = CNCPS_Main.CurrentFarmsFolderPath & "/" & sFarmDBName
 
         MainForm.IncrementProgress(5)
@@ -272,9 +272,9 @@ Partial Module OpCenter
 
         MainForm.IncrementProgress(10)
 
-        ' currentFarm gets only the stamped file name, while curFarmName and curFarm get the clean
-        ' name used in the title bar.
-        currentFarm = sFarmDBName
+        ' currentFarm gets the full path of the new file, while curFarmName and curFarm get the
+        ' clean name used in the title bar.
+        currentFarm = sDestinationFarmFilePath
         curFarmName = FarmName
         curFarm = FarmName
         curLocation = ""
@@ -372,7 +372,7 @@ Partial Module OpCenter
             currentFarm = origpath
             Exit Sub
 
-        ElseIf currentFarm = origpath Then
+        ElseIf Replace(currentFarm, "\", "/") = Replace(origpath, "\", "/") Then
 
             'The farm was already open.  Don't re-open it or mess with it.
             curFarmName = OpCenter.GetCleanFarmName(currentFarm)
@@ -453,7 +453,7 @@ Partial Module OpCenter
         MainForm.IncrementProgress(5)
 
         'Next, copy the CurrentFarm farm file to the backupCurDestination path.
-        If currentFarm <> backupCurDestination Then
+        If Replace(currentFarm, "\", "/") <> Replace(backupCurDestination, "\", "/") Then
             'This is essentially the "original" farm file.
             IO.File.Copy(currentFarm, backupCurDestination, True)
         Else
@@ -480,7 +480,7 @@ Partial Module OpCenter
             ' Only for a file from outside the backup folder: the file just opened is removed
             ' unless it is the new working path itself, so the farm keeps one working file in the
             ' current folder.
-            If currentFarm <> CurFarm_w_backup Then
+            If Replace(currentFarm, "\", "/") <> Replace(CurFarm_w_backup, "\", "/") Then
                 Try
                     IO.File.Delete(currentFarm)
                 Catch ex As Exception
