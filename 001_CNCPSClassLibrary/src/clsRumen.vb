@@ -887,7 +887,7 @@ Public Class clsRumen
 
         Select Case _PsgRateEquation
             Case "Fox", "Cannas"
-                ' Fox et al. (2004), CNCPS v5: kp forage = 0.388 + 22.0 × DMI / SBW^0.75 + 0.0002 ×
+                ' Fox et al. (2004): kp forage = 0.388 + 22.0 × DMI / SBW^0.75 + 0.0002 ×
                 ' forage%²; kp concentrate = −0.424 + 1.45 × kp forage. The Cannas et al. (2003)
                 ' coefficients are not in the code, so "Cannas" uses these equations too.
                 Dim MetabolicBW As Single = 0
@@ -927,9 +927,9 @@ Public Class clsRumen
         _kpLiquid = Math.Max(_kpLiquid, 0)
 
         ' Particle passage of each feed. A feed that is partly forage takes the two rates in
-        ' proportion. With the CNCPS equations the rate is adjusted for particle size by Af (Fox et
-        ' al. 2004): 100 / (peNDF + 70) for forages and 100 / (peNDF + 90) for concentrates, peNDF
-        ' in % of NDF. The NRC equations are used as they stand.
+        ' proportion. With the Seo and Fox equations the rate is adjusted for particle size by Af
+        ' (Fox et al. 2004): 100 / (peNDF + 70) for forages and 100 / (peNDF + 90) for
+        ' concentrates, peNDF in % of NDF. The NRC equations are used as they stand.
         For Each Feed As clsFeed In _FeedList
             If _kp.ContainsKey(Feed.ID) Then Continue For
             Dim ForageShare As Single = Share(Feed.Forage)
@@ -987,7 +987,7 @@ Public Class clsRumen
     ''' Degraded and escaping amounts of every CHO and protein fraction of every feed, and the
     ''' energy-allowable bacterial yield they support (before the peNDF and peptide adjustments).
     ''' Soluble fractions (CHO A1 to A4, protein A and B1) leave with the liquid, the others with
-    ''' the feed's particles (CNCPS v6, Tylutki et al. 2008, Anim Feed Sci Technol 143:174).
+    ''' the feed's particles (Tylutki et al. 2008, Anim Feed Sci Technol 143:174).
     ''' </summary>
     Private Sub CalcDegradation()
         Dim kpL As Single = _kpLiquid / 100
