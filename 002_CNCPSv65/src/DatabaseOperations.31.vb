@@ -73,22 +73,6 @@ Partial Module DatabaseOperations
 #Region " Feed Indexes "
 
     ''' <summary>
-    ''' True when Ranks can order the farm's feeds: every rank a whole number from 0 to Count - 1
-    ''' and no rank used twice. For example {2, 0, 1} passes, {0, 0, 1} and {1, 2, 3} do not.
-    ''' </summary>
-    Public Function CheckIndexes(ByVal Ranks As ArrayList) As Boolean
-        Dim Used(Ranks.Count - 1) As Boolean
-        For Each Rank As Object In Ranks
-            If Rank Is Nothing OrElse IsDBNull(Rank) OrElse Not IsNumeric(Rank) Then Return False
-            Dim r As Double = CDbl(Rank)
-            If r <> Math.Floor(r) OrElse r < 0 OrElse r >= Ranks.Count Then Return False
-            If Used(CInt(r)) Then Return False
-            Used(CInt(r)) = True
-        Next
-        Return True
-    End Function
-
-    ''' <summary>
     ''' After feeds have been deleted, renumbers FarmFeeds.FdIndex 0, 1, 2, ... in the order the
     ''' farm now holds its feeds, so the stored indexes have no gaps.
     ''' </summary>

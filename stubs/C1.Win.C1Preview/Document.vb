@@ -171,9 +171,9 @@ Namespace C1.C1Preview
     ''' <summary>Base of everything placed in the body, page header or page footer.</summary>
     Public MustInherit Class RenderObject
         Public ReadOnly Property Style As New Style
-        ''' <summary>Left edge from the page's left edge; Auto places it at the left margin.</summary>
+        ''' <summary>Left edge from the left margin.</summary>
         Public Property X As Unit
-        ''' <summary>Top edge from the page's top edge; Auto places it below what came before.</summary>
+        ''' <summary>Top edge from the top of the page body; Auto places it below what came before.</summary>
         Public Property Y As Unit
         Public Property Width As Unit
         Public Property Height As Unit

@@ -83,7 +83,7 @@ Namespace C1.C1Preview
         End Sub
 
         Private Function BlockX(ByVal obj As RenderObject) As Single
-            Return If(obj.X.IsAuto, _left, obj.X.Inches)
+            Return _left + obj.X.Inches
         End Function
 
         Private Function BlockWidth(ByVal obj As RenderObject) As Single
@@ -91,10 +91,14 @@ Namespace C1.C1Preview
             Return Math.Max(_contentW - (BlockX(obj) - _left), 0.5F)
         End Function
 
-        ''' <summary>Places one body object at its X and Y (or below the last one), breaking pages as needed.</summary>
+        ''' <summary>
+        ''' Places one body object, breaking pages as needed. X counts from the left margin; Y from the
+        ''' top of the body (below the page header) on the page reached so far; without Y the object
+        ''' goes below the one before.
+        ''' </summary>
         Private Sub Place(ByVal obj As RenderObject)
             Dim x As Single = BlockX(obj), w As Single = BlockWidth(obj)
-            Dim y As Single = If(obj.Y.IsAuto, _flowY, obj.Y.Inches)
+            Dim y As Single = If(obj.Y.IsAuto, _flowY, _bodyTop + obj.Y.Inches)
             If TypeOf obj Is RenderTable Then
                 PlaceTable(CType(obj, RenderTable), x, y, w)
                 Return

@@ -43,9 +43,9 @@ Namespace Global.System.Data.OleDb
         End Property
 
         ''' <summary>
-        ''' The value of the named column in the current row, DBNull.Value for Null. An unknown
-        ''' name throws IndexOutOfRangeException, and so does a read before the first or after the
-        ''' last row (InvalidOperationException), as with OleDb.
+        ''' The value of the named column in the current row, DBNull.Value for Null. As with OleDb,
+        ''' an unknown name throws IndexOutOfRangeException, and a read before the first or after
+        ''' the last row throws InvalidOperationException.
         ''' </summary>
         Default Public ReadOnly Property Item(ByVal name As String) As Object
             Get
