@@ -58,7 +58,7 @@ Namespace C1.C1Preview
         End Sub
 
         ''' <summary>Parses a length such as "1in" or "2.5cm".</summary>
-        Public Sub New(ByVal text As String)
+        Friend Sub New(ByVal text As String)
             Dim t As String = text.Trim().ToLowerInvariant()
             If t.EndsWith("cm") Then
                 _units = UnitTypeEnum.Cm
@@ -73,12 +73,6 @@ Namespace C1.C1Preview
         Public ReadOnly Property Value As Double
             Get
                 Return _value
-            End Get
-        End Property
-
-        Public ReadOnly Property Units As UnitTypeEnum
-            Get
-                Return _units
             End Get
         End Property
 
@@ -100,14 +94,15 @@ Namespace C1.C1Preview
         End Property
     End Structure
 
-    ''' <summary>A line colour and width (width in points).</summary>
+    ''' <summary>A line colour.</summary>
     Public Class LineDef
         Public Sub New(ByVal color As Color)
             Me.Color = color
         End Sub
 
         Public Property Color As Color
-        Public Property Width As Single = 0.5F
+        ''' <summary>Line width in points.</summary>
+        Friend ReadOnly Width As Single = 0.5F
     End Class
 
     ''' <summary>The grid lines drawn around and between a table's cells.</summary>
@@ -244,7 +239,7 @@ Namespace C1.C1Preview
 #Region "Page layout"
     ''' <summary>Paper, orientation and margins of a page.</summary>
     Public Class C1PageSettings
-        Public Property PaperKind As PaperKind = PaperKind.Letter
+        Friend PaperKind As PaperKind = PaperKind.Letter
         Public Property Landscape As Boolean
         Public Property LeftMargin As New Unit(1, UnitTypeEnum.Inch)
         Public Property TopMargin As New Unit(1, UnitTypeEnum.Inch)

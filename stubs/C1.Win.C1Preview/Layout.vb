@@ -35,6 +35,8 @@ Namespace C1.C1Preview
         Private _left, _contentW, _bodyTop, _bodyBottom, _flowY As Single
         Private _page As DocPage
         Private _pageUsed As Boolean
+        ''' <summary>Number of the last page begun by a page break (not by running over), where Y counts afresh.</summary>
+        Private _yPage As Integer
 
         Private Sub New(ByVal doc As C1PrintDocument)
             _doc = doc
@@ -61,10 +63,10 @@ Namespace C1.C1Preview
             _bodyTop = top + hdrH
             _bodyBottom = Math.Max(bottom - ftrH, _bodyTop + 1)
 
-            NewPage()
+            NewPage(True)
             Dim pendingBreak As Boolean = False
             For Each obj As RenderObject In _doc.Body.Children
-                If (pendingBreak OrElse obj.BreakBefore = BreakEnum.Page) AndAlso _pageUsed Then NewPage()
+                If (pendingBreak OrElse obj.BreakBefore = BreakEnum.Page) AndAlso _pageUsed Then NewPage(True)
                 pendingBreak = (obj.BreakAfter = BreakEnum.Page)
                 Place(obj)
             Next
@@ -75,9 +77,10 @@ Namespace C1.C1Preview
             Next
         End Sub
 
-        Private Sub NewPage()
+        Private Sub NewPage(Optional ByVal isBreak As Boolean = False)
             _page = New DocPage With {.Size = _pageSize}
             _pages.Add(_page)
+            If isBreak Then _yPage = _pages.Count
             _flowY = _bodyTop
             _pageUsed = False
         End Sub
@@ -86,19 +89,22 @@ Namespace C1.C1Preview
             Return _left + obj.X.Inches
         End Function
 
+        ''' <summary>The object's Width, at most what is left of the page right of its X.</summary>
         Private Function BlockWidth(ByVal obj As RenderObject) As Single
-            If Not obj.Width.IsAuto Then Return obj.Width.Inches
-            Return Math.Max(_contentW - (BlockX(obj) - _left), 0.5F)
+            Dim room As Single = Math.Max(_contentW - (BlockX(obj) - _left), 0.5F)
+            Return If(obj.Width.IsAuto, room, Math.Min(obj.Width.Inches, room))
         End Function
 
         ''' <summary>
         ''' Places one body object, breaking pages as needed. X counts from the left margin; Y from the
-        ''' top of the body (below the page header) on the page reached so far; without Y the object
-        ''' goes below the one before.
+        ''' top of the body (below the page header) of the page begun by the last page break; without Y
+        ''' the object goes below the one before.
         ''' </summary>
         Private Sub Place(ByVal obj As RenderObject)
             Dim x As Single = BlockX(obj), w As Single = BlockWidth(obj)
             Dim y As Single = If(obj.Y.IsAuto, _flowY, _bodyTop + obj.Y.Inches)
+            ' On a page reached by running over, Y values meant for the page before would overlap.
+            If _pages.Count > _yPage Then y = Math.Max(y, _flowY)
             If TypeOf obj Is RenderTable Then
                 PlaceTable(CType(obj, RenderTable), x, y, w)
                 Return

@@ -30,15 +30,10 @@ Namespace C1.Win.C1Preview
         WholePage
     End Enum
 
-    ''' <summary>One export format offered by the designer (kept, not used).</summary>
+    ''' <summary>One export format the designer offers; there is no export here, so nothing is kept.</summary>
     Public Class ExporterOptions
-        Public Sub New(ByVal providerName As String, ByVal optionsFormTypeName As String, ByVal a As Boolean, ByVal b As Boolean, ByVal c As Boolean)
-            Me.ProviderName = providerName
-            Me.OptionsFormTypeName = optionsFormTypeName
+        Public Sub New(ByVal providerName As String, ByVal optionsFormTypeName As String, ByVal flag1 As Boolean, ByVal flag2 As Boolean, ByVal flag3 As Boolean)
         End Sub
-
-        Public ReadOnly Property ProviderName As String
-        Public ReadOnly Property OptionsFormTypeName As String
     End Class
 
     Public Class ExportOptions
@@ -64,6 +59,8 @@ Namespace C1.Win.C1Preview
         Private _doc As C1PrintDocument
         Private _zoom As Double = 1.0
         Private _zoomMode As ZoomModeEnum = ZoomModeEnum.Custom
+        Private _dpi As Single = 96
+        Private _updatePending As Boolean
 
         ''' <summary>Raised when the page shown, the page count or the zoom changes.</summary>
         Friend Event ViewChanged As EventHandler
@@ -158,15 +155,9 @@ Namespace C1.Win.C1Preview
 
         Private ReadOnly Property PixelsPerInch As Single
             Get
-                Return CSng(_zoom * ScreenDpi())
+                Return CSng(_zoom * _dpi)
             End Get
         End Property
-
-        Private Function ScreenDpi() As Single
-            Using g As Graphics = CreateGraphics()
-                Return g.DpiY
-            End Using
-        End Function
 
         ''' <summary>Top of each page in the scrolled area, in pixels.</summary>
         Private Function PageTops() As List(Of Integer)
@@ -179,18 +170,26 @@ Namespace C1.Win.C1Preview
             Return tops
         End Function
 
+        ''' <summary>
+        ''' The document changed: the view is brought up to date once the program is done with it,
+        ''' so a report being built is not laid out again after each object added.
+        ''' </summary>
         Private Sub PagesChanged(ByVal sender As Object, ByVal e As EventArgs)
-            UpdateView(1)
+            If Not IsHandleCreated OrElse _updatePending Then Return
+            _updatePending = True
+            BeginInvoke(New MethodInvoker(Sub()
+                                              _updatePending = False
+                                              UpdateView(1)
+                                          End Sub))
         End Sub
 
         ''' <summary>Works out the whole-page zoom and the scroll area, then shows the given page.</summary>
         Private Sub UpdateView(ByVal page As Integer)
             If Not IsHandleCreated Then Return
             Dim pages As List(Of DocPage) = Me.Pages
-            Dim dpi As Single = ScreenDpi()
             If _zoomMode = ZoomModeEnum.WholePage AndAlso pages.Count > 0 AndAlso ClientSize.Height > 2 * Gap Then
                 Dim s As SizeF = pages(0).Size
-                _zoom = Math.Max(0.1, Math.Min((ClientSize.Width - 2 * Gap) / (s.Width * dpi), (ClientSize.Height - 2 * Gap) / (s.Height * dpi)))
+                _zoom = Math.Max(0.1, Math.Min((ClientSize.Width - 2 * Gap) / (s.Width * _dpi), (ClientSize.Height - 2 * Gap) / (s.Height * _dpi)))
             End If
             Dim w As Integer = 0, h As Integer = Gap
             For Each p As DocPage In pages
@@ -205,6 +204,9 @@ Namespace C1.Win.C1Preview
 
         Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
             MyBase.OnHandleCreated(e)
+            Using g As Graphics = CreateGraphics()
+                _dpi = g.DpiY
+            End Using
             UpdateView(1)
         End Sub
 
@@ -310,7 +312,7 @@ Namespace C1.Win.C1Preview
 
     Public Class ZoomToolBar
         Public ReadOnly Property ZoomOut As New ToolStripButton("-") With {.ToolTipText = "Zoom Out"}
-        Public ReadOnly Property ZoomFactor As New ToolStripTextBox With {.Text = "100%", .Size = New Size(45, 25)}
+        Public ReadOnly Property ZoomFactor As New ToolStripTextBox With {.Text = "100%", .Size = New Size(50, 25)}
         Public ReadOnly Property DropZoomFactor As New ToolStripDropDownButton
         Public ReadOnly Property ZoomIn As New ToolStripButton("+") With {.ToolTipText = "Zoom In"}
         Public ReadOnly Property ZoomTool As New ToolStripSplitButton("Zoom Tool") With {.Visible = False}

@@ -1,6 +1,7 @@
-' Stand-in for the DotNetBar panel controls used by frmRecipes: PanelEx (a styled panel) and
-' ExpandableSplitter (a splitter that names the control it collapses), with the style types the
-' designer sets. Written from the program's calls only.
+' Stand-in for the DotNetBar panel controls used by frmRecipes: PanelEx (a panel painted with a
+' gradient, border and caption) and ExpandableSplitter (a plain splitter keeping its colour settings;
+' it does not collapse its ExpandableControl), with the style types the designer sets.
+' Written from the program's calls only.
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
 Imports System.Windows.Forms
@@ -26,21 +27,17 @@ Namespace DevComponents.DotNetBar
         SingleLine
     End Enum
 
-    ''' <summary>A colour that is either set directly or taken from a colour-scheme part.</summary>
+    ''' <summary>A colour taken from a part of the colour scheme.</summary>
     Public Class ColorEx
-        Public Property Color As Color = Color.Empty
         Public Property ColorSchemePart As eColorSchemePart = eColorSchemePart.None
 
-        ''' <summary>The colour to paint with: the set colour, else the scheme part's colour.</summary>
+        ''' <summary>The colour to paint with (Empty for None).</summary>
         Friend Function Resolve() As Color
-            If Not Color.IsEmpty Then Return Color
             Select Case ColorSchemePart
                 Case eColorSchemePart.PanelBackground : Return SystemColors.ControlLightLight
                 Case eColorSchemePart.PanelBackground2 : Return SystemColors.Control
                 Case eColorSchemePart.PanelBorder : Return SystemColors.ControlDark
-                Case eColorSchemePart.PanelText, eColorSchemePart.ItemText : Return SystemColors.ControlText
-                Case eColorSchemePart.BarBackground : Return SystemColors.Control
-                Case eColorSchemePart.ItemPressedBackground, eColorSchemePart.ItemPressedBackground2 : Return SystemColors.Highlight
+                Case eColorSchemePart.PanelText : Return SystemColors.ControlText
             End Select
             Return Color.Empty
         End Function
@@ -57,7 +54,7 @@ Namespace DevComponents.DotNetBar
         Public Property GradientAngle As Integer = 90
     End Class
 
-    ''' <summary>A container panel painted with its ItemStyle; its Text shows centred when visible.</summary>
+    ''' <summary>A container panel painted with its ItemStyle; its Text shows where no child covers it.</summary>
     Public Class PanelEx
         Inherits Panel
 
@@ -104,7 +101,7 @@ Namespace DevComponents.DotNetBar
         End Sub
     End Class
 
-    ''' <summary>A splitter beside ExpandableControl, filled with its back colours.</summary>
+    ''' <summary>A splitter beside ExpandableControl; the colours are kept, the look is the plain splitter's.</summary>
     Public Class ExpandableSplitter
         Inherits Splitter
 

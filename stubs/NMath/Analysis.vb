@@ -1,6 +1,7 @@
 ' Stand-in for CenterSpace NMath, namespace CenterSpace.NMath.Analysis: the linear-programming solver
 ' behind the least-cost ration optimiser (clsOptimizer.RunSimplex). A dense two-phase simplex with
-' general variable bounds (largest-gain pivoting, Bland's rule when it stalls). Only the members the program uses.
+' general variable bounds (largest-gain pivoting, Bland's rule when it stalls). Only the members the
+' program uses.
 Imports CenterSpace.NMath.Core
 
 Namespace CenterSpace.NMath.Analysis
@@ -33,7 +34,7 @@ Namespace CenterSpace.NMath.Analysis
         Private _Status As SolutionStatus = SolutionStatus.Infeasible
 
         ' Tableau: rows 0.._m-1 are constraints, row _m is the objective (reduced costs);
-        ' column _rhsCol holds the right-hand sides and, in row _m, minus the objective value.
+        ' column _rhsCol holds the right-hand sides and, in row _m, minus the current objective.
         Private _T()() As Double
         Private _basis() As Integer
         Private _m As Integer
