@@ -47,13 +47,13 @@ Partial Module ReportsCode
             End If
         End If
         If myFoot IsNot Nothing Then myFoot.Style.TextAlignHorz = AlignHorzEnum.Center  ' centers the footer
-        ' A header becomes a single 1.5-inch-high cell. Both branches set curY to 2, so the body
+        ' A header becomes a single 1.5 cm high cell. Both branches set curY to 2, so the body
         ' starts at the same height whether or not a header is present.
         If rptHead <> "" Then                                       ' Organizes the text on the report 
             hdrTbl.Cells(0, 0).Style.TextAlignHorz = AlignHorzEnum.Center   ' sets the alignment for the text 
             hdrTbl.Cells(0, 0).Text = rptHead                           ' sets the text 
-            hdrTbl.Height = New C1.C1Preview.Unit(1.5, C1.C1Preview.UnitTypeEnum.Inch)  ' sets the height
-            hdrTbl.Rows(0).Height = New C1.C1Preview.Unit(1.5, UnitTypeEnum.Inch)       ' sets the height of the row
+            hdrTbl.Height = New C1.C1Preview.Unit(1.5, C1.C1Preview.UnitTypeEnum.Cm)  ' sets the height
+            hdrTbl.Rows(0).Height = New C1.C1Preview.Unit(1.5, UnitTypeEnum.Cm)       ' sets the height of the row
             curY = 2
         Else
             curY = 2
@@ -65,12 +65,12 @@ Partial Module ReportsCode
         ' therefore leaves the layout without a page header.
         If hdrTbl.Rows.Count > 0 Then lyout.PageHeader = hdrTbl     ' adds the header to the layout
         If myFoot IsNot Nothing Then lyout.PageFooter = myFoot      ' adds the footer to the layout
-        ' All four margins are 0.635 inch on a landscape page. The curX value set next matches the
+        ' All four margins are 0.635 cm on a landscape page. The curX value set next matches the
         ' left margin.
-        lyout.PageSettings.TopMargin = New C1.C1Preview.Unit(0.635, C1.C1Preview.UnitTypeEnum.Inch)
-        lyout.PageSettings.BottomMargin = New C1.C1Preview.Unit(0.635, C1.C1Preview.UnitTypeEnum.Inch)
-        lyout.PageSettings.LeftMargin = New C1.C1Preview.Unit(0.635, C1.C1Preview.UnitTypeEnum.Inch)
-        lyout.PageSettings.RightMargin = New C1.C1Preview.Unit(0.635, C1.C1Preview.UnitTypeEnum.Inch)
+        lyout.PageSettings.TopMargin = New C1.C1Preview.Unit(0.635, C1.C1Preview.UnitTypeEnum.Cm)
+        lyout.PageSettings.BottomMargin = New C1.C1Preview.Unit(0.635, C1.C1Preview.UnitTypeEnum.Cm)
+        lyout.PageSettings.LeftMargin = New C1.C1Preview.Unit(0.635, C1.C1Preview.UnitTypeEnum.Cm)
+        lyout.PageSettings.RightMargin = New C1.C1Preview.Unit(0.635, C1.C1Preview.UnitTypeEnum.Cm)
         lyout.PageSettings.Landscape = True
         curX = 0.635
         myDoc.PageLayout = lyout                                    ' sets the layout for the report
@@ -110,8 +110,8 @@ Partial Module ReportsCode
             If ByGroup Then
                 grpTbl = GroupFeedReqsReportTable(myDoc, Groups, _
                                        TimeIncr, PerKG_Basis, FeedBasis)
-                grpTbl.X = New C1.C1Preview.Unit(curX, C1.C1Preview.UnitTypeEnum.Inch)
-                grpTbl.Y = New C1.C1Preview.Unit(curY, C1.C1Preview.UnitTypeEnum.Inch)
+                grpTbl.X = New C1.C1Preview.Unit(curX, C1.C1Preview.UnitTypeEnum.Cm)
+                grpTbl.Y = New C1.C1Preview.Unit(curY, C1.C1Preview.UnitTypeEnum.Cm)
                 myDoc.Body.Children.Add(grpTbl)
                 If ByLocation Or ByFarm Then
                     ' The empty text exists only to carry BreakAfter, so the next section begins
@@ -124,8 +124,8 @@ Partial Module ReportsCode
             If ByLocation Then
                 lblTbl = LocationFeedReqsReportTable(myDoc, Locations, _
                                        TimeIncr, PerKG_Basis, FeedBasis)
-                lblTbl.X = New C1.C1Preview.Unit(curX, C1.C1Preview.UnitTypeEnum.Inch)
-                lblTbl.Y = New C1.C1Preview.Unit(curY, C1.C1Preview.UnitTypeEnum.Inch)
+                lblTbl.X = New C1.C1Preview.Unit(curX, C1.C1Preview.UnitTypeEnum.Cm)
+                lblTbl.Y = New C1.C1Preview.Unit(curY, C1.C1Preview.UnitTypeEnum.Cm)
                 myDoc.Body.Children.Add(lblTbl)
                 If ByFarm Then
                     ' Between location and farm, the break is carried by an empty object with
@@ -142,8 +142,8 @@ Partial Module ReportsCode
                 ' increment and basis settings alone.
                 farmTbl = FarmFeedReqsReportTable(myDoc, _
                                    TimeIncr, PerKG_Basis, FeedBasis)
-                farmTbl.X = New C1.C1Preview.Unit(curX, C1.C1Preview.UnitTypeEnum.Inch)
-                farmTbl.Y = New C1.C1Preview.Unit(curY, C1.C1Preview.UnitTypeEnum.Inch)
+                farmTbl.X = New C1.C1Preview.Unit(curX, C1.C1Preview.UnitTypeEnum.Cm)
+                farmTbl.Y = New C1.C1Preview.Unit(curY, C1.C1Preview.UnitTypeEnum.Cm)
                 myDoc.Body.Children.Add(farmTbl)
             End If
         ElseIf ReportType = "Excretion Report" Then
@@ -151,8 +151,8 @@ Partial Module ReportsCode
             ' its table builders take no FeedBasis argument.
             If ByGroup Then
                 GrpExcTbl = GroupExcretionReportTable(myDoc, Groups, TimeIncr, PerKG_Basis)
-                GrpExcTbl.X = New C1.C1Preview.Unit(curX, C1.C1Preview.UnitTypeEnum.Inch)
-                GrpExcTbl.Y = New C1.C1Preview.Unit(curY, C1.C1Preview.UnitTypeEnum.Inch)
+                GrpExcTbl.X = New C1.C1Preview.Unit(curX, C1.C1Preview.UnitTypeEnum.Cm)
+                GrpExcTbl.Y = New C1.C1Preview.Unit(curY, C1.C1Preview.UnitTypeEnum.Cm)
                 myDoc.Body.Children.Add(GrpExcTbl)
                 If ByLocation Or ByFarm Then
                     Dim tempTxt1 As New RenderText("")
@@ -162,8 +162,8 @@ Partial Module ReportsCode
             End If
             If ByLocation Then
                 LocExcTbl = LocationExcretionReportTable(myDoc, Locations, TimeIncr, PerKG_Basis)
-                LocExcTbl.X = New C1.C1Preview.Unit(curX, C1.C1Preview.UnitTypeEnum.Inch)
-                LocExcTbl.Y = New C1.C1Preview.Unit(curY, C1.C1Preview.UnitTypeEnum.Inch)
+                LocExcTbl.X = New C1.C1Preview.Unit(curX, C1.C1Preview.UnitTypeEnum.Cm)
+                LocExcTbl.Y = New C1.C1Preview.Unit(curY, C1.C1Preview.UnitTypeEnum.Cm)
                 myDoc.Body.Children.Add(LocExcTbl)
                 If ByFarm Then
                     Dim empLbl As RenderEmpty
@@ -174,8 +174,8 @@ Partial Module ReportsCode
             End If
             If ByFarm = True Then
                 FarmExcTbl = FarmExcretionReportTable(myDoc, TimeIncr, PerKG_Basis)
-                FarmExcTbl.X = New C1.C1Preview.Unit(curX, C1.C1Preview.UnitTypeEnum.Inch)
-                FarmExcTbl.Y = New C1.C1Preview.Unit(curY, C1.C1Preview.UnitTypeEnum.Inch)
+                FarmExcTbl.X = New C1.C1Preview.Unit(curX, C1.C1Preview.UnitTypeEnum.Cm)
+                FarmExcTbl.Y = New C1.C1Preview.Unit(curY, C1.C1Preview.UnitTypeEnum.Cm)
                 myDoc.Body.Children.Add(FarmExcTbl)
             End If
 

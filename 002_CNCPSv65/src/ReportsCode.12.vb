@@ -389,23 +389,23 @@ Partial Module ReportsCode
         Next
 
         Dim tmh As Single = 0
-        ' The group columns share 18 inches; for example, 3 groups give 4 columns and 18 / 3 = 6
-        ' inches each.
+        ' The group columns share 18 cm; for example, 3 groups give 4 columns and 18 / 3 = 6
+        ' cm each.
         Dim cw As Single = (18 / (tbl.Cols.Count - 1))
 
-        ' Every row, blank ones included, is 0.5 inch tall. The 10 rows of the 3-feed example give
-        ' a 5-inch table.
+        ' Every row, blank ones included, is 0.5 cm tall. The 10 rows of the 3-feed example give
+        ' a 5 cm table.
         For i As Integer = 0 To tbl.Rows.Count - 1
-            tbl.Rows(i).Height = New Unit(0.5, UnitTypeEnum.Inch)
+            tbl.Rows(i).Height = New Unit(0.5, UnitTypeEnum.Cm)
             tmh += 0.5F
         Next
 
-        ' The width is the 8-inch label column plus the 18 inches shared by the group columns.
-        tbl.Width = New Unit(22 + 4, UnitTypeEnum.Inch)
-        tbl.Height = New Unit(tmh, UnitTypeEnum.Inch)
-        tbl.Cols(0).Width = New Unit(8, UnitTypeEnum.Inch)
+        ' The width is the 8 cm label column plus the 18 cm shared by the group columns.
+        tbl.Width = New Unit(22 + 4, UnitTypeEnum.Cm)
+        tbl.Height = New Unit(tmh, UnitTypeEnum.Cm)
+        tbl.Cols(0).Width = New Unit(8, UnitTypeEnum.Cm)
         For i As Integer = 1 To tbl.Cols.Count - 1
-            tbl.Cols(i).Width = New Unit(cw, UnitTypeEnum.Inch)
+            tbl.Cols(i).Width = New Unit(cw, UnitTypeEnum.Cm)
         Next
 
         tbl.Style.GridLines.All = New LineDef(Color.Black)

@@ -12,7 +12,7 @@ Partial Module ReportsCode
 	''' the second walks every farm feed across every location's cattle groups and scales each
 	''' recipe amount by period length and head count, and the third averages recipe costs per
 	''' location into LocTotalCost. The table is then filled from those arrays, labelled, centered
-	''' and sized to 26 inches wide with 0.5-inch rows. TimeIncr and FeedBasis are matched against
+	''' and sized to 26 cm wide with 0.5 cm rows. TimeIncr and FeedBasis are matched against
 	''' exact strings such as "per Month" and "DM Basis".
 	''' </summary>
 	Public Function LocationFeedReqsReportTable(ByVal Doc As C1.C1Preview.C1PrintDocument, ByVal Locs As System.Collections.ArrayList, ByVal TimeIncr As String, ByVal perKG_Basis As Boolean, ByVal FeedBasis As String) As C1.C1Preview.RenderTable
@@ -500,20 +500,20 @@ Partial Module ReportsCode
 			tbl.Cols(j).Style.TextAlignVert = AlignVertEnum.Center
 		Next j
 		Dim rowHt As Single = 0
-		' Location columns share 18 inches; with column 0 at 8 inches this fills the 26-inch
-		' table, e.g. 3 locations give 6 inches each.
+		' Location columns share 18 cm; with column 0 at 8 cm this fills the 26 cm
+		' table, e.g. 3 locations give 6 cm each.
 		Dim colWid As Single = 18 / (tbl.Cols.Count - 1)
 
-		' Every row is 0.5 inch, and the table height is the sum of those heights.
+		' Every row is 0.5 cm, and the table height is the sum of those heights.
 		For j = 0 To tbl.Rows.Count - 1
-			tbl.Rows(j).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Inch)
+			tbl.Rows(j).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Cm)
 			rowHt = rowHt + 0.5
 		Next j
-		tbl.Width = New C1.C1Preview.Unit(26, C1.C1Preview.UnitTypeEnum.Inch)
-		tbl.Height = New C1.C1Preview.Unit(rowHt, C1.C1Preview.UnitTypeEnum.Inch)
-		tbl.Cols(0).Width = New C1.C1Preview.Unit(8, C1.C1Preview.UnitTypeEnum.Inch)
+		tbl.Width = New C1.C1Preview.Unit(26, C1.C1Preview.UnitTypeEnum.Cm)
+		tbl.Height = New C1.C1Preview.Unit(rowHt, C1.C1Preview.UnitTypeEnum.Cm)
+		tbl.Cols(0).Width = New C1.C1Preview.Unit(8, C1.C1Preview.UnitTypeEnum.Cm)
 		For j = 1 To tbl.Cols.Count - 1
-			tbl.Cols(j).Width = New C1.C1Preview.Unit(colWid, C1.C1Preview.UnitTypeEnum.Inch)
+			tbl.Cols(j).Width = New C1.C1Preview.Unit(colWid, C1.C1Preview.UnitTypeEnum.Cm)
 		Next j
 		tbl.Style.GridLines.All = New C1.C1Preview.LineDef(Color.Black)
 		Return tbl

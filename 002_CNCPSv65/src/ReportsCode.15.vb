@@ -266,26 +266,26 @@ Partial Module ReportsCode
                 .Cells(intRow, 11).Text = Format(ManureP_GrandTot, "0.00")
             End If
 
-            ' Column 0 is 4 inches and the other eleven are 2 inches each: 4 + 11*2 = 26 inches,
+            ' Column 0 is 4 cm and the other eleven are 2 cm each: 4 + 11*2 = 26 cm,
             ' matching the table width set below.
             For intCol = 0 To 11
                 Select Case intCol
-                    Case 0 : .Cols(intCol).Width = New Unit(4, UnitTypeEnum.Inch)
-                    Case Else : .Cols(intCol).Width = New Unit(2, UnitTypeEnum.Inch)
+                    Case 0 : .Cols(intCol).Width = New Unit(4, UnitTypeEnum.Cm)
+                    Case Else : .Cols(intCol).Width = New Unit(2, UnitTypeEnum.Cm)
                 End Select
                 .Cols(intCol).Style.TextAlignHorz = AlignHorzEnum.Center
                 .Cols(intCol).Style.TextAlignVert = AlignVertEnum.Center
             Next
 
-            ' Every row, header rows included, gets 0.5 inch, and h adds up the same amounts. For
-            ' example, three locations use rows 0 to 6, so h = 3.5 inches.
+            ' Every row, header rows included, gets 0.5 cm, and h adds up the same amounts. For
+            ' example, three locations use rows 0 to 6, so h = 3.5 cm.
             Dim h As Single = 0
             For l = 0 To .Rows.Count - 1
-                .Rows(l).Height = New Unit(0.5, UnitTypeEnum.Inch)
+                .Rows(l).Height = New Unit(0.5, UnitTypeEnum.Cm)
                 h += 0.5
             Next
-            .Width = New Unit(26, UnitTypeEnum.Inch)
-            .Height = New Unit(h, UnitTypeEnum.Inch)
+            .Width = New Unit(26, UnitTypeEnum.Cm)
+            .Height = New Unit(h, UnitTypeEnum.Cm)
             ' Draws black grid lines on every cell edge.
             .Style.GridLines.All = New LineDef(Color.Black)
         End With
@@ -509,24 +509,24 @@ Partial Module ReportsCode
                 .Cells(intRow, 11).Text = Format(ManureP_GrandTot, "0.00")
             End If
 
-            ' Same column layout as the location table: 4 + 11*2 = 26 inches.
+            ' Same column layout as the location table: 4 + 11*2 = 26 cm.
             For intCol = 0 To 11
                 Select Case intCol
-                    Case 0 : .Cols(intCol).Width = New Unit(4, UnitTypeEnum.Inch)
-                    Case Else : .Cols(intCol).Width = New Unit(2, UnitTypeEnum.Inch)
+                    Case 0 : .Cols(intCol).Width = New Unit(4, UnitTypeEnum.Cm)
+                    Case Else : .Cols(intCol).Width = New Unit(2, UnitTypeEnum.Cm)
                 End Select
                 .Cols(intCol).Style.TextAlignHorz = AlignHorzEnum.Center
                 .Cols(intCol).Style.TextAlignVert = AlignVertEnum.Center
             Next
 
-            ' The header rows plus one data row make three rows, so h ends at 1.5 inches.
+            ' The header rows plus one data row make three rows, so h ends at 1.5 cm.
             Dim h As Single = 0
             For l = 0 To .Rows.Count - 1
-                .Rows(l).Height = New Unit(0.5, UnitTypeEnum.Inch)
+                .Rows(l).Height = New Unit(0.5, UnitTypeEnum.Cm)
                 h += 0.5
             Next
-            .Width = New Unit(26, UnitTypeEnum.Inch)
-            .Height = New Unit(h, UnitTypeEnum.Inch)
+            .Width = New Unit(26, UnitTypeEnum.Cm)
+            .Height = New Unit(h, UnitTypeEnum.Cm)
             .Style.GridLines.All = New LineDef(Color.Black)
         End With
         Return TBL
@@ -545,8 +545,8 @@ Partial Module ReportsCode
             R1 = ReportTitle(Doc, "Advanced Defaults Values", -1)
             R3 = Summary(Doc, Location, Cattle, -1)
             .Body.Children.Add(R1)
-            ' Places a half-inch spacer between the title and the summary.
-            .Body.Children.Add(New RenderEmpty(New Unit(0.5, UnitTypeEnum.Inch)))
+            ' Places a half-centimetre spacer between the title and the summary.
+            .Body.Children.Add(New RenderEmpty(New Unit(0.5, UnitTypeEnum.Cm)))
             .Body.Children.Add(R3)
             MainForm.IncrementProgress(5)
 
@@ -558,21 +558,21 @@ Partial Module ReportsCode
             Y = curY
             R_COL1 = AdvRumenValues_1(Doc, Location, Cattle)
             ' Each column table is placed at the coordinates held in curX and curY, read as
-            ' inches.
-            R_COL1.X = New Unit(curX, UnitTypeEnum.Inch)
-            R_COL1.Y = New Unit(curY, UnitTypeEnum.Inch)
+            ' centimetres.
+            R_COL1.X = New Unit(curX, UnitTypeEnum.Cm)
+            R_COL1.Y = New Unit(curY, UnitTypeEnum.Cm)
             MainForm.IncrementProgress(5)
 
-            ' The second column starts half an inch to the right of the first. For example, with
-            ' curX at 0 and a 3-inch first table, it goes at 3.5. Width.Value is added as a plain
-            ' number, so the result is in inches only when that table's width is set in inches.
+            ' The second column starts half a centimetre to the right of the first. For example, with
+            ' curX at 0 and a 3 cm first table, it goes at 3.5. Width.Value is added as a plain
+            ' number, so the result is in centimetres only when that table's width is set in centimetres.
             curX += R_COL1.Width.Value + 0.5
             ' Restores the saved top so the second column lines up with the first, whatever
             ' AdvRumenValues_1 left in curY.
             curY = Y
             R_COL2 = AdvRumenValues_2(Doc, Location, Cattle)
-            R_COL2.X = New Unit(curX, UnitTypeEnum.Inch)
-            R_COL2.Y = New Unit(curY, UnitTypeEnum.Inch)
+            R_COL2.X = New Unit(curX, UnitTypeEnum.Cm)
+            R_COL2.Y = New Unit(curY, UnitTypeEnum.Cm)
             MainForm.IncrementProgress(5)
 
             ' Both columns are added after both are positioned. Generate then lays out the whole

@@ -25,7 +25,7 @@ Partial Module ReportsCode
     ''' <summary>
     ''' Reads rumen passage rates and degraded carbohydrate and protein pools for the cattle keyed
     ''' by Location and Cattle under Farm.Locations. It formats each figure as text and lays them
-    ''' out as label and value rows in a 9-inch, two-column gridded table.
+    ''' out as label and value rows in a 9 cm, two-column gridded table.
     ''' </summary>
     Public Function AdvRumenValues_1(ByVal Doc As C1PrintDocument, ByVal Location As String, ByVal Cattle As String) As RenderTable
         Dim Table As New RenderTable(Doc)
@@ -64,22 +64,22 @@ Partial Module ReportsCode
                     .Cells(r, 0).Text = CStr(Titles.Item(r))
                     .Cells(r, 1).Text = CStr(Values.Item(r))
                 Next
-                ' The 6-inch and 3-inch columns add up to the 9-inch table width set below.
-                .Cols(0).Width = New Unit(6, UnitTypeEnum.Inch)
-                .Cols(1).Width = New Unit(3, UnitTypeEnum.Inch)
+                ' The 6 cm and 3 cm columns add up to the 9 cm table width set below.
+                .Cols(0).Width = New Unit(6, UnitTypeEnum.Cm)
+                .Cols(1).Width = New Unit(3, UnitTypeEnum.Cm)
                 .Cols(0).Style.TextAlignHorz = AlignHorzEnum.Center
                 .Cols(1).Style.TextAlignHorz = AlignHorzEnum.Center
 
-                ' Vert totals half an inch per row. With the 18 rows above it reaches 9.0 inches,
+                ' Vert totals half a centimetre per row. With the 18 rows above it reaches 9.0 cm,
                 ' which then becomes the table height.
                 Dim Vert As Single = 0
                 For g As Integer = 0 To .Rows.Count - 1
-                    .Rows(g).Height = New Unit(0.5, UnitTypeEnum.Inch)
+                    .Rows(g).Height = New Unit(0.5, UnitTypeEnum.Cm)
                     Vert += 0.5
                 Next
 
-                .Width = New Unit(9, UnitTypeEnum.Inch)
-                .Height = New Unit(Vert, UnitTypeEnum.Inch)
+                .Width = New Unit(9, UnitTypeEnum.Cm)
+                .Height = New Unit(Vert, UnitTypeEnum.Cm)
                 ' A black line is drawn on every cell border.
                 .Style.GridLines.All = New LineDef(Drawing.Color.Black)
             End With
@@ -132,20 +132,20 @@ Partial Module ReportsCode
                     .Cells(r, 0).Text = CStr(Titles.Item(r))
                     .Cells(r, 1).Text = CStr(Values.Item(r))
                 Next
-                .Cols(0).Width = New Unit(6, UnitTypeEnum.Inch)
-                .Cols(1).Width = New Unit(3, UnitTypeEnum.Inch)
+                .Cols(0).Width = New Unit(6, UnitTypeEnum.Cm)
+                .Cols(1).Width = New Unit(3, UnitTypeEnum.Cm)
                 .Cols(0).Style.TextAlignHorz = AlignHorzEnum.Center
                 .Cols(1).Style.TextAlignHorz = AlignHorzEnum.Center
 
-                ' With 23 rows, Vert reaches 11.5 inches.
+                ' With 23 rows, Vert reaches 11.5 cm.
                 Dim Vert As Single = 0
                 For g As Integer = 0 To .Rows.Count - 1
-                    .Rows(g).Height = New Unit(0.5, UnitTypeEnum.Inch)
+                    .Rows(g).Height = New Unit(0.5, UnitTypeEnum.Cm)
                     Vert += 0.5
                 Next
 
-                .Width = New Unit(9, UnitTypeEnum.Inch)
-                .Height = New Unit(Vert, UnitTypeEnum.Inch)
+                .Width = New Unit(9, UnitTypeEnum.Cm)
+                .Height = New Unit(Vert, UnitTypeEnum.Cm)
                 .Style.GridLines.All = New LineDef(Drawing.Color.Black)
             End With
         End With

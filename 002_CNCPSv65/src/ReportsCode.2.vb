@@ -25,7 +25,7 @@ Partial Module ReportsCode
             '//Labels Report
             Dim Animal As CNCPS_Class_Library.clsCattle = Farm.Locations(Location).Cattle(Cattle)
             ' The title and the Summary block go into the flow ahead of the positioned tables,
-            ' with a half-inch spacer between them.
+            ' with a half-centimetre spacer between them.
             summaryTitle = ReportTitle(Doc, "One Page Summary")
 
             '//Nutrient Balance and deficiencies Report
@@ -34,7 +34,7 @@ Partial Module ReportsCode
 
             '//Nutrient Balance
             .Body.Children.Add(summaryTitle)
-            .Body.Children.Add(New C1.C1Preview.RenderEmpty(New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Inch)))
+            .Body.Children.Add(New C1.C1Preview.RenderEmpty(New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Cm)))
             .Body.Children.Add(summary2)
 
             ' Each section advances the main form's progress by 5. There are six steps in all, so
@@ -53,10 +53,10 @@ Partial Module ReportsCode
 
             '//Nutrient Balance (denstiry and deficiencies)
             NutBalance = OPSNutrientBalances(Doc, Location, Cattle)
-            NutBalance.X = New Unit(curX, UnitTypeEnum.Inch)
-            NutBalance.Y = New Unit(curY, UnitTypeEnum.Inch)
-            ' Tables in the left column are stacked with a 0.3 inch gap. For example, an 11-row
-            ' balance table is 5.25 in tall, so DietValues starts 5.55 in below the top of
+            NutBalance.X = New Unit(curX, UnitTypeEnum.Cm)
+            NutBalance.Y = New Unit(curY, UnitTypeEnum.Cm)
+            ' Tables in the left column are stacked with a 0.3 cm gap. For example, an 11-row
+            ' balance table is 5.25 cm tall, so DietValues starts 5.55 cm below the top of
             ' NutBalance.
             curY += NutBalance.Height.Value + 0.3
 
@@ -65,8 +65,8 @@ Partial Module ReportsCode
             '//Diet Values Table (MP, Urea Cost, ME, Rumen pH, Feed:Gain Production, FCM Milk, Milk:Feed Ratio,
             '// IOFC, IOPurFC)
             DietValues = OPSDietValues(Doc, Location, Cattle)
-            DietValues.X = New Unit(curX, UnitTypeEnum.Inch)
-            DietValues.Y = New Unit(curY, UnitTypeEnum.Inch)
+            DietValues.X = New Unit(curX, UnitTypeEnum.Cm)
+            DietValues.Y = New Unit(curY, UnitTypeEnum.Cm)
             curY += DietValues.Height.Value + 0.3
 
             MainForm.IncrementProgress(5)
@@ -74,11 +74,11 @@ Partial Module ReportsCode
             Dim Excretion As RenderTable '//Excretion
             Excretion = New RenderTable()
             Excretion = OPSExcretion(Doc, Location, Cattle)
-            Excretion.X = New Unit(curX, UnitTypeEnum.Inch)
-            Excretion.Y = New Unit(curY, UnitTypeEnum.Inch)
+            Excretion.X = New Unit(curX, UnitTypeEnum.Cm)
+            Excretion.Y = New Unit(curY, UnitTypeEnum.Cm)
 
-            ' Moves right by the balance table width plus a 0.25 inch gutter (5.5 + 0.25 = 5.75
-            ' in) and resets curY, so the concentration table starts a second column. Excretion
+            ' Moves right by the balance table width plus a 0.25 cm gutter (5.5 + 0.25 = 5.75
+            ' cm) and resets curY, so the concentration table starts a second column. Excretion
             ' stays in the left column under DietValues.
             curX += NutBalance.Width.Value + 0.25
             curY = currY
@@ -86,9 +86,9 @@ Partial Module ReportsCode
             MainForm.IncrementProgress(5)
             '//Diet Requirements (Amount fed and NE,ME, MP, NDF, Ca, P,...)
             DietConcentration = OPSDietConcentrations(Doc, Location, Cattle)
-            DietConcentration.X = New Unit(curX, UnitTypeEnum.Inch)
-            DietConcentration.Y = New Unit(curY, UnitTypeEnum.Inch)
-            ' The third column, which holds the ration, begins a further 0.25 inch past the
+            DietConcentration.X = New Unit(curX, UnitTypeEnum.Cm)
+            DietConcentration.Y = New Unit(curY, UnitTypeEnum.Cm)
+            ' The third column, which holds the ration, begins a further 0.25 cm past the
             ' concentration table.
             curX += DietConcentration.Width.Value + 0.25
             curY = currY
@@ -98,10 +98,10 @@ Partial Module ReportsCode
 
             '//Ration table
             RationTable = OPSRation(Doc, Location, Cattle)
-            RationTable.X = New Unit(curX, UnitTypeEnum.Inch)
-            RationTable.Y = New Unit(curY, UnitTypeEnum.Inch)
+            RationTable.X = New Unit(curX, UnitTypeEnum.Cm)
+            RationTable.Y = New Unit(curY, UnitTypeEnum.Cm)
             ' curY moves below the ration only when the ration has rows. The cost line therefore
-            ' sits 0.5 in under a non-empty ration, or at the column top otherwise. curX and curY
+            ' sits 0.5 cm under a non-empty ration, or at the column top otherwise. curX and curY
             ' keep these values after the call returns.
             If RationTable.Rows.Count > 0 Then
                 curY += RationTable.Height.Value + 0.5
@@ -131,8 +131,8 @@ Partial Module ReportsCode
                 End If
                 CostInfo.Text = " Cost/Ton As-Fed (All Feeds):  " & Settings.CurrencyUnits & Format(CostControl, "0.00")
                 CostInfo.Style.Font = New Font(Settings.ProgramFont.Name, 10)
-                CostInfo.X = New Unit(curX, UnitTypeEnum.Inch)
-                CostInfo.Y = New Unit(curY, UnitTypeEnum.Inch)
+                CostInfo.X = New Unit(curX, UnitTypeEnum.Cm)
+                CostInfo.Y = New Unit(curY, UnitTypeEnum.Cm)
             End If
             .Body.Children.Add(NutBalance)
             .Body.Children.Add(DietValues)
@@ -233,29 +233,29 @@ Partial Module ReportsCode
                 .Cells(i + 3, 2).Text = Required(i)
             Next
 
-            .Cols(0).Width = New Unit(2, UnitTypeEnum.Inch)
-            .Cols(1).Width = New Unit(2, UnitTypeEnum.Inch)
-            .Cols(2).Width = New Unit(1.5, UnitTypeEnum.Inch)
+            .Cols(0).Width = New Unit(2, UnitTypeEnum.Cm)
+            .Cols(1).Width = New Unit(2, UnitTypeEnum.Cm)
+            .Cols(2).Width = New Unit(1.5, UnitTypeEnum.Cm)
             .Cols(0).Style.TextAlignHorz = AlignHorzEnum.Center
             .Cols(1).Style.TextAlignHorz = AlignHorzEnum.Center
             .Cols(2).Style.TextAlignHorz = AlignHorzEnum.Center
-            ' Row 1, the lower half of the title span, is 0.25 in tall and every other row is 0.5
-            ' in. With eight nutrients that gives 10 × 0.5 + 0.25 = 5.25 in, which is stored as
+            ' Row 1, the lower half of the title span, is 0.25 cm tall and every other row is 0.5
+            ' cm. With eight nutrients that gives 10 × 0.5 + 0.25 = 5.25 cm, which is stored as
             ' the table height for the caller's stacking.
             Dim heigthCount As Single = 0
             For i = 0 To .Rows.Count - 1
                 If i <> 1 Then
-                    .Rows(i).Height = New Unit(0.5, UnitTypeEnum.Inch)
+                    .Rows(i).Height = New Unit(0.5, UnitTypeEnum.Cm)
                     heigthCount += 0.5
                 Else
-                    .Rows(i).Height = New Unit(0.25, UnitTypeEnum.Inch)
+                    .Rows(i).Height = New Unit(0.25, UnitTypeEnum.Cm)
                     heigthCount += 0.25
                 End If
             Next
-            ' The 5.5 in width equals the column widths (2 + 2 + 1.5), and the caller uses it to
+            ' The 5.5 cm width equals the column widths (2 + 2 + 1.5), and the caller uses it to
             ' place the next column.
-            .Width = New Unit(5.5, UnitTypeEnum.Inch)
-            .Height = New Unit(heigthCount, UnitTypeEnum.Inch)
+            .Width = New Unit(5.5, UnitTypeEnum.Cm)
+            .Height = New Unit(heigthCount, UnitTypeEnum.Cm)
             .Style.GridLines.All = New LineDef(Color.Black)
         End With
 
@@ -370,23 +370,23 @@ Partial Module ReportsCode
                 .Cells(i, 1).Text = Values(i)
             Next
 
-            .Cols(0).Width = New Unit(3, UnitTypeEnum.Inch)
-            .Cols(1).Width = New Unit(2.5, UnitTypeEnum.Inch)
+            .Cols(0).Width = New Unit(3, UnitTypeEnum.Cm)
+            .Cols(1).Width = New Unit(2.5, UnitTypeEnum.Cm)
             .Cols(0).Style.TextAlignHorz = AlignHorzEnum.Center
             .Cols(1).Style.TextAlignHorz = AlignHorzEnum.Center
 
-            ' Every row is 0.5 in tall, so the height follows the row count. A Lactating Dairy Cow
-            ' gets 11 rows and 5.5 in; a Dry Cow gets 7 rows and 3.5 in.
+            ' Every row is 0.5 cm tall, so the height follows the row count. A Lactating Dairy Cow
+            ' gets 11 rows and 5.5 cm; a Dry Cow gets 7 rows and 3.5 cm.
             Dim heigthCount As Single = 0
             For i = 0 To .Rows.Count - 1
-                .Rows(i).Height = New Unit(0.5, UnitTypeEnum.Inch)
+                .Rows(i).Height = New Unit(0.5, UnitTypeEnum.Cm)
                 heigthCount += 0.5
             Next
 
-            ' The width matches the columns (3 + 2.5 = 5.5 in), the same as the balance table, so
+            ' The width matches the columns (3 + 2.5 = 5.5 cm), the same as the balance table, so
             ' both left-column tables line up.
-            .Width = New Unit(5.5, UnitTypeEnum.Inch)
-            .Height = New Unit(heigthCount, UnitTypeEnum.Inch)
+            .Width = New Unit(5.5, UnitTypeEnum.Cm)
+            .Height = New Unit(heigthCount, UnitTypeEnum.Cm)
             .Style.GridLines.All = New LineDef(Color.Black)
         End With
 

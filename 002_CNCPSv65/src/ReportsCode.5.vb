@@ -7,7 +7,7 @@ Partial Module ReportsCode
     ''' <summary>
     ''' Each nutrient gets two columns: the stored dry-matter value, and that value times P, the
     ''' ration's dry-matter fraction. A header row plus 20 data rows (one of them a blank spacer) at
-    ''' 0.5 inch each give a height of 10.5 inches.
+    ''' 0.5 cm each give a height of 10.5 cm.
     ''' </summary>
     Public Function DietSummaryMinerals(ByVal Doc As C1PrintDocument, ByVal Location As String, ByVal Cattle As String) As RenderTable
         Dim T As New RenderTable
@@ -133,32 +133,32 @@ Partial Module ReportsCode
                 .Cells(y + 1, 2).Text = AF.Item(y)
             Next
 
-            ' The widths 2.5 + 1.5 + 1.5 add up to the 5.5-inch table width set below.
-            .Cols(0).Width = New Unit(2.5, UnitTypeEnum.Inch)
-            .Cols(1).Width = New Unit(1.5, UnitTypeEnum.Inch)
-            .Cols(2).Width = New Unit(1.5, UnitTypeEnum.Inch)
+            ' The widths 2.5 + 1.5 + 1.5 add up to the 5.5 cm table width set below.
+            .Cols(0).Width = New Unit(2.5, UnitTypeEnum.Cm)
+            .Cols(1).Width = New Unit(1.5, UnitTypeEnum.Cm)
+            .Cols(2).Width = New Unit(1.5, UnitTypeEnum.Cm)
 
             .Cols(0).Style.TextAlignHorz = AlignHorzEnum.Center
             .Cols(1).Style.TextAlignHorz = AlignHorzEnum.Center
             .Cols(2).Style.TextAlignHorz = AlignHorzEnum.Center
 
-            ' YC adds 0.5 inch per row so the table height matches the rows it holds.
+            ' YC adds 0.5 cm per row so the table height matches the rows it holds.
             Dim YC As Single = 0
             For y As Integer = 0 To .Rows.Count - 1
-                .Rows(y).Height = New Unit(0.5, UnitTypeEnum.Inch)
+                .Rows(y).Height = New Unit(0.5, UnitTypeEnum.Cm)
                 YC += 0.5
             Next
 
-            .Width = New Unit(5.5, UnitTypeEnum.Inch)
-            .Height = New Unit(YC, UnitTypeEnum.Inch)
+            .Width = New Unit(5.5, UnitTypeEnum.Cm)
+            .Height = New Unit(YC, UnitTypeEnum.Cm)
             .Style.GridLines.All = New LineDef(Drawing.Color.Black)
         End With
         Return T
     End Function
     ''' <summary>
-    ''' The amino acid table goes at x = 1.295 inch and the current curY. A footnote sits half an
-    ''' inch below the table, and the Lys:Met line sits 2 inches below the footnote. With the
-    ''' 13-row, 6.5-inch table and curY at 3, the footnote lands at 10 and the ratio at 12.
+    ''' The amino acid table goes at x = 1.295 cm and the current curY. A footnote sits half a
+    ''' centimetre below the table, and the Lys:Met line sits 2 cm below the footnote. With the
+    ''' 13-row, 6.5 cm table and curY at 3, the footnote lands at 10 and the ratio at 12.
     ''' </summary>
     Public Sub AminoAcidReport(ByVal Doc As C1PrintDocument, ByVal Location As String, ByVal Cattle As String)
         With Doc
@@ -166,14 +166,14 @@ Partial Module ReportsCode
             Title = ReportTitle(Doc, "Amino Acid Report", -1)
             SummaryTable = Summary(Doc, Location, Cattle, -1)
             .Body.Children.Add(Title)
-            .Body.Children.Add(New RenderEmpty(New Unit(0.5, UnitTypeEnum.Inch)))
+            .Body.Children.Add(New RenderEmpty(New Unit(0.5, UnitTypeEnum.Cm)))
             .Body.Children.Add(SummaryTable)
 
             Dim AAT As New RenderTable
             curX = 1.295
             AAT = AATable(Doc, Location, Cattle)
-            AAT.X = New Unit(curX, UnitTypeEnum.Inch)
-            AAT.Y = New Unit(curY, UnitTypeEnum.Inch)
+            AAT.X = New Unit(curX, UnitTypeEnum.Cm)
+            AAT.Y = New Unit(curY, UnitTypeEnum.Cm)
             ' The advance reads AATable's own Height, so adding rows there pushes the footnote and
             ' the ratio down with it.
             curY += AAT.Height.Value + 0.5
@@ -184,8 +184,8 @@ Partial Module ReportsCode
                 ' The asterisk refers to the Tissue column heading in AATable.
                 .Text = "* These values are included in the calculations."
                 .Style.Font = New Drawing.Font(Settings.ProgramFont.Name, 12)
-                .X = New Unit(curX, UnitTypeEnum.Inch)
-                .Y = New Unit(curY, UnitTypeEnum.Inch)
+                .X = New Unit(curX, UnitTypeEnum.Cm)
+                .Y = New Unit(curY, UnitTypeEnum.Cm)
             End With
             curY += 2
             .Body.Children.Add(AAT_Footer)
@@ -205,8 +205,8 @@ Partial Module ReportsCode
             With EXStart
                 .Text = LysMet
                 .Style.Font = New Drawing.Font(Settings.ProgramFont.Name, 12)
-                .X = New Unit(curX, UnitTypeEnum.Inch)
-                .Y = New Unit(curY, UnitTypeEnum.Inch)
+                .X = New Unit(curX, UnitTypeEnum.Cm)
+                .Y = New Unit(curY, UnitTypeEnum.Cm)
             End With
             .Body.Children.Add(EXStart)
             .Generate()
@@ -216,7 +216,7 @@ Partial Module ReportsCode
     ''' The table has three header rows and ten amino acid rows. Its columns cover the Rulquin
     ''' ratio, percent of factorial requirement, MP balance and requirement, supply split into
     ''' tissue, bacterial and RUP parts, and duodenal flow split into bacterial and RUP. Thirteen
-    ''' rows at 0.5 inch give 6.5 inches.
+    ''' rows at 0.5 cm give 6.5 cm.
     ''' </summary>
     Public Function AATable(ByVal Doc As C1PrintDocument, ByVal Location As String, ByVal Cattle As String) As RenderTable
         Dim T As New RenderTable
@@ -292,16 +292,16 @@ Partial Module ReportsCode
                 .Cells(x + 3, 11).Text = Format(C.GIT.LowerTract.AA_Feed_Flow(x), "0.0")
             Next
 
-            ' Eight 1.5-inch columns plus four 1.75-inch columns (1, 3 and 4, with column 2
-            ' falling to Case Else) total the 19-inch width set below.
+            ' Eight 1.5 cm columns plus four 1.75 cm columns (1, 3 and 4, with column 2
+            ' falling to Case Else) total the 19 cm width set below.
             For x As Integer = 0 To 11
                 Select Case x
                     Case 0, 5, 6, 7, 8, 9, 10, 11
-                        .Cols(x).Width = New Unit(1.5, UnitTypeEnum.Inch)
+                        .Cols(x).Width = New Unit(1.5, UnitTypeEnum.Cm)
                     Case 1, 3, 4
-                        .Cols(x).Width = New Unit(1.75, UnitTypeEnum.Inch)
+                        .Cols(x).Width = New Unit(1.75, UnitTypeEnum.Cm)
                     Case Else
-                        .Cols(x).Width = New Unit(1.75, UnitTypeEnum.Inch)
+                        .Cols(x).Width = New Unit(1.75, UnitTypeEnum.Cm)
                 End Select
                 .Cols(x).Style.TextAlignHorz = AlignHorzEnum.Center
                 .Cols(x).Style.TextAlignVert = AlignVertEnum.Center
@@ -310,18 +310,18 @@ Partial Module ReportsCode
 
             Dim YC As Single = 0
             For y As Integer = 0 To .Rows.Count - 1
-                .Rows(y).Height = New Unit(0.5, UnitTypeEnum.Inch)
+                .Rows(y).Height = New Unit(0.5, UnitTypeEnum.Cm)
                 YC += 0.5
             Next
 
-            .Width = New Unit(19, UnitTypeEnum.Inch)
-            .Height = New Unit(YC, UnitTypeEnum.Inch)
+            .Width = New Unit(19, UnitTypeEnum.Cm)
+            .Height = New Unit(YC, UnitTypeEnum.Cm)
             .Style.GridLines.All = New LineDef(Drawing.Color.Black)
         End With
         Return T
     End Function
     ''' <summary>
-    ''' The table from MinVitTable goes at x = 1.295 inch and the current curY. Unlike
+    ''' The table from MinVitTable goes at x = 1.295 cm and the current curY. Unlike
     ''' AminoAcidReport, this sub does not advance curY after placing the table.
     ''' </summary>
     Public Sub MinVitReport(ByVal Doc As C1PrintDocument, ByVal Location As String, ByVal Cattle As String)
@@ -330,14 +330,14 @@ Partial Module ReportsCode
             Title = ReportTitle(Doc, "Min/Vit Report", -1)
             SummaryTable = Summary(Doc, Location, Cattle, -1)
             .Body.Children.Add(Title)
-            .Body.Children.Add(New RenderEmpty(New Unit(0.5, UnitTypeEnum.Inch)))
+            .Body.Children.Add(New RenderEmpty(New Unit(0.5, UnitTypeEnum.Cm)))
             .Body.Children.Add(SummaryTable)
 
             Dim MVT As New RenderTable
             curX = 1.295
             MVT = MinVitTable(Doc, Location, Cattle)
-            MVT.X = New Unit(curX, UnitTypeEnum.Inch)
-            MVT.Y = New Unit(curY, UnitTypeEnum.Inch)
+            MVT.X = New Unit(curX, UnitTypeEnum.Cm)
+            MVT.Y = New Unit(curY, UnitTypeEnum.Cm)
             .Body.Children.Add(MVT)
 
             .Generate()
