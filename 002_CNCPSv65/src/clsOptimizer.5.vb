@@ -159,9 +159,15 @@ Partial Public Class clsOptimizer
         constraintsStr = constraintsStr & "]"
         Me.constraints = New DoubleMatrix(constraintsStr)
 
+        ' The limits are rounded inwards (upper limits down, lower limits up), so a solution at a
+        ' limit does not overstep the limit it was given.
         Dim rhsStr As String = "[ "
         For i = 0 To cf.GetLength(0) - 1
-            rhsStr = rhsStr & Format(rhsCoeffs(i), "##0.000") & " "
+            If i < numNCs Then
+                rhsStr = rhsStr & Format(Math.Floor(rhsCoeffs(i) * 1000) / 1000, "##0.000") & " "
+            Else
+                rhsStr = rhsStr & Format(Math.Ceiling(rhsCoeffs(i) * 1000) / 1000, "##0.000") & " "
+            End If
         Next
         rhsStr = rhsStr & " ]"
         Me.rhs = New DoubleVector(rhsStr)

@@ -46,8 +46,8 @@ Partial Public Class clsOptimizer
                 Case "EE (%DM)" : curValue = curTotalEE : reqNutQty = _C.GIT.TotalDMFed
                 Case "Pept (%Rqd)" : curValue = curTotalPept : reqNutQty = _C.GIT.Rumen.PepRequired
                 Case "Rumen-N (%Rqd)" : curValue = curTotalNH3 : reqNutQty = _C.GIT.Rumen.NH3_Required
-                Case "Met (%Rqd)" : curValue = curTotalMet : reqNutQty = _C.AA_MP_Req(1)
-                Case "Lys (%Rqd)" : curValue = curTotalLys : reqNutQty = _C.AA_MP_Req(2)
+                Case "Met (%Rqd)" : curValue = curTotalMet : reqNutQty = _C.AA_MP_Req(0)
+                Case "Lys (%Rqd)" : curValue = curTotalLys : reqNutQty = _C.AA_MP_Req(1)
                 Case "Ca (%Rqd)" : curValue = curTotalCa : reqNutQty = _C.Total_Ca_Req
                 Case "P (%Rqd)" : curValue = curTotalP : reqNutQty = _C.Total_P_Req
             End Select
