@@ -60,11 +60,13 @@ Public Class DatabaseTests
         OpCenter.TransferFeedFromLibraryToFarm(LibPath, CNCPS_Main.FeedLibrariesPwd, "NRC2001", "3", "Corn Grain Ground Dry")
         ' Deleting the middle feed renumbers the stored feed order.
         OpCenter.DeleteFeed("NRC2001", "5", "Limestone Ground")
-        Dim FarmFile As String = CNCPS_Main.CurrentFarmsFolderPath & "\" & OpCenter.currentFarm
+        Dim FarmFile As String = OpCenter.currentFarm
 
         ' Opening writes a working copy stamped to the second; a stamp equal to the file's own
         ' would copy the file onto itself.
         Threading.Thread.Sleep(1100)
+        ' As after a restart: the farm just made is no longer the open one.
+        OpCenter.currentFarm = ""
         OpCenter.LoadFarm(FarmFile)
 
         Dim Farm As CNCPS_Class_Library.clsFarm = CNCPS_Main.Farm
