@@ -9,7 +9,8 @@
  * "MENU>RUN_OPTIMIZE" fits, by least squares, the NDF left undigested at each time point in
  * dNDF_Values.dat (lines "hours<TAB>fraction", written by the program in the current directory):
  *     f(t) = iNDF + (1 - iNDF) * exp(-kd * max(0, t - lag))
- * with lag >= 0, kd > 0 (per hour) and 0 <= iNDF <= the residue in iNDF_1r.dat. vensim_get_data
+ * with lag >= 0, 0 < kd <= 1 per hour (the program shows kd x 100 in a box that ends at 100 %/h)
+ * and 0 <= iNDF <= the residue in iNDF_1r.dat. vensim_get_data
  * then returns "Lag 1r", "iNDF 1r" and "kd". Every other command only succeeds; the model, option,
  * payoff and run files named in the commands are not read.
  */
@@ -100,13 +101,13 @@ static int run_optimize(void)
     indf_max = read_points("iNDF_1r.dat", r, rt, 1, 1) == 1 ? r[0] : ymin;
     indf_max = fmin(fmax(indf_max, 0.0), 1.0);
 
-    /* Coarse grid: lag over [0, tmax), kd from 0.0001 to 2 per hour on a log scale. */
+    /* Coarse grid: lag over [0, tmax), kd from 0.0001 to 1 per hour on a log scale. */
     best = HUGE_VAL;
     lag = 0.0; kd = 0.01; indf = 0.0;
     for (a = 0; a < 100; a++) {
         double l = tmax * a / 100.0;
         for (b = 0; b <= 200; b++) {
-            double kk = 1e-4 * pow(2e4, b / 200.0), ii;
+            double kk = 1e-4 * pow(1e4, b / 200.0), ii;
             double s = sse(t, y, n, l, kk, indf_max, &ii);
             if (s < best) { best = s; lag = l; kd = kk; indf = ii; }
         }
@@ -114,7 +115,7 @@ static int run_optimize(void)
 
     /* Refine around the best grid point: try a step each way, halve the steps when nothing gains. */
     step_lag = tmax / 100.0;
-    step_kd = log(2e4) / 200.0;
+    step_kd = log(1e4) / 200.0;
     while ((step_lag > 1e-6 * tmax || step_kd > 1e-9) && ++rounds < 100000) {
         int moved = 0;
         for (a = 0; a < 4; a++) {
@@ -123,7 +124,7 @@ static int run_optimize(void)
             if (a == 1) l = lag - step_lag;
             if (a == 2) kk = kd * exp(step_kd);
             if (a == 3) kk = kd * exp(-step_kd);
-            if (l < 0.0 || l >= tmax) continue;
+            if (l < 0.0 || l >= tmax || kk > 1.0) continue;
             s = sse(t, y, n, l, kk, indf_max, &ii);
             if (s < best) { best = s; lag = l; kd = kk; indf = ii; moved = 1; }
         }
