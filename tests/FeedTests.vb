@@ -248,6 +248,21 @@ Public Class FeedTests
         Assert.Equal(9.6F, CType(CNCPS_Main.Farm.Recipes("Lactation TMR").Feeds(0), clsFeed).CP)
     End Sub
 
+    ''' <summary>The Feeds window shows a composite's lignin as a share of DM from its NDF.</summary>
+    <Fact>
+    Public Sub FeedsWindow_CompositeColumn_ShowsLigninOnADryMatterBasis()
+        NewFarmWithFeeds()
+        Dim Parts As New ArrayList({New clsFeed(CType(CNCPS_Main.Farm.Feeds(Corn), clsFeed)), New clsFeed(CType(CNCPS_Main.Farm.Feeds(Soy), clsFeed))})
+        Dim Mix As New clsComposite("", "C181200", "Grain Mix", Parts, New ArrayList({75.0F, 25.0F}))
+        OpCenter.AddFeedToFarm(Mix)
+        OpCenter.ShowFeedsForm()
+
+        Dim Grid As FarPoint.Win.Spread.FpSpread = CType(CNCPS_Main.FeedsForm.GetType().GetProperty("fpFeeds", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(CNCPS_Main.FeedsForm), FarPoint.Win.Spread.FpSpread)
+        Dim Col As Integer = CInt(CNCPS_Main.FeedsForm.GetFeedCol("", "C181200", "Grain Mix")(0))
+        Dim Row As Integer = Enumerable.Range(0, Grid.Sheets(0).Rows.Count).First(Function(r) CStr(Grid.Sheets(0).Cells(r, 0).Text) = "Lignin (%DM)")
+        Assert.Equal(Mix.Lignin * Mix.NDF / 100, CSng(Grid.Sheets(0).Cells(Row, Col).Value), 3)
+    End Sub
+
     ''' <summary>Job 10: a farm feed copied and renamed under the user's ID, then sent to the UFL.</summary>
     <Fact>
     Public Sub FarmFeed_CopiedAndRenamed_ThenTransferredToTheUserLibrary()

@@ -312,9 +312,9 @@ Partial Public Class frmFeeds
                     ' composite CP fraction. Example: NDIP 30 with CP 20 gives 30 × 0.20 = 6. If
                     ' CP is 0, all three come out as 0.
                     FeedNDIP_dm = tmpFeedC.NDIP * (tmpFeedC.CP / 100)
-                    ' Lignin_dm uses the same CP scaling as ADIP and NDIP rather than a separate
-                    ' base. A lignin of 5 with CP 20 shows as 1.
-                    FeedLignin_dm = tmpFeedC.Lignin * (tmpFeedC.CP / 100)
+                    ' Lignin is a percentage of NDF, so Lignin_dm is scaled by the NDF fraction. A
+                    ' lignin of 5 with NDF 20 shows as 1.
+                    FeedLignin_dm = tmpFeedC.Lignin * (tmpFeedC.NDF / 100)
                     ' The same twelve-term sum as for single feeds, read from the composite's own
                     ' values and formatted to two decimals.
                     FeedSumFA = Format(tmpFeedC.CP + tmpFeedC.EE + tmpFeedC.Acetic + tmpFeedC.Propionic + _
