@@ -308,9 +308,9 @@ Partial Public Class frmFeeds
                     '5/22/06 changed this to a percentage of CP and myn any chnage in CP, Composite CP is sum of component CP so 
                     'any change in CP will affect the composite CP number.  If this is the way they want it, then we need recalc button that will redo the column.
                     FeedADIP_dm = tmpFeedC.ADIP * (tmpFeedC.CP / 100)
-                    ' Each of the three _dm values is its own stored percentage scaled by the
+                    ' Both protein _dm values are their own stored percentage scaled by the
                     ' composite CP fraction. Example: NDIP 30 with CP 20 gives 30 × 0.20 = 6. If
-                    ' CP is 0, all three come out as 0.
+                    ' CP is 0, both come out as 0.
                     FeedNDIP_dm = tmpFeedC.NDIP * (tmpFeedC.CP / 100)
                     ' Lignin is a percentage of NDF, so Lignin_dm is scaled by the NDF fraction. A
                     ' lignin of 5 with NDF 20 shows as 1.
