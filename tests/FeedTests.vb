@@ -212,7 +212,7 @@ Public Class FeedTests
         Assert.Equal(2, Lab.Analyses.Count)
         Dim Sample As FeedAnalysis = CType(Lab.Analyses(0), FeedAnalysis)
         Assert.Equal("Feed Farm/Corn Silage Bunker 2", Sample.FarmName & "/" & Sample.Identifier)
-        Assert.Equal(6, Sample.Vals.Count)
+        Assert.Equal(7, Sample.Vals.Count)
 
         ' "Transfer Lab Analysis Values" with the silage chosen as the farm feed.
         OpCenter.TransferFeedAnalysisToFarm(Silage, Sample.Vals)
@@ -223,6 +223,7 @@ Public Class FeedTests
         Assert.Equal(41.5F, Fd.NDF)
         Assert.Equal(32.4F, Fd.Starch)
         Assert.Equal(6.2F, Fd.Lignin)
+        Assert.Equal(1.6F, Fd.Met)
         Assert.Null(CNCPS_Main.Farm.Feeds(Silage))
         Assert.Equal(8.1, CDbl(FarmFileValue("SELECT CP AS V FROM FeedData2 WHERE Source = ? AND FeedName = ?", "farm1", "Corn Silage Normal")), 4)
         Assert.Equal("Corn Silage Normal-farm1-1", StoredOrder()(0))
@@ -240,9 +241,13 @@ Public Class FeedTests
         OpCenter.ShowFeedsForm()
 
         OpCenter.EditFeed("NRC2001", "1", "Corn Silage Normal", "CP (%DM)", 9.6)
+        OpCenter.EditFeed("NRC2001", "1", "Corn Silage Normal", "C18:1 Cis (%TFA)", 21.5)
+        OpCenter.EditFeed("NRC2001", "1", "Corn Silage Normal", "Vit-E Bioavailability (IU/IU)", 0.7)
 
         Assert.Equal(9.6F, CType(CNCPS_Main.Farm.Feeds(Silage), clsFeed).CP)
         Assert.Equal(9.6, CDbl(FarmFileValue("SELECT CP AS V FROM FeedData2 WHERE SourceID = ? AND FeedName = ?", "1", "Corn Silage Normal")), 4)
+        Assert.Equal(21.5, CDbl(FarmFileValue("SELECT C18_1_Cis AS V FROM FeedData2 WHERE SourceID = ? AND FeedName = ?", "1", "Corn Silage Normal")), 4)
+        Assert.Equal(0.7, CDbl(FarmFileValue("SELECT VitE_BioAvail AS V FROM FeedData3 WHERE SourceID = ? AND FeedName = ?", "1", "Corn Silage Normal")), 4)
         Dim GroupRecipe As clsRecipe = CNCPS_Main.Farm.Locations("Location 1").Cattle("High Cows").Recipe
         Assert.Equal(9.6F, CType(GroupRecipe.Feeds(0), clsFeed).CP)
         Assert.Equal(9.6F, CType(CNCPS_Main.Farm.Recipes("Lactation TMR").Feeds(0), clsFeed).CP)

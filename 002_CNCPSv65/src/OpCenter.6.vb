@@ -170,6 +170,13 @@ Partial Module OpCenter
                 Variable2 = "Flavor"
             Case "IUN (%CP)"
                 Variable2 = "IUN_Ross"
+            Case Else
+                ' The database editors know these rows only by their codes: "Vit-A
+                ' Bioavailability (IU/IU)" is VitA_BioAvail, "C18:1 Cis (%TFA)" is C18_1_Cis and a
+                ' lab file's "Met (%CP)" is the grid's "MET (%CP)".
+                If Variable.Contains(" Bioavailability (") Then Variable2 = Split(Variable, " ")(0).Replace("-", "") & "_BioAvail"
+                If Variable.EndsWith(" (%TFA)") Then Variable2 = Variable.Replace(" (%TFA)", "").Replace("Other Lipid", "OtherLipid").Replace(":", "_").Replace(" ", "_")
+                If Variable Like "[A-Z][a-z][a-z] (%CP)" Then Variable2 = Variable.ToUpper()
         End Select
 
         '** Now Edit Data
