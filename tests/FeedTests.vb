@@ -122,16 +122,16 @@ Public Class FeedTests
     End Function
 
     ''' <summary>
-    ''' Runs Show, which opens a modal preview, and returns the document that preview held when a
-    ''' timer closed it.
+    ''' Runs Show, which opens a modal dialog (a message or a report preview), and returns that
+    ''' dialog after a timer has closed it.
     ''' </summary>
-    Private Shared Function PreviewedDocument(ByVal Show As Action) As C1PrintDocument
-        Dim Shown As C1PrintDocument = Nothing
+    Private Shared Function ClosedDialog(ByVal Show As Action) As Form
+        Dim Shown As Form = Nothing
         Using Dismiss As New Timer With {.Interval = 200}
             AddHandler Dismiss.Tick, Sub()
                                          For Each F As Form In Application.OpenForms
-                                             If TypeOf F Is C1.Win.C1Preview.C1PrintPreviewDialog AndAlso F.Visible Then
-                                                 Shown = CType(CType(F, C1.Win.C1Preview.C1PrintPreviewDialog).Document, C1PrintDocument)
+                                             If F.Modal AndAlso F.Visible Then
+                                                 Shown = F
                                                  F.Close()
                                                  Exit For
                                              End If
@@ -141,6 +141,11 @@ Public Class FeedTests
             Show()
         End Using
         Return Shown
+    End Function
+
+    ''' <summary>The document a report preview opened by Show held.</summary>
+    Private Shared Function PreviewedDocument(ByVal Show As Action) As C1PrintDocument
+        Return CType(CType(ClosedDialog(Show), C1.Win.C1Preview.C1PrintPreviewDialog).Document, C1PrintDocument)
     End Function
 
     ''' <summary>Every table cell text in a document's body.</summary>
@@ -268,9 +273,12 @@ Public Class FeedTests
         Assert.Equal(Mix.Lignin * Mix.NDF / 100, CSng(Grid.Sheets(0).Cells(Row, Col).Value), 3)
     End Sub
 
-    ''' <summary>Job 10: a farm feed copied and renamed under the user's ID, then sent to the UFL.</summary>
+    ''' <summary>
+    ''' Job 10: a farm feed copied and renamed under the user's ID, then sent to the UFL; a feed
+    ''' used in a recipe is refused deletion.
+    ''' </summary>
     <Fact>
-    Public Sub FarmFeed_CopiedAndRenamed_ThenTransferredToTheUserLibrary()
+    Public Sub FarmFeed_CopiedRenamedAndTransferredToTheUserLibrary_ButNotDeletedWhileInARecipe()
         NewFarmWithFeeds()
         CNCPS_Main.Settings.UserID = "farm1"
         OpCenter.ShowFeedsForm()
@@ -279,6 +287,10 @@ Public Class FeedTests
         OpCenter.CopyFeed("NRC2001", "3", "Corn Grain Ground Dry", "farm1", "3", "High Moisture Corn")
         OpCenter.RenameFeed("NRC2001", "4", "Soybean Meal Solvent 48", "farm1", "4", "SBM 48")
         OpCenter.TransferFarmFeedToUFL("farm1", "4", "SBM 48")
+        ' A feed in a recipe is refused with the code's message and stays on the farm.
+        OpCenter.CreateRecipe("Lactation TMR")
+        OpCenter.AddFeedToRecipe("Lactation TMR", CNCPS_Main.Farm.Feeds(Silage))
+        Assert.Equal("Feed Used By Recipe", ClosedDialog(Sub() OpCenter.DeleteFeed("NRC2001", "1", "Corn Silage Normal")).Text)
 
         Assert.Equal(New String() {Silage, Hay, Corn, "SBM 48-farm1-4", "High Moisture Corn-farm1-3"}, CNCPS_Main.Farm.FeedIDs.Cast(Of String)().ToArray())
         Assert.Equal(3, CInt(FarmFileValue("SELECT FdIndex AS V FROM FarmFeeds WHERE Source = ? AND FeedName = ?", "farm1", "SBM 48")))
