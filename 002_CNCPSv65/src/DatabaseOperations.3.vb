@@ -54,6 +54,11 @@ Partial Module DatabaseOperations
         AddVarValRow(objConnection, "User_Settings", "OddRowColor", Settings.OddRowColor.ToArgb)
         AddVarValRow(objConnection, "User_Settings", "EvenRowColor", Settings.EvenRowColor.ToArgb)
         AddVarValRow(objConnection, "User_Settings", "DefaultZoom", Settings.DefaultZoom)
+        AddVarValRow(objConnection, "User_Settings", "ReportHeader", Settings.ReportHeader)
+        AddVarValRow(objConnection, "User_Settings", "ReportFooter", Settings.ReportFooter)
+        AddVarValRow(objConnection, "User_Settings", "Disclaimer", Settings.Disclaimer)
+        AddVarValRow(objConnection, "User_Settings", "UseDisclaimer", Settings.UseDisclaimer)
+        AddVarValRow(objConnection, "User_Settings", "UserID", Settings.UserID)
 
         ' close connection
         objConnection.Close()

@@ -70,6 +70,8 @@ Partial Module DatabaseOperations
                     CNCPS_Main.Settings.Show_Recipes_Amt_AF = CBool(rs("boolVal"))
                 Case "ShowToolbar"
                     CNCPS_Main.Settings.ShowToolbar = CBool(rs("boolVal"))
+                Case "ShowStatusBar"
+                    CNCPS_Main.Settings.ShowStatusbar = CBool(rs("boolVal"))
                 Case "ProgramFontName"
                     ' The name is kept only as text at this point. Whether the font family exists
                     ' matters only when the Font is constructed after the loop.
@@ -91,6 +93,16 @@ Partial Module DatabaseOperations
                     ' CInt rounds halves to even. A stored 99.5 becomes 100, and a stored 100.5
                     ' also becomes 100.
                     CNCPS_Main.Settings.DefaultZoom = CInt(rs("numVal"))
+                Case "ReportHeader"
+                    CNCPS_Main.Settings.ReportHeader = rs("strVal")
+                Case "ReportFooter"
+                    CNCPS_Main.Settings.ReportFooter = rs("strVal")
+                Case "Disclaimer"
+                    CNCPS_Main.Settings.Disclaimer = rs("strVal")
+                Case "UseDisclaimer"
+                    CNCPS_Main.Settings.UseDisclaimer = CBool(rs("boolVal"))
+                Case "UserID"
+                    CNCPS_Main.Settings.UserID = rs("strVal")
             End Select
         End While
         rs.Close()

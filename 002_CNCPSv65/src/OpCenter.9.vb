@@ -125,8 +125,8 @@ Partial Module OpCenter
 				Settings.EvenRowColor = DirectCast([Value], Color)
 				bolApplySetting = True
 
-			' Report settings change only the in-memory Settings; they do not set bolApplySetting,
-			' so they trigger neither the save nor the window refresh below.
+			' Report settings do not set bolApplySetting, so no window is refreshed for them; they
+			' are saved through bolSaveReportSetting below.
 			Case "DefaultZoom"
 				Settings.DefaultZoom = CInt([Value])
 				bolSaveReportSetting = True
@@ -158,6 +158,9 @@ Partial Module OpCenter
 			Case "FeedsScreenSettings"
 				bolSaveFeedsScreenSettings = True
 		End Select
+
+		' Report settings need only the save.
+		If bolSaveReportSetting = True Then SaveUserSettings(CNCPS_Main.UserSettingsFilePathName)
 
 		' Saving happens before the windows are refreshed, so the file already holds the new value
 		' when forms rebuild.

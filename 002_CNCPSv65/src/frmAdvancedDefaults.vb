@@ -868,9 +868,12 @@ Public Class frmAdvancedDefaults
         ' the conversion happens later inside the matching Case.
         Dim ATval As Object = ATcell.Value
 
+        ' The grid gives a typed number as Double and a combo pick as String, while the cells hold
+        ' the Single, Boolean or String of the setting; the edit is brought to the held type first.
+        If ATval IsNot Nothing AndAlso holdVal IsNot Nothing Then ATval = Convert.ChangeType(ATval, holdVal.GetType())
         ' Goes on only when the edited value has the same runtime type name as the value captured
-        ' at edit start. For example, holdVal "Double" and ATval "Double" continue. When the names
-        ' differ, "OK" is returned and nothing is written to Settings.
+        ' at edit start. For example, holdVal "Single" and ATval "Single" continue. When the names
+        ' differ (a cleared cell), "OK" is returned and nothing is written to Settings.
         If TypeName(ATval) <> TypeName(holdVal) Then Return "OK"
         ' An unchanged value returns "OK" without rewriting Settings. Comparing two Object values
         ' with = is a late-bound comparison, which requires Option Strict to be off for this file.

@@ -63,6 +63,9 @@ Public Class frmLicense
 
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
+        ' The form is scaled to its font, but Mono leaves the table's fixed rows and columns as
+        ' designed; the form is made to hold the whole table, so the Continue row stays in view.
+        Me.ClientSize = System.Drawing.Size.Add(tlpPanel.GetPreferredSize(Size.Empty), Me.Padding.Size)
 
         ' Add any initialization after the InitializeComponent() call.
         Program_Name = "Elrelor Net Carbohydrate and Protein System"

@@ -291,6 +291,10 @@ Public Class frmMain
         ' before use.
         Dim strMsg As String = ""
 
+        'Show the toolbar and status bar as the user settings left them
+        ToolBarToolStripMenuItem.Checked = Settings.ShowToolbar : ToolStrip.Visible = Settings.ShowToolbar
+        StatusBarToolStripMenuItem.Checked = Settings.ShowStatusbar : StatusStrip.Visible = Settings.ShowStatusbar
+
         ' Two start-up paths. The full release checks the user licence and only records the launch
         ' date. The teaching version also refuses to run if the clock has gone backwards or the
         ' expiry date has passed. Both paths end by opening a farm and filling the status bar,

@@ -18,6 +18,9 @@ Public Class frmResetLicense
 
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
+        ' The form is scaled to its font, but Mono leaves the table's fixed rows as designed; the
+        ' form is made tall enough for them, so the OK and Cancel row stays in view.
+        Me.ClientSize = New System.Drawing.Size(Me.ClientSize.Width, tlpResetLicense.GetPreferredSize(System.Drawing.Size.Empty).Height)
 
         ' Add any initialization after the InitializeComponent() call.
         SetUp()

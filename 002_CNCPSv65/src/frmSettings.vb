@@ -3,14 +3,15 @@
 ''' CNCPS_Main.Settings into the controls; every change a user makes goes through
 ''' OpCenter.EditSetting, which stores it, saves the user settings and refreshes the open forms.
 ''' Text boxes hand their value on when they lose focus. The User ID has no EditSetting case, so
-''' it is written straight into Settings.
+''' it is written straight into Settings and saved with the user settings.
 ''' </summary>
 Public Class frmSettings
 
     ''' <summary>
-    ''' True while SetUp fills the controls, so their change events do not call EditSetting.
+    ''' True while the designer and SetUp fill the controls, so their change events do not call
+    ''' EditSetting (the designer's zoom of 100 would overwrite the stored one).
     ''' </summary>
-    Private _SettingUp As Boolean = False
+    Private _SettingUp As Boolean = True
 
     Public Sub New()
         InitializeComponent()
@@ -85,6 +86,7 @@ Public Class frmSettings
 
     Private Sub txtUserID_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtUserID.Validated
         CNCPS_Main.Settings.UserID = txtUserID.Text
+        DatabaseOperations.SaveUserSettings(CNCPS_Main.UserSettingsFilePathName)
     End Sub
 #End Region
 
