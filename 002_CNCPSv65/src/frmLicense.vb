@@ -65,7 +65,7 @@ Public Class frmLicense
         InitializeComponent()
         ' The form is scaled to its font, but Mono leaves the table's fixed rows and columns as
         ' designed; the form is made to hold the whole table, so the Continue row stays in view.
-        Me.ClientSize = System.Drawing.Size.Add(tlpPanel.GetPreferredSize(Size.Empty), Me.Padding.Size)
+        Me.ClientSize = System.Drawing.Size.Add(tlpPanel.GetPreferredSize(System.Drawing.Size.Empty), Me.Padding.Size)
 
         ' Add any initialization after the InitializeComponent() call.
         Program_Name = "Elrelor Net Carbohydrate and Protein System"
