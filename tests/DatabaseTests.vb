@@ -39,6 +39,8 @@ Public Class DatabaseTests
         For Each F As Form In CNCPS_Main.MainForm.MdiChildren
             F.Close()
         Next
+        ' The main window is never shown, so closing its children raises no FormClosed here.
+        CNCPS_Main.FarmForm = Nothing
         If DatabaseOperations.Sim_CN IsNot Nothing Then DatabaseOperations.Sim_CN.Close()
         CNCPS_Main.Farm = Nothing
         OpCenter.currentFarm = ""
