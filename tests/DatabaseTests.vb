@@ -36,14 +36,7 @@ Public Class DatabaseTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each F As Form In CNCPS_Main.MainForm.MdiChildren
-            F.Close()
-        Next
-        ' The main window is never shown, so closing its children raises no FormClosed here.
-        CNCPS_Main.FarmForm = Nothing
-        If DatabaseOperations.Sim_CN IsNot Nothing Then DatabaseOperations.Sim_CN.Close()
-        CNCPS_Main.Farm = Nothing
-        OpCenter.currentFarm = ""
+        TestWindows.CloseFarm()
         CNCPS_Main.CurrentFarmsFolderPath = _OldCurrentFarms
         CNCPS_Main.BackupFarmsFolderPath = _OldBackupFarms
         Directory.Delete(_Folder, True)

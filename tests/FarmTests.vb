@@ -174,16 +174,7 @@ Public MustInherit Class OpenFarmTestBase
     ''' farm is open.
     ''' </summary>
     Protected Sub Restart()
-        For Each F As Form In CNCPS_Main.MainForm.MdiChildren
-            F.Close()
-        Next
-        ' Off screen the windows' FormClosed handlers do not run; they would clear these.
-        CNCPS_Main.FarmForm = Nothing
-        CNCPS_Main.LocationsForm = Nothing
-        CNCPS_Main.CattleInputsForm = Nothing
-        If DatabaseOperations.Sim_CN IsNot Nothing Then DatabaseOperations.Sim_CN.Close()
-        CNCPS_Main.Farm = Nothing
-        OpCenter.currentFarm = ""
+        TestWindows.CloseFarm()
     End Sub
 
     Protected Function BackupFolder(ByVal FarmName As String) As String

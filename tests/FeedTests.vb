@@ -48,12 +48,7 @@ Public Class FeedTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each F As Form In CNCPS_Main.MainForm.MdiChildren
-            F.Close()
-        Next
-        If DatabaseOperations.Sim_CN IsNot Nothing Then DatabaseOperations.Sim_CN.Close()
-        CNCPS_Main.Farm = Nothing
-        OpCenter.currentFarm = ""
+        TestWindows.CloseFarm()
         CNCPS_Main.CurrentFarmsFolderPath = _OldCurrentFarms
         CNCPS_Main.BackupFarmsFolderPath = _OldBackupFarms
         CNCPS_Main.UserFeedLibPathName = _OldUFL
