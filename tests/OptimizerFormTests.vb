@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Windows.Forms
 Imports CNCPSv65
 
 ''' <summary>
@@ -57,15 +56,7 @@ Public Class OptimizerFormTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each F As Form In CNCPS_Main.MainForm.MdiChildren
-            F.Close()
-        Next
-        CNCPS_Main.RecipesForm = Nothing
-        CNCPS_Main.OptimizerForm = Nothing
-        CNCPS_Main.OptRes = Nothing
-        If DatabaseOperations.Sim_CN IsNot Nothing Then DatabaseOperations.Sim_CN.Close()
-        CNCPS_Main.Farm = Nothing
-        OpCenter.currentFarm = ""
+        TestWindows.CloseFarm()
         CNCPS_Main.CurrentFarmsFolderPath = _OldCurrentFarms
         CNCPS_Main.BackupFarmsFolderPath = _OldBackupFarms
         Directory.Delete(_Folder, True)
@@ -114,10 +105,8 @@ Public Class OptimizerFormTests
         ' The program is closed and started again, and the farm is opened. Opening writes a working
         ' copy stamped to the second; a stamp equal to the file's own would copy the file onto itself.
         Dim FarmFile As String = OpCenter.currentFarm
-        DatabaseOperations.Sim_CN.Close()
-        CNCPS_Main.Farm = Nothing
+        TestWindows.CloseFarm()
         CNCPS_Main.CattleOpts = Nothing
-        OpCenter.currentFarm = ""
         Threading.Thread.Sleep(1100)
         OpCenter.LoadFarm(FarmFile)
         OpCenter.curLocation = LocationName
