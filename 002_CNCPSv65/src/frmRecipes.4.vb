@@ -320,6 +320,7 @@ Partial Public Class frmRecipes
 
         'Get the currrent recipe dmamounts and total recipe size from the DB...
         newDMamounts = Farm.Recipes(curRecipe).Get_DMamts(TotalDMFed)
+        If newDMamounts Is Nothing Then newDMamounts = New ArrayList
 
         ' The amounts were read before this add, so the list holds one entry per existing feed and
         ' the default appended below becomes the last entry.

@@ -38,7 +38,7 @@ Namespace FarPoint.Win.Spread
 
         Public Sub New()
             SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or
-                     ControlStyles.ResizeRedraw Or ControlStyles.Selectable, True)
+                     ControlStyles.ResizeRedraw Or ControlStyles.Selectable Or ControlStyles.SupportsTransparentBackColor, True)
             TabStop = True
             _sheets = New SheetViewCollection(Me)
             _textEditor.Owner = Me
