@@ -20,14 +20,14 @@ Public Class frmCreateComposite
         Dim strFeedID As String
 
         'Add all Feeds in the current Recipe to the list:
-        For i As Integer = 0 To (farm.Recipes.Item(curRecipe).Feeds.Count - 1)
-            strFeedID = farm.Recipes.Item(curRecipe).FeedID(i)
+        For i As Integer = 0 To (farm.Recipes(curRecipe).Feeds.Count - 1)
+            strFeedID = farm.Recipes(curRecipe).FeedID(i)
 
             ' Only entries that test as clsFeed are added to the checklist.
             If TypeOf Farm.Feeds(strFeedID) Is clsFeed Then
                 ' A feed starts checked when its dry-matter percent in the recipe is above zero.
                 ' For example, 12.5 starts checked and 0 starts unchecked.
-                If (farm.Recipes.Item(curRecipe).perDM(strFeedID) > 0.0F) Then
+                If (farm.Recipes(curRecipe).perDM(strFeedID) > 0.0F) Then
                     Me.chkFeeds.Items.Add(strFeedID, True)
                 Else
                     Me.chkFeeds.Items.Add(strFeedID, False)
@@ -83,7 +83,7 @@ Public Class frmCreateComposite
             ' 20 give members [A, B], percents [40, 20] and a total of 60.
             If Me.chkFeeds.GetItemChecked(i) Then
                 strCheckedID = Me.chkFeeds.Items(i)
-                sngDM = farm.Recipes.Item(curRecipe).perDM(strCheckedID)
+                sngDM = farm.Recipes(curRecipe).perDM(strCheckedID)
                 If (sngDM > 0.0F) Then
                     If TypeOf Farm.Feeds(strCheckedID) Is clsFeed Then
                         tmpArray.Add(New clsFeed(CType(farm.Feeds(strCheckedID), clsFeed)))
