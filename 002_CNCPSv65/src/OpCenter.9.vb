@@ -125,8 +125,8 @@ Partial Module OpCenter
 				Settings.EvenRowColor = DirectCast([Value], Color)
 				bolApplySetting = True
 
-			' Report settings change only the in-memory Settings; they do not set bolApplySetting,
-			' so they trigger neither the save nor the window refresh below.
+			' Report settings do not set bolApplySetting, so no window is refreshed for them; they
+			' are saved through bolSaveReportSetting below.
 			Case "DefaultZoom"
 				Settings.DefaultZoom = CInt([Value])
 				bolSaveReportSetting = True
@@ -158,6 +158,9 @@ Partial Module OpCenter
 			Case "FeedsScreenSettings"
 				bolSaveFeedsScreenSettings = True
 		End Select
+
+		' Report settings need only the save.
+		If bolSaveReportSetting = True Then SaveUserSettings(CNCPS_Main.UserSettingsFilePathName)
 
 		' Saving happens before the windows are refreshed, so the file already holds the new value
 		' when forms rebuild.
@@ -605,11 +608,11 @@ Partial Module OpCenter
 	''' <returns>Ending folder</returns>
 	''' <remarks>Is useful when one wants a list of farms paired with files</remarks>
 	Public Function GetFolderName(ByVal DirectoryPath As String) As String
-		' The last backslash-separated segment is returned trimmed, so "Farms\North" gives
-		' "North", while a path ending in a backslash gives an empty string.
+		' The last segment after a backslash or slash is returned trimmed, so "Farms\North" gives
+		' "North", while a path ending in a separator gives an empty string.
 		Dim FolderName As String = ""
 
-		Dim delim() As Char = {"\"c}
+		Dim delim() As Char = {"\"c, "/"c}
 
 		'Split into each of its component folders/file
 		Dim SplitStrings() As String = DirectoryPath.Split(delim)
@@ -656,7 +659,7 @@ Partial Module OpCenter
 		'Take the left most string.
 
 		' Strip off the path if it exists.
-		Dim delim() As Char = {"\"c}
+		Dim delim() As Char = {"\"c, "/"c}
 
 		'Split into each of its component folders/file
 		Dim SplitStrings() As String = CleanFarmName.Split(delim)
@@ -690,7 +693,7 @@ Partial Module OpCenter
 		Dim CleanFarmName As String = ""
 
 		' Strip off the path if it exists.
-		Dim delim() As Char = {"\"c}
+		Dim delim() As Char = {"\"c, "/"c}
 
 		'Split into each of its component folders/file
 		Dim SplitStrings() As String = FullFarmName.Split(delim)
