@@ -37,7 +37,7 @@ Public Class frmCompositeReport
         Else
             ' The chosen ID is the key for Farm.Feeds, and the form closes once the report has
             ' been made.
-            Call CreateCompositeReport(CType(Farm.Feeds.Item(strID), CNCPS_Class_Library.clsComposite))
+            Call CreateCompositeReport(CType(Farm.Feeds(strID), CNCPS_Class_Library.clsComposite))
             Call Me.Close()
         End If
     End Sub

@@ -1010,7 +1010,7 @@ Namespace FarPoint.Win.Spread
         End Sub
 
         ''' <summary>Prints the sheet as laid out by its PrintInfo, showing the print dialog or a
-        ''' preview when the PrintInfo asks for it.</summary>
+        ''' preview when the PrintInfo asks for it, and the preview when no printer is installed.</summary>
         Public Sub PrintSheet(ByVal sheet As SheetView)
             EndEdit(True)
             Dim info As PrintInfo = If(sheet.PrintInfo, New PrintInfo)
@@ -1019,7 +1019,7 @@ Namespace FarPoint.Win.Spread
                 Dim nextRow As Integer = 0
                 AddHandler doc.BeginPrint, Sub(o, e) nextRow = 0
                 AddHandler doc.PrintPage, Sub(o, e) nextRow = PrintPage(sheet, info, e, nextRow)
-                If info.Preview Then
+                If info.Preview OrElse PrinterSettings.InstalledPrinters.Count = 0 Then
                     ShowPreview(sheet, info, doc)
                     Return
                 End If
