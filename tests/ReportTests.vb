@@ -1,5 +1,3 @@
-Imports System.IO
-Imports System.Windows.Forms
 Imports C1.C1Preview
 Imports CNCPSv65
 
@@ -7,52 +5,17 @@ Imports CNCPSv65
 ''' Reports through the program's own routines on a farm built as a user builds it: library
 ''' feeds transferred, two recipes with amounts, two locations each with a cattle group fed one
 ''' recipe. Each report is made into its report window, and the document is read back for the
-''' values the model computed for the group. The tests share the program's global state (the open
-''' farm, its settings, the main window) with the other farm tests, so they run in one collection.
+''' values the model computed for the group.
 ''' </summary>
-<Collection("Program state")>
 Public Class ReportTests
-    Implements IDisposable
+    Inherits OpenFarmTestBase
 
 #Region " Set-up "
 
-    Private ReadOnly _Folder As String
-    Private ReadOnly _OldCurrentFarms As String
-    Private ReadOnly _OldBackupFarms As String
-
     Public Sub New()
-        _Folder = Path.Combine(Path.GetTempPath(), "ReportTests " & Guid.NewGuid().ToString("N"))
-        _OldCurrentFarms = CNCPS_Main.CurrentFarmsFolderPath
-        _OldBackupFarms = CNCPS_Main.BackupFarmsFolderPath
-        CNCPS_Main.CurrentFarmsFolderPath = _Folder & "\Current Farms"
-        CNCPS_Main.BackupFarmsFolderPath = _Folder & "\Farms Backup"
-        Directory.CreateDirectory(CNCPS_Main.CurrentFarmsFolderPath)
-        Directory.CreateDirectory(CNCPS_Main.BackupFarmsFolderPath)
-
-        CNCPS_Main.Settings = New CNCPSv65.clsSettings
         ' Weights shown in kg, as the model keeps them.
         CNCPS_Main.Settings.Metric = True
-        If CNCPS_Main.MainForm Is Nothing Then
-            CNCPS_Main.MainForm = New frmMain
-            CNCPS_Main.MainForm.IsMdiContainer = True
-        End If
         BuildFarm()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each F As Form In CNCPS_Main.MainForm.MdiChildren
-            F.Close()
-        Next
-        ' The farm window was never shown, so closing it does not clear the program's reference.
-        CNCPS_Main.FarmForm = Nothing
-        If DatabaseOperations.Sim_CN IsNot Nothing Then DatabaseOperations.Sim_CN.Close()
-        CNCPS_Main.Farm = Nothing
-        OpCenter.currentFarm = ""
-        OpCenter.curLocation = ""
-        OpCenter.curCattle = ""
-        CNCPS_Main.CurrentFarmsFolderPath = _OldCurrentFarms
-        CNCPS_Main.BackupFarmsFolderPath = _OldBackupFarms
-        Directory.Delete(_Folder, True)
     End Sub
 
     ''' <summary>
@@ -89,8 +52,6 @@ Public Class ReportTests
         OpCenter.EditCattle(Location, Cattle, "Number of Animals", NumAnimals)
         OpCenter.EditCattle(Location, Cattle, "TotalDMFed", OpCenter.EditRecipe(Recipe, New ArrayList(DMAmounts)))
     End Sub
-
-    Private Const SilageID As String = "Corn Silage Normal-NRC2001-1"
 
     ''' <summary>The report window last opened.</summary>
     Private Function LastReport() As frmReport
@@ -184,15 +145,15 @@ Public Class ReportTests
         Dim R As frmReport = LastReport()
         Dim Tables As List(Of RenderTable) = R.Doc.Body.Children.OfType(Of RenderTable)().ToList()
         Dim C As clsCattle = CNCPS_Main.Farm.Locations("Location 1").Cattle("High Cows")
-        Dim Silage As Single = C.Recipe.Get_AFamt(SilageID, C.TotalDMFed)
+        Dim Silage As Single = C.Recipe.Get_AFamt(RecipeTests.Silage, C.TotalDMFed)
         Silage = Silage * 30 * C.NumAnimals
         Assert.Equal("Feed Requirements Report", R.Text)
         Assert.Equal("Prepared for Report Farm", DirectCast(R.Doc.PageLayout.PageFooter, RenderText).Text)
         Assert.Equal(4, Tables.Count)
         Assert.Equal("Location 1.High Cows", Tables(1).Cells(0, 1).Text)
-        Assert.Equal(Format(Silage, "0.0"), Tables(1).Cells(RowOf(Tables(1), SilageID), 1).Text)
+        Assert.Equal(Format(Silage, "0.0"), Tables(1).Cells(RowOf(Tables(1), RecipeTests.Silage), 1).Text)
         Assert.Equal("Location 1", Tables(2).Cells(0, 1).Text)
-        Assert.Equal(Format(Silage, "0.0"), Tables(2).Cells(RowOf(Tables(2), SilageID), 1).Text)
+        Assert.Equal(Format(Silage, "0.0"), Tables(2).Cells(RowOf(Tables(2), RecipeTests.Silage), 1).Text)
         Assert.Equal("140", Tables(3).Cells(RowOf(Tables(3), "# Animals"), 1).Text)
     End Sub
 
@@ -237,7 +198,7 @@ Public Class ReportTests
 
         Dim R As frmReport = LastReport()
         Dim Tables As List(Of RenderTable) = R.Doc.Body.Children.OfType(Of RenderTable)().ToList()
-        Dim AsFed As Single = New clsRation(C.Recipe, C.TotalDMFed).AsFed(SilageID)
+        Dim AsFed As Single = New clsRation(C.Recipe, C.TotalDMFed).AsFed(RecipeTests.Silage)
         Assert.Equal("Batch Report (Location 1:High Cows)", R.Text)
         Assert.Equal(4, Tables.Count)
         Assert.Equal("High Cows Batch Sheet - Feeding #1 (70%)", Tables(0).Cells(0, 0).Text)
@@ -246,7 +207,7 @@ Public Class ReportTests
         Dim Share As Single = 0.7F
         For Each Sheet As RenderTable In {Tables(1), Tables(3)}
             Dim Expected As Double = Math.Round(AsFed * 100 * Share / 20, 0) * 20
-            Assert.Equal(Format(Expected, "0"), Sheet.Cells(RowOf(Sheet, SilageID), 4).Text)
+            Assert.Equal(Format(Expected, "0"), Sheet.Cells(RowOf(Sheet, RecipeTests.Silage), 4).Text)
             Share = 0.3F
         Next
     End Sub
