@@ -130,6 +130,20 @@ Public Class ReportTests
     End Sub
 
     ''' <summary>
+    ''' A new farm has its first location but no cattle group yet: a single-group report opens
+    ''' nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub SingleGroupReport_OnAFarmWithNoCattleGroup_OpensNoWindow()
+        TestWindows.CloseFarm()
+        OpCenter.CreateFarm("Empty Farm")
+
+        ReportsCode.CreateReport("One Page Summary")
+
+        Assert.Empty(CNCPS_Main.MainForm.MdiChildren.OfType(Of frmReport)())
+    End Sub
+
+    ''' <summary>
     ''' The feed requirements of both groups per month, as fed, by group, location and farm: the
     ''' group and location tables hold the lactating group's monthly silage, and the farm table
     ''' counts the animals of both groups.

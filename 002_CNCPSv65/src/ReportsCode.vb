@@ -44,9 +44,9 @@ Partial Module ReportsCode
                         OpCenter.curCattle = CNCPS_Main.Farm.Locations(CNCPS_Main.Farm.LocationNames(r)).CattleNames(0)
                     End If
                 Next
-                ' Only an empty curLocation ends the procedure here, which means no location had
-                ' any cattle.
-                If OpCenter.curLocation = "" Then Exit Sub
+                ' An empty curCattle ends the procedure here, which means no location had any
+                ' cattle.
+                If OpCenter.curCattle = "" Then Exit Sub
             End If
         End If
 
