@@ -226,6 +226,23 @@ Public Class ReportTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' A location with no cattle group picked in the batch window drops the group picked before,
+    ''' so View Batch Sheet opens nothing and later reports do not pair that group with it.
+    ''' </summary>
+    <Fact>
+    Public Sub BatchSheets_LocationWithNoGroup_DropsTheOldGroup()
+        OpCenter.CreateLocation("Empty Pen")
+        Dim F As New frmBatchReport
+        F.Show()
+        F.cboLocations.SelectedItem = "Empty Pen"
+
+        F.btnViewBatchSheet.PerformClick()
+
+        Assert.Equal("", OpCenter.curCattle)
+        Assert.Empty(CNCPS_Main.MainForm.MdiChildren.OfType(Of frmReport)())
+    End Sub
+
 #End Region
 
 End Class

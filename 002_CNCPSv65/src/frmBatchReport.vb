@@ -86,6 +86,9 @@ Public Class frmBatchReport
             cboCattle.SelectedIndex = 0
         Else
             cboCattle.SelectedIndex = -1
+            ' Items.Clear already left the index at -1, so the line above fires no group handler;
+            ' the old group is dropped here, else its name would pair with this location.
+            selCattle = "" : curCattle = ""
         End If
 
         ' Remembered after the list is rebuilt; if curCattle is set, selecting it fires the group
@@ -656,6 +659,8 @@ Public Class frmBatchReport
         'holds messages that are displayed to the user
         Dim errmessage As String = ""
         Dim FFTmpAmount As Single = 0.0
+        ' No group is picked when the location has no group with a recipe.
+        If selCattle = "" Then Exit Sub
 
         ' If the base sheet is on number of animals, verify that feeding fractions do not exceed 100%, display message if they do
         If cboBatchSheetType.Text = "Number of Animals" Then
