@@ -172,6 +172,28 @@ Public Class ReportTests
     End Sub
 
     ''' <summary>
+    ''' At the location level each feed row holds the sum over the location's groups, and a
+    ''' location without groups, listed first, holds 0 in its own column.
+    ''' </summary>
+    <Fact>
+    Public Sub MultiGroupReport_ByLocation_SumsTheLocationsGroups()
+        OpCenter.CreateLocation("Empty Pen")
+        OpCenter.CreateNewCattle("Location 1", "Fresh Cows", "Lactating Dairy Cow")
+        FeedGroup("Location 1", "Fresh Cows", 20, "Dry TMR", {5.0F, 6.0F, 1.0F, 0.5F, 0.1F})
+
+        ReportsCode.CreateMultiGroupReport("Feed Requirements Report", False, True, False, New ArrayList,
+                                           New ArrayList({"Empty Pen", "Location 1"}), "per Month", "As-Fed Basis", True)
+
+        Dim T As RenderTable = LastReport().Doc.Body.Children.OfType(Of RenderTable)().Last()
+        Dim Silage As Single = 0
+        For Each C As clsCattle In {CNCPS_Main.Farm.Locations("Location 1").Cattle("High Cows"), CNCPS_Main.Farm.Locations("Location 1").Cattle("Fresh Cows")}
+            Silage = Silage + C.Recipe.Get_AFamt(RecipeTests.Silage, C.TotalDMFed) * 30 * C.NumAnimals
+        Next
+        Assert.Equal("0.0", T.Cells(RowOf(T, RecipeTests.Silage), 1).Text)
+        Assert.Equal(Format(Silage, "0.0"), T.Cells(RowOf(T, RecipeTests.Silage), 2).Text)
+    End Sub
+
+    ''' <summary>
     ''' The two groups side by side, each with its own ration, intake and ME supply.
     ''' </summary>
     <Fact>

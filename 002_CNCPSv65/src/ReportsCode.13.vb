@@ -199,8 +199,8 @@ Partial Module ReportsCode
 		Next j
 		'Create list of feeds fed in all cattle groups in all locations
 		For i = 0 To NumFeeds - 1
-			' For each farm feed, FeedDMFedList and FeedAFFedList collect one amount per cattle
-			' group, in location then group order.
+			' For each farm feed, FeedDMFedList and FeedAFFedList collect one amount per location,
+			' the sum over its cattle groups (0 for a location without groups).
 			feedID = CNCPS_Main.Farm.FeedIDs(i)
 			FeedDMFedList = New System.Collections.ArrayList
 			FeedAFFedList = New System.Collections.ArrayList
@@ -247,14 +247,16 @@ Partial Module ReportsCode
 			FoundFeed = True
 			For j = 0 To NumLocs - 1
 				loc = CType(Locs.Item(j), String)
+				FeedDMFedList.Add(0)
+				FeedAFFedList.Add(0)
 				If CNCPS_Main.Farm.Locations(loc).CattleNames.Count > 0 Then
 					For k = 0 To CNCPS_Main.Farm.Locations(loc).CattleNames.Count - 1
 						cattle = CNCPS_Main.Farm.Locations(loc).CattleNames(k)
 						UnitTotalDMFed = CNCPS_Main.Farm.Locations(loc).Cattle(cattle).TotalDMFed
 						DMFed = 0
 						AFFed = 0
-						' Groups without a recipe, or whose recipe lacks this feed, contribute a
-						' zero amount but still add an entry to the lists.
+						' Groups without a recipe, or whose recipe lacks this feed, add a zero
+						' amount to their location's entry.
 						If Not CNCPS_Main.Farm.Locations(loc).Cattle(cattle).Recipe Is Nothing Then
 							UnittotalAF = CNCPS_Main.Farm.Locations(loc).Cattle(cattle).Recipe.Get_TotalAsFed(UnitTotalDMFed)
 							If Not CNCPS_Main.Farm.Locations(loc).Cattle(cattle).Recipe.Feeds(feedID) Is Nothing Then
@@ -289,8 +291,8 @@ Partial Module ReportsCode
 							DMFed_Tons = DisplayTon(DMFed_Tons / 1000)
 							AFFed_Tons = DisplayTon(AFFed_Tons / 1000)
 						End If
-						FeedDMFedList.Add(DMFed_Tons)
-						FeedAFFedList.Add(AFFed_Tons)
+						FeedDMFedList.Item(j) = FeedDMFedList.Item(j) + DMFed_Tons
+						FeedAFFedList.Item(j) = FeedAFFedList.Item(j) + AFFed_Tons
 						'Get the total DM and AF fed for each cattle environment
 						TotalLocDMFed(j) = TotalLocDMFed(j) + DMFed_Tons
 						TotalLocAFFed(j) = TotalLocAFFed(j) + AFFed_Tons
