@@ -356,6 +356,31 @@ Public Class FeedTests
     End Sub
 
     ''' <summary>
+    ''' Issue 24: the Feed Analysis Report of a feed with every section ticked lays out all nine
+    ''' tables in its two columns on the Letter page (8.5 in wide): its figures are centimetres, so
+    ''' no table reaches past the page's right edge (the right-hand column's tables end right at it).
+    ''' </summary>
+    <Fact>
+    Public Sub FeedAnalysisReport_AllSectionsTicked_EveryTableLiesWithinThePage()
+        NewFarmWithFeeds()
+        OpCenter.ShowFeedsForm()
+        Dim Report As New frmFeedAnalysisReport
+        Report.Feed = CNCPS_Main.Farm.Feeds(Corn)
+        For Each Box As CheckBox In {Report.chkBA, Report.chkMV, Report.chkAdditives, Report.chkAA, Report.chkFAs, Report.chkRates, Report.chkMV_Bio, Report.chkIDs}
+            Box.Checked = True
+        Next
+        Dim Doc As C1PrintDocument = PreviewedDocument(Sub() Report.Create_FA_Report(Report.Feed))
+
+        ' A length in inches, as the print document measures it.
+        Dim Inches = Function(U As Unit) CSng(GetType(Unit).GetProperty("Inches", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(U))
+        Dim Tables As List(Of RenderTable) = Doc.Body.Children.OfType(Of RenderTable)().ToList()
+        Assert.Equal(9, Tables.Count)
+        For Each T As RenderTable In Tables
+            Assert.InRange(Inches(Doc.PageLayout.PageSettings.LeftMargin) + Inches(T.X) + Inches(T.Width), 0.0F, 8.501F)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Job 13b: the kd calculator on the silage in both modes: dNDF-x at one time point with
     ''' lignin, then digested NDF at 30, 120 and 240 h. While the boxes take the silage's stored
     ''' readings the calculator computes once with 55 % at all three times, a fit at the top of the

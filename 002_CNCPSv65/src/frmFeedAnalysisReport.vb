@@ -300,29 +300,29 @@ Public Class frmFeedAnalysisReport
         Dim BiosRTable As New C1.C1Preview.RenderTable
         Dim IDsRTable As New C1.C1Preview.RenderTable
 
-        ' Label and value column widths in inches for every group table except ProductionRTable,
+        ' Label and value column widths in cm for every group table except ProductionRTable,
         ' which uses its own split.
         Dim colWidth1 As Single
         Dim colWidth2 As Single
 
-        ' Layout origin in inches: the first table of each page goes at X = marginLeft and Y =
+        ' Layout origin in cm: the first table of each page goes at X = marginLeft and Y =
         ' marginTop, and each column starts again at marginTop.
         Dim marginLeft As Single = 2
         Dim marginTop As Single = 3
 
         ' Despite the names, cell1Height is used as the X of the right-hand column and cell2Height
-        ' as the lowest Y a table may reach. Both are in inches.
+        ' as the lowest Y a table may reach. Both are in cm.
         Dim cell1Height As Single = 11.34
         Dim cell2Height As Single = 26.9
         ' A single row cursor shared by every table. It must be reset to 0 before each table is
         ' filled, and it is reused as the loop counter when row heights are set.
         Dim iRow As Integer
 
-        ' Running sum of half-inch row heights, giving each table's height in inches.
+        ' Running sum of 0.5 cm row heights, giving each table's height in cm.
         Dim RTop As Single
 
         ' col3Width is the full width of every group table. col1Width and col2Width serve, from
-        ' the placement stage on, as the current X and Y position in inches.
+        ' the placement stage on, as the current X and Y position in cm.
         Dim col1Width As Single
         Dim col2Width As Single
         Dim col3Width As Single
@@ -951,15 +951,15 @@ Public Class frmFeedAnalysisReport
         ' even though the document object is shared.
         Doc.Clear()
         ' Sets top-to-bottom stacking for the body; each group table placed below is also given an
-        ' explicit X and Y in inches.
+        ' explicit X and Y in cm.
         Doc.Stacking = C1.C1Preview.StackingRulesEnum.BlockTopToBottom
 
-        ' One-inch top and bottom page margins.
-        Doc.PageLayout.PageSettings.TopMargin = New C1.C1Preview.Unit(1, C1.C1Preview.UnitTypeEnum.Inch)
-        Doc.PageLayout.PageSettings.BottomMargin = New C1.C1Preview.Unit(1, C1.C1Preview.UnitTypeEnum.Inch)
-        ' Two-inch left and right page margins.
-        Doc.PageLayout.PageSettings.LeftMargin = New C1.C1Preview.Unit(2, C1.C1Preview.UnitTypeEnum.Inch)
-        Doc.PageLayout.PageSettings.RightMargin = New C1.C1Preview.Unit(2, C1.C1Preview.UnitTypeEnum.Inch)
+        ' 1 cm top and bottom page margins.
+        Doc.PageLayout.PageSettings.TopMargin = New C1.C1Preview.Unit(1, C1.C1Preview.UnitTypeEnum.Cm)
+        Doc.PageLayout.PageSettings.BottomMargin = New C1.C1Preview.Unit(1, C1.C1Preview.UnitTypeEnum.Cm)
+        ' 2 cm left and right page margins.
+        Doc.PageLayout.PageSettings.LeftMargin = New C1.C1Preview.Unit(2, C1.C1Preview.UnitTypeEnum.Cm)
+        Doc.PageLayout.PageSettings.RightMargin = New C1.C1Preview.Unit(2, C1.C1Preview.UnitTypeEnum.Cm)
 
         ' Header table with two rows: row 0 is the bold title centred across three columns, and
         ' row 1 carries the farm name and today's date.
@@ -987,15 +987,15 @@ Public Class frmFeedAnalysisReport
             rTable.Cells(1, 0).Style.Font = New Font(rTable.Style.Font.Name, rTable.Style.Font.Size, FontStyle.Bold)
             rTable.Cells(1, 0).Text = Format(Now(), "Short Date")
         End If
-        ' Both header rows are one inch tall, so the header occupies two inches.
-        rTable.Rows(0).Height = New C1.C1Preview.Unit(1, C1.C1Preview.UnitTypeEnum.Inch)
-        rTable.Rows(1).Height = New C1.C1Preview.Unit(1, C1.C1Preview.UnitTypeEnum.Inch)
+        ' Both header rows are 1 cm tall, so the header occupies 2 cm.
+        rTable.Rows(0).Height = New C1.C1Preview.Unit(1, C1.C1Preview.UnitTypeEnum.Cm)
+        rTable.Rows(1).Height = New C1.C1Preview.Unit(1, C1.C1Preview.UnitTypeEnum.Cm)
 
         ' Set as the page layout's header rather than added to the body, so it is not part of the
         ' X/Y placement below.
         Doc.PageLayout.PageHeader = rTable
 
-        ' The group tables are 8.25 inches wide, and their columns colWidth1 + colWidth2 = 5.75 +
+        ' The group tables are 8.25 cm wide, and their columns colWidth1 + colWidth2 = 5.75 +
         ' 2.5 add up to exactly that width.
         col1Width = 2.0
         col2Width = 5.5
@@ -1021,32 +1021,32 @@ Public Class frmFeedAnalysisReport
 
             .Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
             .Style.GridLines.All = New C1.C1Preview.LineDef(System.Drawing.Color.Black)
-            ' Same 8.25-inch width as the other tables, but its columns split it as 4.25 + 4.0
+            ' Same 8.25 cm width as the other tables, but its columns split it as 4.25 + 4.0
             ' instead of 5.75 + 2.5.
-            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Inch)
+            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Cm)
 
-            .Cols(0).Width = New C1.C1Preview.Unit(4.25, C1.C1Preview.UnitTypeEnum.Inch)
-            .Cols(1).Width = New C1.C1Preview.Unit(4.0, C1.C1Preview.UnitTypeEnum.Inch)
+            .Cols(0).Width = New C1.C1Preview.Unit(4.25, C1.C1Preview.UnitTypeEnum.Cm)
+            .Cols(1).Width = New C1.C1Preview.Unit(4.0, C1.C1Preview.UnitTypeEnum.Cm)
 
-            ' Every row is set to half an inch and RTop sums them, so the height is rows × 0.5;
-            ' here the two rows give 1.0 inch.
+            ' Every row is set to 0.5 cm and RTop sums them, so the height is rows × 0.5;
+            ' here the two rows give 1.0 cm.
             RTop = 0.0
             ' Rows.Count reflects the rows filled above, so adding or removing a labelled row
             ' changes the measured height with no other edit.
             For iRow = 0 To .Rows.Count - 1
-                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Inch)
+                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Cm)
                 RTop += 0.5
             Next iRow
             ' This explicit height is what the placement stage reads through Height.Value to
             ' decide whether the table still fits in the current column.
-            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Inch)
+            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Cm)
 
         End With
 
         ' iRow must be set back to 0 here, because the loop above leaves it one past the last row.
         iRow = 0
 
-        ' Basic Analysis table, placed when selBA is True: 27 rows, so 13.5 inches tall.
+        ' Basic Analysis table, placed when selBA is True: 27 rows, so 13.5 cm tall.
         With CompositionRTable
             .Cells(iRow, 0).Text = "DM (%)" : .Cells(iRow, 1).Text = DM : iRow += 1
             .Cells(iRow, 0).Text = "Conc (%DM)" : .Cells(iRow, 1).Text = Conc : iRow += 1
@@ -1082,20 +1082,20 @@ Public Class frmFeedAnalysisReport
             .Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
             .Style.GridLines.All = New C1.C1Preview.LineDef(System.Drawing.Color.Black)
 
-            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Inch)
+            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Cm)
 
             ' Same column split as every other group table after ProductionRTable.
-            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Inch)
-            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Inch)
+            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Cm)
+            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Cm)
 
-            ' 27 rows × 0.5 gives 13.5 inches, the tallest of the group tables.
+            ' 27 rows × 0.5 gives 13.5 cm, the tallest of the group tables.
             RTop = 0.0
             For iRow = 0 To .Rows.Count - 1
-                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Inch)
+                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Cm)
                 RTop += 0.5
             Next iRow
 
-            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Inch)
+            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Cm)
 
         End With
 
@@ -1103,7 +1103,7 @@ Public Class frmFeedAnalysisReport
         iRow = 0
 
         ' Minerals and vitamins table, placed when selMV is True: 14 mineral rows and 3 vitamin
-        ' rows, 17 × 0.5 = 8.5 inches.
+        ' rows, 17 × 0.5 = 8.5 cm.
         With GI1RTable
             .Cells(iRow, 0).Text = "Ca (%DM)" : .Cells(iRow, 1).Text = CA : iRow += 1
             .Cells(iRow, 0).Text = "P (%DM)" : .Cells(iRow, 1).Text = P : iRow += 1
@@ -1141,51 +1141,51 @@ Public Class frmFeedAnalysisReport
             .Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
             .Style.GridLines.All = New C1.C1Preview.LineDef(System.Drawing.Color.Black)
 
-            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Inch)
+            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Cm)
 
-            ' The label column takes 5.75 of the 8.25 inches, leaving 2.5 inches for values or the
+            ' The label column takes 5.75 of the 8.25 cm, leaving 2.5 cm for values or the
             ' word "PROTECTED".
-            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Inch)
-            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Inch)
+            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Cm)
+            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Cm)
 
             RTop = 0.0
             For iRow = 0 To .Rows.Count - 1
-                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Inch)
+                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Cm)
                 RTop += 0.5
             Next iRow
 
-            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Inch)
+            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Cm)
 
         End With
 
         iRow = 0
 
-        ' Additive table, placed when selAdditive is True: a single Monensin row, 0.5 inch tall.
+        ' Additive table, placed when selAdditive is True: a single Monensin row, 0.5 cm tall.
         With BA2RTable
             .Cells(iRow, 0).Text = "Monensin (ppm)" : .Cells(iRow, 1).Text = Monensin : iRow += 1
 
             .Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
             .Style.GridLines.All = New C1.C1Preview.LineDef(System.Drawing.Color.Black)
 
-            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Inch)
+            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Cm)
 
-            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Inch)
-            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Inch)
+            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Cm)
+            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Cm)
 
             RTop = 0.0
             For iRow = 0 To .Rows.Count - 1
-                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Inch)
+                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Cm)
                 RTop += 0.5
             Next iRow
 
-            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Inch)
+            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Cm)
 
         End With
 
         iRow = 0
 
 
-        ' Amino acid table, placed when selAA is True: 10 rows in %CP, 5 inches tall.
+        ' Amino acid table, placed when selAA is True: 10 rows in %CP, 5 cm tall.
         With AARTable
             .Cells(iRow, 0).Text = "Met (%CP)" : .Cells(iRow, 1).Text = Met : iRow += 1
             .Cells(iRow, 0).Text = "Lys (%CP)" : .Cells(iRow, 1).Text = Lys : iRow += 1
@@ -1201,25 +1201,25 @@ Public Class frmFeedAnalysisReport
             .Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
             .Style.GridLines.All = New C1.C1Preview.LineDef(System.Drawing.Color.Black)
 
-            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Inch)
+            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Cm)
 
-            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Inch)
-            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Inch)
+            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Cm)
+            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Cm)
 
             RTop = 0.0
             For iRow = 0 To .Rows.Count - 1
-                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Inch)
+                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Cm)
                 RTop += 0.5
             Next iRow
 
-            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Inch)
+            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Cm)
 
         End With
 
         iRow = 0
 
         ' Fatty acid table, placed when selFA is True: 16 rows, including the lipolysis rate and
-        ' adjustment factor, 8 inches tall.
+        ' adjustment factor, 8 cm tall.
         With FARTable
 
 
@@ -1245,24 +1245,24 @@ Public Class frmFeedAnalysisReport
             .Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
             .Style.GridLines.All = New C1.C1Preview.LineDef(System.Drawing.Color.Black)
 
-            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Inch)
+            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Cm)
 
-            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Inch)
-            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Inch)
+            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Cm)
+            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Cm)
 
             RTop = 0.0
             For iRow = 0 To .Rows.Count - 1
-                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Inch)
+                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Cm)
                 RTop += 0.5
             Next iRow
 
-            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Inch)
+            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Cm)
 
         End With
 
         iRow = 0
 
-        ' Rates table, placed when selRates is True: 12 kd rows, 6 inches tall.
+        ' Rates table, placed when selRates is True: 12 kd rows, 6 cm tall.
         With RatesRTable
             .Cells(iRow, 0).Text = "CHO-A1 kd (%/hr)" : .Cells(iRow, 1).Text = CHO_A1_kd : iRow += 1
             .Cells(iRow, 0).Text = "CHO-A2 kd (%/hr)" : .Cells(iRow, 1).Text = CHO_A2_kd : iRow += 1
@@ -1280,24 +1280,24 @@ Public Class frmFeedAnalysisReport
             .Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
             .Style.GridLines.All = New C1.C1Preview.LineDef(System.Drawing.Color.Black)
 
-            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Inch)
+            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Cm)
 
-            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Inch)
-            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Inch)
+            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Cm)
+            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Cm)
 
             RTop = 0.0
             For iRow = 0 To .Rows.Count - 1
-                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Inch)
+                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Cm)
                 RTop += 0.5
             Next iRow
 
-            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Inch)
+            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Cm)
 
         End With
 
         iRow = 0
 
-        ' Bioavailability table, placed when selBio is True: 17 rows, 8.5 inches tall.
+        ' Bioavailability table, placed when selBio is True: 17 rows, 8.5 cm tall.
         With BiosRTable
             .Cells(iRow, 0).Text = "Ca Bioavailability (g/g)" : .Cells(iRow, 1).Text = Ca_BioAvail : iRow += 1
             .Cells(iRow, 0).Text = "P Bioavailability (g/g)" : .Cells(iRow, 1).Text = P_BioAvail : iRow += 1
@@ -1320,25 +1320,25 @@ Public Class frmFeedAnalysisReport
             .Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
             .Style.GridLines.All = New C1.C1Preview.LineDef(System.Drawing.Color.Black)
 
-            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Inch)
+            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Cm)
 
-            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Inch)
-            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Inch)
+            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Cm)
+            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Cm)
 
             RTop = 0.0
             For iRow = 0 To .Rows.Count - 1
-                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Inch)
+                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Cm)
                 RTop += 0.5
             Next iRow
 
-            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Inch)
+            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Cm)
 
         End With
 
         iRow = 0
 
         ' Intestinal digestibility table, placed when selIDs is True: 13 carbohydrate and protein
-        ' rows, one fat row and 10 fatty acid rows, 24 × 0.5 = 12 inches.
+        ' rows, one fat row and 10 fatty acid rows, 24 × 0.5 = 12 cm.
         With IDsRTable
             .Cells(iRow, 0).Text = "CHO-A1 ID (%DM)" : .Cells(iRow, 1).Text = CHO_A1_ID : iRow += 1
             .Cells(iRow, 0).Text = "CHO-A2 ID (%DM)" : .Cells(iRow, 1).Text = CHO_A2_ID : iRow += 1
@@ -1370,25 +1370,25 @@ Public Class frmFeedAnalysisReport
             .Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
             .Style.GridLines.All = New C1.C1Preview.LineDef(System.Drawing.Color.Black)
 
-            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Inch)
+            .Width = New C1.C1Preview.Unit(col3Width, C1.C1Preview.UnitTypeEnum.Cm)
 
-            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Inch)
-            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Inch)
+            .Cols(0).Width = New C1.C1Preview.Unit(colWidth1, C1.C1Preview.UnitTypeEnum.Cm)
+            .Cols(1).Width = New C1.C1Preview.Unit(colWidth2, C1.C1Preview.UnitTypeEnum.Cm)
 
             RTop = 0.0
             For iRow = 0 To .Rows.Count - 1
-                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Inch)
+                .Rows(iRow).Height = New C1.C1Preview.Unit(0.5, C1.C1Preview.UnitTypeEnum.Cm)
                 RTop += 0.5
             Next iRow
 
-            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Inch)
+            .Height = New C1.C1Preview.Unit(RTop, C1.C1Preview.UnitTypeEnum.Cm)
         End With
 
         ' A single empty render object, added as a page-break marker only when both columns of the
         ' current page are full.
         Dim objSpacer As New C1.C1Preview.RenderEmpty
 
-        ' From here col1Width is the current X and col2Width the current Y, both in inches,
+        ' From here col1Width is the current X and col2Width the current Y, both in cm,
         ' starting at the top left of the first page.
         col1Width = marginLeft
         col2Width = marginTop
@@ -1396,11 +1396,11 @@ Public Class frmFeedAnalysisReport
         ' The same placement rule is repeated for every group in a fixed order. If the table would
         ' end below cell2Height, it moves to the right column at X = cell1Height when the left
         ' column is current. Otherwise the page-break marker is added and placement restarts at
-        ' the top left. After placing, Y moves down by the table's height plus a half-inch gap.
+        ' the top left. After placing, Y moves down by the table's height plus a 0.5 cm gap.
         If selGI = True Then
-            ' With the default groups, Production (1.0 inch) goes at Y 3, leaving Y at 4.5.
-            ' Composition (13.5 inches) ends at 18, so it fits and Y becomes 18.5. Minerals and
-            ' vitamins (8.5 inches) would end at 27, past 26.9, so it moves to X 11.34, Y 3, and Y
+            ' With the default groups, Production (1.0 cm) goes at Y 3, leaving Y at 4.5.
+            ' Composition (13.5 cm) ends at 18, so it fits and Y becomes 18.5. Minerals and
+            ' vitamins (8.5 cm) would end at 27, past 26.9, so it moves to X 11.34, Y 3, and Y
             ' becomes 12.
             If col2Width + ProductionRTable.Height.Value > cell2Height Then
                 ' Comparing X with marginLeft tells which column is current: equal means the left
@@ -1417,12 +1417,12 @@ Public Class frmFeedAnalysisReport
                     col2Width = marginTop
                 End If
             End If
-            ' X and Y are given in inches; the table is then added to the body after any
+            ' X and Y are given in cm; the table is then added to the body after any
             ' page-break marker added above.
-            ProductionRTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Inch)
-            ProductionRTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Inch)
+            ProductionRTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Cm)
+            ProductionRTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Cm)
             Doc.Body.Children.Add(ProductionRTable)
-            ' The added half inch is the vertical gap between tables stacked in one column.
+            ' The added 0.5 cm is the vertical gap between tables stacked in one column.
             col2Width += (ProductionRTable.Height.Value + 0.5)
         End If
 
@@ -1439,8 +1439,8 @@ Public Class frmFeedAnalysisReport
                     col2Width = marginTop
                 End If
             End If
-            CompositionRTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Inch)
-            CompositionRTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Inch)
+            CompositionRTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Cm)
+            CompositionRTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Cm)
             Doc.Body.Children.Add(CompositionRTable)
             col2Width += (CompositionRTable.Height.Value + 0.5)
         End If
@@ -1460,8 +1460,8 @@ Public Class frmFeedAnalysisReport
                     col2Width = marginTop
                 End If
             End If
-            GI1RTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Inch)
-            GI1RTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Inch)
+            GI1RTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Cm)
+            GI1RTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Cm)
             Doc.Body.Children.Add(GI1RTable)
             col2Width += (GI1RTable.Height.Value + 0.5)
         End If
@@ -1479,8 +1479,8 @@ Public Class frmFeedAnalysisReport
                     col2Width = marginTop
                 End If
             End If
-            BA2RTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Inch)
-            BA2RTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Inch)
+            BA2RTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Cm)
+            BA2RTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Cm)
             Doc.Body.Children.Add(BA2RTable)
             col2Width += (BA2RTable.Height.Value + 0.5)
         End If
@@ -1488,7 +1488,7 @@ Public Class frmFeedAnalysisReport
         ' AMINO ACIDS
 
         If selAA = True Then
-            ' Amino acids; with the defaults before it, a 5-inch table at Y 12 ends at 17 and
+            ' Amino acids; with the defaults before it, a 5 cm table at Y 12 ends at 17 and
             ' stays in the right column.
             If col2Width + AARTable.Height.Value > cell2Height Then
                 If col1Width = marginLeft Then
@@ -1501,8 +1501,8 @@ Public Class frmFeedAnalysisReport
                     col2Width = marginTop
                 End If
             End If
-            AARTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Inch)
-            AARTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Inch)
+            AARTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Cm)
+            AARTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Cm)
             Doc.Body.Children.Add(AARTable)
             col2Width += (AARTable.Height.Value + 0.5)
         End If
@@ -1510,7 +1510,7 @@ Public Class frmFeedAnalysisReport
         ' FATTY ACIDS
 
         If selFA = True Then
-            ' Fatty acids; an 8-inch table needs Y at or below 18.9 to fit in the current column.
+            ' Fatty acids; an 8 cm table needs Y at or below 18.9 to fit in the current column.
             If col2Width + FARTable.Height.Value > cell2Height Then
                 If col1Width = marginLeft Then
                     col1Width = cell1Height
@@ -1522,8 +1522,8 @@ Public Class frmFeedAnalysisReport
                     col2Width = marginTop
                 End If
             End If
-            FARTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Inch)
-            FARTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Inch)
+            FARTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Cm)
+            FARTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Cm)
             Doc.Body.Children.Add(FARTable)
             col2Width += (FARTable.Height.Value + 0.5)
         End If
@@ -1531,7 +1531,7 @@ Public Class frmFeedAnalysisReport
         ' RATES
 
         If selRates = True Then
-            ' Rates, 6 inches tall, placed by the same rule.
+            ' Rates, 6 cm tall, placed by the same rule.
             If col2Width + RatesRTable.Height.Value > cell2Height Then
                 If col1Width = marginLeft Then
                     col1Width = cell1Height
@@ -1543,8 +1543,8 @@ Public Class frmFeedAnalysisReport
                     col2Width = marginTop
                 End If
             End If
-            RatesRTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Inch)
-            RatesRTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Inch)
+            RatesRTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Cm)
+            RatesRTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Cm)
             Doc.Body.Children.Add(RatesRTable)
             col2Width += (RatesRTable.Height.Value + 0.5)
         End If
@@ -1552,7 +1552,7 @@ Public Class frmFeedAnalysisReport
         ' BIOAVAILABILITY
 
         If selBio = True Then
-            ' Bioavailabilities, 8.5 inches tall, placed by the same rule.
+            ' Bioavailabilities, 8.5 cm tall, placed by the same rule.
             If col2Width + BiosRTable.Height.Value > cell2Height Then
                 If col1Width = marginLeft Then
                     col1Width = cell1Height
@@ -1564,8 +1564,8 @@ Public Class frmFeedAnalysisReport
                     col2Width = marginTop
                 End If
             End If
-            BiosRTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Inch)
-            BiosRTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Inch)
+            BiosRTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Cm)
+            BiosRTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Cm)
             Doc.Body.Children.Add(BiosRTable)
             col2Width += (BiosRTable.Height.Value + 0.5)
         End If
@@ -1573,8 +1573,8 @@ Public Class frmFeedAnalysisReport
         ' INTESTINAL DIGESTIBILITY
 
         If selIDs = True Then
-            ' A table taller than cell2Height − marginTop (23.9 inches) can never pass the fit
-            ' test; the tallest table here, Basic Analysis at 13.5 inches, is well within that.
+            ' A table taller than cell2Height − marginTop (23.9 cm) can never pass the fit
+            ' test; the tallest table here, Basic Analysis at 13.5 cm, is well within that.
             If col2Width + IDsRTable.Height.Value > cell2Height Then
                 If col1Width = marginLeft Then
                     col1Width = cell1Height
@@ -1586,8 +1586,8 @@ Public Class frmFeedAnalysisReport
                     col2Width = marginTop
                 End If
             End If
-            IDsRTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Inch)
-            IDsRTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Inch)
+            IDsRTable.X = New C1.C1Preview.Unit(col1Width, C1.C1Preview.UnitTypeEnum.Cm)
+            IDsRTable.Y = New C1.C1Preview.Unit(col2Width, C1.C1Preview.UnitTypeEnum.Cm)
             Doc.Body.Children.Add(IDsRTable)
             col2Width += (IDsRTable.Height.Value + 0.5)
         End If
