@@ -186,6 +186,24 @@ Public Class RecipeTests
     End Sub
 
     ''' <summary>
+    ''' A recipe fed to a group and renamed is still fed to it, with its amounts, when the farm is
+    ''' opened again.
+    ''' </summary>
+    <Fact>
+    Public Sub RenamedRecipe_IsStillFedToItsGroup_WhenTheFarmIsOpenedAgain()
+        Dim F As frmRecipes = LactationTMR()
+        Answer(Sub(D) Reply(D, "Fresh TMR"))
+        F.tsmRenameRecipe.PerformClick()
+
+        Dim Saved As String = OpCenter.currentFarm
+        Restart()
+        Threading.Thread.Sleep(1100)
+        OpCenter.LoadFarm(Saved)
+        Assert.Equal("Fresh TMR", Cow("High Cows").Recipe?.Name)
+        Assert.Equal({10.0F, 4.5F, 6.0F, 3.5F}, Amounts("High Cows"), New SingleComparer)
+    End Sub
+
+    ''' <summary>
     ''' Job 19: Add/Remove Feeds with Select All brings every farm feed in at its default amount for
     ''' a lactating cow (the first one into the still empty recipe too); feeds move down and up and
     ''' are reordered in the Reorder Recipe Feeds dialog, each keeping its amount; a removed feed

@@ -105,7 +105,8 @@ Partial Module DatabaseOperations
     End Sub
 
     ''' <summary>
-    ''' Renames a recipe in both tables so its feed lines still match the header. If NewName already
+    ''' Renames a recipe in the Recipes and RecipeFeeds tables so its feed lines still match the
+    ''' header, and in Cattle_Inputs so the groups fed it keep it. If NewName already
     ''' exists, its rows and the renamed rows end up sharing one name. This routine does not open
     ''' Sim_CN itself.
     ''' </summary>
@@ -122,6 +123,13 @@ Partial Module DatabaseOperations
         DBCmd.Dispose()
 
         CmdString = "UPDATE RecipeFeeds SET RecipeName = ? WHERE RecipeName = ?"
+        DBCmd = New OleDbCommand(CmdString, Sim_CN)
+        DBCmd.Parameters.AddWithValue("?", If(NewName, ""))
+        DBCmd.Parameters.AddWithValue("?", If(CurName, ""))
+        DBCmd.ExecuteNonQuery()
+        DBCmd.Dispose()
+
+        CmdString = "UPDATE Cattle_Inputs SET RecipeName = ? WHERE RecipeName = ?"
         DBCmd = New OleDbCommand(CmdString, Sim_CN)
         DBCmd.Parameters.AddWithValue("?", If(NewName, ""))
         DBCmd.Parameters.AddWithValue("?", If(CurName, ""))
