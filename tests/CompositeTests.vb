@@ -42,7 +42,8 @@ Public Class CompositeTests
     End Sub
 
     ''' <summary>
-    ''' Job 16: a name with other characters is refused with the code's message; Forage Mix is made
+    ''' Job 16: a name with other characters, or the name of a farm feed such as Forage Mix itself,
+    ''' is refused with the code's message; Forage Mix is made
     ''' of ticked silage and hay; DM amounts of 1200 and 800 give 60/40 % of DM and averages that
     ''' follow from the two feeds (DM from the as-fed weights, the rest by DM share, price by as-fed
     ''' share); as-fed amounts of 3000 and 1000 give 75/25 % as fed; unticking the hay leaves the
@@ -59,7 +60,10 @@ Public Class CompositeTests
             Answer(Sub(D) RecipeTests.Reply(D, "Mix#2"))
             Answer(Sub(D) Shown.Add(D.Text))
             F.btnCreateCompFeed.PerformClick()
-            Assert.Equal({"Invalid Composite Name"}, Shown)
+            Answer(Sub(D) RecipeTests.Reply(D, "Forage Mix"))
+            Answer(Sub(D) Shown.Add(D.Text))
+            F.btnCreateCompFeed.PerformClick()
+            Assert.Equal({"Invalid Composite Name", "Invalid Composite Name"}, Shown)
             Dim ID As String = CStr(F.lstCompFeeds.SelectedItem)
             Assert.Equal({ID}, F.lstCompFeeds.Items.Cast(Of String)())
             Assert.StartsWith("Forage Mix--C", ID)
@@ -126,7 +130,8 @@ Public Class CompositeTests
     End Sub
 
     ''' <summary>
-    ''' Job 21: Create Composite From This Recipe makes Grain Mix of the hay, corn and soybean meal
+    ''' Job 21: Create Composite From This Recipe refuses the name of a farm feed with the code's
+    ''' message and makes Grain Mix of the hay, corn and soybean meal
     ''' of Lactation TMR (silage unticked); the recipe then feeds silage and the composite at the
     ''' same amounts, so the cow is fed the same ration; decomposing it brings the feeds back.
     ''' </summary>
@@ -138,6 +143,11 @@ Public Class CompositeTests
 
         Dim Dlg As New frmCreateComposite
         Dlg.Show()
+        Dim Shown As New List(Of String)
+        Answer(Sub(D) RecipeTests.Reply(D, "Corn Silage Normal"))
+        Answer(Sub(D) Shown.Add(D.Text))
+        Dlg.btnCreateComposite.PerformClick()
+        Assert.Equal({"Invalid Composite Name"}, Shown)
         Dlg.chkFeeds.SetItemChecked(Dlg.chkFeeds.Items.IndexOf(Silage), False)
         Answer(Sub(D) RecipeTests.Reply(D, "Grain Mix"))
         Dlg.btnCreateComposite.PerformClick()

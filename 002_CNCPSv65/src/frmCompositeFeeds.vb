@@ -854,8 +854,11 @@ Public Class frmCompositeFeeds
         ' A blank or cancelled input box leaves everything unchanged.
         If Trim(FeedID) = "" Then Exit Sub
 
-        ' The duplicate test compares the bare name the user typed against Farm.FeedIDs.
-        If Farm.FeedIDs.Contains(FeedID) Then
+        ' The name typed is compared with the names of the farm's feeds and composites.
+        For i = 0 To Farm.Feeds.Count - 1
+            If Farm.Feeds(i).Name = FeedID Then IDfound = True
+        Next
+        If IDfound Then
             ErrorMsg = "A composite with this name already exists.  Please try again."
             MsgBox(ErrorMsg, MsgBoxStyle.Information, "Invalid Composite Name")
             Exit Sub

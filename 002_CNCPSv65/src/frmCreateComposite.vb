@@ -62,10 +62,14 @@ Public Class frmCreateComposite
 
         'Get the ID for the new Feed:
         strFeedID = InputBox("Enter the name of this new composite feed:", "Create New Composite", "")
+        ' blnFound is set when a farm feed or composite already has the name typed.
+        For i As Integer = 0 To (Farm.Feeds.Count - 1)
+            If (Farm.Feeds(i).Name = strFeedID) Then blnFound = True
+        Next
         ' A blank or whitespace-only name ends the handler with no message.
         If (Trim(strFeedID) = "") Then
             Exit Sub
-        ElseIf (Farm.FeedIDs.Contains(strFeedID) = True) Then
+        ElseIf (blnFound = True) Then
             strMsg = "A composite with this name already exists.  Please try again."
             Call MsgBox(strMsg, MsgBoxStyle.Information, "Invalid Composite Name")
             Exit Sub
