@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Windows.Forms
 Imports CNCPSv65
 
 ''' <summary>
@@ -10,39 +9,7 @@ Imports CNCPSv65
 ''' (never shown) is made; the tests run in a virtual display.
 ''' </summary>
 Public Class DatabaseTests
-    Implements IDisposable
-
-#Region " Set-up "
-
-    Private ReadOnly _Folder As String
-    Private ReadOnly _OldCurrentFarms As String
-    Private ReadOnly _OldBackupFarms As String
-
-    Public Sub New()
-        _Folder = Path.Combine(Path.GetTempPath(), "DatabaseTests " & Guid.NewGuid().ToString("N"))
-        _OldCurrentFarms = CNCPS_Main.CurrentFarmsFolderPath
-        _OldBackupFarms = CNCPS_Main.BackupFarmsFolderPath
-        ' Joined with a backslash, as the program joins its own folder paths.
-        CNCPS_Main.CurrentFarmsFolderPath = _Folder & "\Current Farms"
-        CNCPS_Main.BackupFarmsFolderPath = _Folder & "\Farms Backup"
-        Directory.CreateDirectory(CNCPS_Main.CurrentFarmsFolderPath)
-        Directory.CreateDirectory(CNCPS_Main.BackupFarmsFolderPath)
-
-        CNCPS_Main.Settings = New CNCPSv65.clsSettings
-        If CNCPS_Main.MainForm Is Nothing Then
-            CNCPS_Main.MainForm = New frmMain
-            CNCPS_Main.MainForm.IsMdiContainer = True
-        End If
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        TestWindows.CloseFarm()
-        CNCPS_Main.CurrentFarmsFolderPath = _OldCurrentFarms
-        CNCPS_Main.BackupFarmsFolderPath = _OldBackupFarms
-        Directory.Delete(_Folder, True)
-    End Sub
-
-#End Region
+    Inherits OpenFarmTestBase
 
 #Region " Tests "
 
@@ -80,7 +47,7 @@ Public Class DatabaseTests
         ' The farm now runs on a new working copy; the file opened went to the backup folder.
         Assert.NotEqual(FarmFile, OpCenter.currentFarm)
         Assert.True(File.Exists(OpCenter.currentFarm))
-        Assert.Single(Directory.GetFiles(Path.Combine(_Folder, "Farms Backup", "Round Trip")))
+        Assert.Single(Directory.GetFiles(BackupFolder("Round Trip")))
     End Sub
 
     <Fact>
@@ -95,19 +62,8 @@ Public Class DatabaseTests
         End Try
 
         Dim Shown As String = Nothing
-        Using Dismiss As New Timer With {.Interval = 200}
-            AddHandler Dismiss.Tick, Sub()
-                                         For Each F As Form In Application.OpenForms
-                                             If F.Modal Then
-                                                 Shown = F.Text
-                                                 F.Close()
-                                                 Exit For
-                                             End If
-                                         Next
-                                     End Sub
-            Dismiss.Start()
-            OpCenter.LoadFarm(OtherFile)
-        End Using
+        Answer(Sub(F) Shown = F.Text)
+        OpCenter.LoadFarm(OtherFile)
 
         Assert.Equal("Invalid File Format", Shown)
         Assert.Null(CNCPS_Main.Farm)

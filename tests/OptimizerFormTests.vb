@@ -1,4 +1,3 @@
-Imports System.IO
 Imports CNCPSv65
 
 ''' <summary>
@@ -9,7 +8,7 @@ Imports CNCPSv65
 ''' on it. Grid edits and the ration pick are made by calling the windows' own handlers.
 ''' </summary>
 Public Class OptimizerFormTests
-    Implements IDisposable
+    Inherits OpenFarmTestBase
 
 #Region " Set-up "
 
@@ -17,29 +16,11 @@ Public Class OptimizerFormTests
     Private Const CattleName As String = "High Cows"
     Private Const RecipeName As String = "High TMR"
 
-    Private ReadOnly _Folder As String
-    Private ReadOnly _OldCurrentFarms As String
-    Private ReadOnly _OldBackupFarms As String
-
     ''' <summary>
     ''' A new farm with four library feeds and a lactating cow group fed a recipe of them at
     ''' 24 kg DM/d.
     ''' </summary>
     Public Sub New()
-        _Folder = Path.Combine(Path.GetTempPath(), "OptimizerFormTests " & Guid.NewGuid().ToString("N"))
-        _OldCurrentFarms = CNCPS_Main.CurrentFarmsFolderPath
-        _OldBackupFarms = CNCPS_Main.BackupFarmsFolderPath
-        CNCPS_Main.CurrentFarmsFolderPath = _Folder & "\Current Farms"
-        CNCPS_Main.BackupFarmsFolderPath = _Folder & "\Farms Backup"
-        Directory.CreateDirectory(CNCPS_Main.CurrentFarmsFolderPath)
-        Directory.CreateDirectory(CNCPS_Main.BackupFarmsFolderPath)
-
-        CNCPS_Main.Settings = New CNCPSv65.clsSettings
-        If CNCPS_Main.MainForm Is Nothing Then
-            CNCPS_Main.MainForm = New frmMain
-            CNCPS_Main.MainForm.IsMdiContainer = True
-        End If
-
         OpCenter.CreateFarm("Optimiser Farm")
         Dim Names() As String = {"Corn Silage Normal", "Alfalfa Hay Mid Maturity", "Corn Grain Ground Dry", "Soybean Meal Solvent 48"}
         For i As Integer = 0 To Names.Length - 1
@@ -53,13 +34,6 @@ Public Class OptimizerFormTests
         Dim Total As Single = OpCenter.EditRecipe(RecipeName, New ArrayList(New Single() {11, 4.5, 6, 2.5}))
         OpCenter.AssignRecipe(LocationName, CattleName, RecipeName)
         OpCenter.EditCattle(LocationName, CattleName, "TotalDMFed", Total)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        TestWindows.CloseFarm()
-        CNCPS_Main.CurrentFarmsFolderPath = _OldCurrentFarms
-        CNCPS_Main.BackupFarmsFolderPath = _OldBackupFarms
-        Directory.Delete(_Folder, True)
     End Sub
 
     Private Const Members As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
