@@ -323,10 +323,10 @@ Partial Class frmCompositeFeeds
         'btnDeleteCompFeed
         '
         Me.btnDeleteCompFeed.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnDeleteCompFeed.Location = New System.Drawing.Point(230, 285)
+        Me.btnDeleteCompFeed.Location = New System.Drawing.Point(230, 280)
         Me.btnDeleteCompFeed.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.btnDeleteCompFeed.Name = "btnDeleteCompFeed"
-        Me.btnDeleteCompFeed.Size = New System.Drawing.Size(166, 30)
+        Me.btnDeleteCompFeed.Size = New System.Drawing.Size(166, 40)
         Me.btnDeleteCompFeed.TabIndex = 6
         Me.btnDeleteCompFeed.Text = "Delete Composite"
         Me.btnDeleteCompFeed.UseVisualStyleBackColor = True
@@ -334,10 +334,10 @@ Partial Class frmCompositeFeeds
         'btnCreateCompFeed
         '
         Me.btnCreateCompFeed.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnCreateCompFeed.Location = New System.Drawing.Point(24, 285)
+        Me.btnCreateCompFeed.Location = New System.Drawing.Point(24, 280)
         Me.btnCreateCompFeed.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.btnCreateCompFeed.Name = "btnCreateCompFeed"
-        Me.btnCreateCompFeed.Size = New System.Drawing.Size(166, 30)
+        Me.btnCreateCompFeed.Size = New System.Drawing.Size(166, 40)
         Me.btnCreateCompFeed.TabIndex = 5
         Me.btnCreateCompFeed.Text = "Create Composite"
         Me.btnCreateCompFeed.UseVisualStyleBackColor = True
@@ -396,10 +396,10 @@ Partial Class frmCompositeFeeds
         'btnTransferToUFL
         '
         Me.btnTransferToUFL.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnTransferToUFL.Location = New System.Drawing.Point(96, 331)
+        Me.btnTransferToUFL.Location = New System.Drawing.Point(96, 326)
         Me.btnTransferToUFL.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
         Me.btnTransferToUFL.Name = "btnTransferToUFL"
-        Me.btnTransferToUFL.Size = New System.Drawing.Size(230, 30)
+        Me.btnTransferToUFL.Size = New System.Drawing.Size(230, 40)
         Me.btnTransferToUFL.TabIndex = 7
         Me.btnTransferToUFL.Text = "Transfer Composite to UFL"
         Me.btnTransferToUFL.UseVisualStyleBackColor = True
