@@ -80,7 +80,7 @@ Partial Public Class clsCattle
         Select Case _Age_Days
             Case Is < 31 : _Tissue_Insul = 2.5
             Case Is < 184 : _Tissue_Insul = 6.5
-            Case Is < 364 : _Tissue_Insul = 5.1875 + 0.03125 * _BCS9
+            Case Is < 364 : _Tissue_Insul = 5.1875 + 0.3125 * _BCS9
             Case Else : _Tissue_Insul = 5.25 + 0.75 * _BCS9
         End Select
 
