@@ -706,8 +706,9 @@ Partial Public Class clsCattle
         _per_VitD_Req = _GIT.VitD_Total_Avail / _Total_VitD_Req
         _per_VitE_Req = _GIT.VitE_Total_Avail / _Total_VitE_Req
 
-        ' The NASEM ratios run for every breed, and they read the _Total_*_Req_NASEM fields as
-        ' they stand when this line is reached.
+        ' The NASEM ratios run only for "Dairy", and they read the _Total_*_Req_NASEM fields as
+        ' they stand when this line is reached. Other breeds get zero, as with their balances.
+        If _BreedType = "Dairy" Then
         _per_Ca_Req_NASEM = _GIT.Ca_Total_Avail_NASEM / _Total_Ca_Req_NASEM
         _per_P_Req_NASEM = _GIT.P_Total_Avail_NASEM / _Total_P_Req_NASEM
         _per_Mg_Req_NASEM = _GIT.Mg_Total_Avail_NASEM / _Total_Mg_Req_NASEM
@@ -725,6 +726,25 @@ Partial Public Class clsCattle
         _per_VitA_Req_NASEM = _GIT.VitA_Total_Avail_NASEM / _Total_VitA_Req_NASEM
         _per_VitD_Req_NASEM = _GIT.VitD_Total_Avail_NASEM / _Total_VitD_Req_NASEM
         _per_VitE_Req_NASEM = _GIT.VitE_Total_Avail_NASEM / _Total_VitE_Req_NASEM
+        Else
+            _per_Ca_Req_NASEM = 0
+            _per_P_Req_NASEM = 0
+            _per_Mg_Req_NASEM = 0
+            _per_K_Req_NASEM = 0
+            _per_S_Req_NASEM = 0
+            _per_Na_Req_NASEM = 0
+            _per_Cl_Req_NASEM = 0
+            _per_Fe_Req_NASEM = 0
+            _per_Zn_Req_NASEM = 0
+            _per_Cu_Req_NASEM = 0
+            _per_Mn_Req_NASEM = 0
+            _per_Se_Req_NASEM = 0
+            _per_Co_Req_NASEM = 0
+            _per_I_Req_NASEM = 0
+            _per_VitA_Req_NASEM = 0
+            _per_VitD_Req_NASEM = 0
+            _per_VitE_Req_NASEM = 0
+        End If
 
 
     End Sub
