@@ -153,9 +153,9 @@ Partial Public Class clsCattle
 
         '***Beef/Dairy Heifers (non-lactating) Greater than 210 days of gestation - accounts for PregEffect after 210 days.
         If DP < 210 Then
-            _PredDMI_DairyHeifers_GT_210_Base = _PredDMI_DairyHeifers_LT_210_Corrected
+            _PredDMI_DairyHeifers_GT_210_Base = _PredDMI_DairyHeifers_LT_210_Base
         ElseIf DP < 259 Then
-            _PredDMI_DairyHeifers_GT_210_Base = _PredDMI_DairyHeifers_LT_210_Corrected * (1.0 + (210 - DP) * 0.0025)
+            _PredDMI_DairyHeifers_GT_210_Base = _PredDMI_DairyHeifers_LT_210_Base * (1.0 + (210 - DP) * 0.0025)
         Else
             _PredDMI_DairyHeifers_GT_210_Base = CSng((((1.71D - (0.69D * Exp(0.35D * (DP - 280)))) / 100.0D) * EquivSBW_for_PredDMI))
         End If
@@ -163,7 +163,7 @@ Partial Public Class clsCattle
 
         '***Dairy Lactating - Note that Lact Factor doesn't vary.  Pg 108, NRC 2001.
         _PredDMI_LactDairy_Base = CSng((0.0185D * EquivSBW_for_PredDMI) + (0.305 * _Fat_Corrected_Milk))
-        _PredDMI_LactDairy_NRC_Base = CSng((((FBW ^ 0.75D) * (0.0968D) + (0.372D * _Fat_Corrected_Milk) - 0.293D) * _PredDMI_Lact_Dairy_Lag_Factor))
+        _PredDMI_LactDairy_NRC_Base = CSng(((FBW ^ 0.75D) * (0.0968D) + (0.372D * _Fat_Corrected_Milk) - 0.293D))
         _PredDMI_LactDairy_Corrected = _PredDMI_LactDairy_Base * _PredDMI_Lact_Dairy_Lag_Factor * _PredDMI_LT_20_Factor * _PredDMI_GT_20_wo_NightCooling_Factor * _PredDMI_GT_20_w_NightCooling_Factor * _PredDMI_MudDepth_Factor
         _PredDMI_LactDairy_NRC_Corrected = _PredDMI_LactDairy_NRC_Base * _PredDMI_Lact_Dairy_Lag_Factor * _PredDMI_LT_20_Factor * _PredDMI_GT_20_wo_NightCooling_Factor * _PredDMI_GT_20_w_NightCooling_Factor * _PredDMI_MudDepth_Factor
 
