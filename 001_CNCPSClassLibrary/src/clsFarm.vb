@@ -922,7 +922,7 @@ Public Class clsFarm
 
         ' Count - 2 is the last index that can still move one place toward the end. With 5
         ' feeds, indices 0 to 3 can move.
-        If i <= Feeds.Count - 2 Then
+        If i >= 0 AndAlso i <= Feeds.Count - 2 Then
             ChangeFarmFeedIndex(Source, SourceID, FeedName, i + 1)
         End If
     End Sub
@@ -1978,9 +1978,9 @@ Public Class clsFarm
                 ElseIf TypeOf ComposingFds(i) Is clsComposite Then
                     id = DirectCast(ComposingFds(i), clsComposite).ID
                 End If
-
-                AddMultipleRecipeFeeds(RecipeName, ComposingFds, ComposingPerDMs)
             Next
+
+            AddMultipleRecipeFeeds(RecipeName, ComposingFds, ComposingPerDMs)
 
             ' The composite is removed only after its components were added. When Decompose
             ' produces no components, the recipe is left unchanged.
