@@ -615,7 +615,7 @@ Partial Public Class clsFeed
             If (value >= CP_MIN And value <= CP_MAX) Then
                 _CP = value
             ElseIf (value > 100) Then
-                _CP = 100
+                Throw New ApplicationException("Invalid CP Value")
             Else
                 Throw New ApplicationException("Invalid CP Value")
             End If
