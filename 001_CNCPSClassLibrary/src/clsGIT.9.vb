@@ -315,8 +315,7 @@ Partial Public Class clsGIT
         ' _Ration is Nothing, giving zero.
         _Total_LCFA_Intake = _Total_C12_0_Intake + _Total_C14_0_Intake + _Total_C16_0_Intake + _Total_C16_1_Intake + _Total_C18_0_Intake + _
             _Total_C18_1_Trans_Intake + _Total_C18_1_Cis_Intake + _Total_C18_2_Intake + _Total_C18_3_Intake + _Total_OtherLipid_Intake
-        ' When no DM is fed, only the fields in the Else branch are zeroed. The other
-        ' concentrations keep the values from the previous call.
+        ' When no DM is fed, the concentrations are zeroed in the Else branch.
         If _TotalDMFed > 0 Then
             _peNDFConc = _Total_peNDF_Intake / _TotalDMFed
             _ForageConc = _Total_Forage_Intake / _TotalDMFed
@@ -379,6 +378,24 @@ Partial Public Class clsGIT
             _Prot_B2_Conc = 0
             _Prot_B3_Conc = 0
             _Prot_C_Conc = 0
+            _ConcConc = 0
+            _DietSPConc = 0
+            _per_SP_of_CP = 0
+            _ADFConc = 0
+            _NDFConc = 0
+            _ForageNDFConc = 0
+            _ForageADFConc = 0
+            _per_Forage_of_NDF = 0
+            _per_Forage_of_BW = 0
+            _LigninConc = 0
+            _LacticConc = 0
+            _SilAcidConc = 0
+            _OtherOAsConc = 0
+            _SugarConc = 0
+            _StarchConc = 0
+            _SolFiberConc = 0
+            _LCFAConc = 0
+            _AshConc = 0
 
         End If
 
