@@ -889,6 +889,8 @@ Public Class clsGrowth
         If _MP_Req > 0 Then
             ' Example: ADG = 1 with MP_Req = 205.3 gives 1 / 0.2053 = 4.87.
             _ProteinInGainConc = _ADG / (_MP_Req / 1000)
+        Else
+            _ProteinInGainConc = 0
         End If
 
         'Animo Acids (Enhanced NRC 2001) (4J14 - Based on Chalupa and Sniffen 1993)
