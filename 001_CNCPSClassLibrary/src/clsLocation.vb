@@ -1223,6 +1223,10 @@ Public Class clsLocation
         _AnimalGainIOFC.Clear()
         _GroupMilkIOFC.Clear()
         _GroupGainIOFC.Clear()
+        _AnimalMilkIOpurFC.Clear()
+        _AnimalGainIOpurFC.Clear()
+        _GroupMilkIOpurFC.Clear()
+        _GroupGainIOpurFC.Clear()
     End Sub
 
 #End Region 'Calculate Methods
