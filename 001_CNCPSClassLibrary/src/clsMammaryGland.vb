@@ -875,8 +875,8 @@ Public Class clsMammaryGland
     ''' </summary>
     Public Sub Evaluate()
         Dim I As Integer
-        ' Below 15 the outputs are zeroed and the method returns early. MilkFat,
-        ' MilkTrueProtein and every _NASEM value are not reset here. They keep whatever the
+        ' Below 15 the outputs are zeroed and the method returns early. MilkFat and
+        ' MilkTrueProtein are not reset here. They keep whatever the
         ' last full evaluation left. Element 10 of the amino acid arrays and MilkPerAA(2) are
         ' not touched either.
         If _Age < 15 Then
@@ -915,6 +915,23 @@ Public Class clsMammaryGland
             _VitA_Req = 0
             _VitD_Req = 0
             _VitE_Req = 0
+            _Ca_Req_NASEM = 0
+            _P_Req_NASEM = 0
+            _Mg_Req_NASEM = 0
+            _K_Req_NASEM = 0
+            _S_Req_NASEM = 0
+            _Na_Req_NASEM = 0
+            _Cl_Req_NASEM = 0
+            _Fe_Req_NASEM = 0
+            _Zn_Req_NASEM = 0
+            _Cu_Req_NASEM = 0
+            _Mn_Req_NASEM = 0
+            _Se_Req_NASEM = 0
+            _Co_Req_NASEM = 0
+            _I_Req_NASEM = 0
+            _VitA_Req_NASEM = 0
+            _VitD_Req_NASEM = 0
+            _VitE_Req_NASEM = 0
             Exit Sub
         End If
 
