@@ -405,16 +405,16 @@ Public Class clsRecipe
                             ' New feeds go in at Index + z, which keeps their given order. Feeds
                             ' that were merged still use up a z, so the later ones land one
                             ' further along.
-                            Me._Feeds.Insert(Index + z, Fds.Item(z))
-                            Me._perDM.Insert(Index + z, perDMs(z))
+                            Me._Feeds.Insert(Math.Min(Index + z, Me._perDM.Count), Fds.Item(z))
+                            Me._perDM.Insert(Math.Min(Index + z, Me._perDM.Count), perDMs(z))
                         End If
                     ElseIf TypeOf Fds.Item(z) Is clsComposite Then
                         If ContainsFeed(CType(Fds.Item(z), clsComposite).ID) Then
                             curFdIndex = GetFeedIndex(CType(Fds.Item(z), clsComposite).ID)
                             Me._perDM.Item(curFdIndex) += perDMs(z)
                         Else
-                            Me._Feeds.Insert(Index + z, Fds.Item(z))
-                            Me._perDM.Insert(Index + z, perDMs(z))
+                            Me._Feeds.Insert(Math.Min(Index + z, Me._perDM.Count), Fds.Item(z))
+                            Me._perDM.Insert(Math.Min(Index + z, Me._perDM.Count), perDMs(z))
                         End If
                     End If
                 Next
@@ -622,10 +622,10 @@ Public Class clsRecipe
                 ElseIf TypeOf Me.Feeds(i) Is clsComposite Then
                     Apercent = CType(Me.Feeds(i), clsComposite).DM / 100
                 End If
-                retVar += (Me.Get_DMamt(i, retVar) / Apercent)
+                retVar += (Me.Get_DMamt(i, 1) / Apercent)
             Next
         End If
-        Return (TotalAsFed)
+        Return (If(retVar > 0, TotalAsFed / retVar, 0))
     End Function
 #End Region 'Get Total As Fed/DM Fed
 #Region "Get Arraylists of DMamts/AFamts given a TotalDMFed"
