@@ -151,7 +151,6 @@ Public Class clsReserves
         ' goes through the indexed AA_Tissue property, so it is range checked.
         For AA As Integer = 0 To AA_Tissue.Length - 1
             Me.AA_Tissue(AA) = AA_Tissue(AA)
-            Me.AA_Tissue(AA) = AA_Tissue(AA)
         Next
         If Me.BadInputs <> "" Then
             Me.BadInputs = "Incorrect Reserves Inputs:  " & Me.BadInputs
