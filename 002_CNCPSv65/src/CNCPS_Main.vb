@@ -122,6 +122,7 @@ Module CNCPS_Main
     ''' into it, and cell formats and visual styles are set before the main form is built.
     ''' </summary>
     Public Sub Main()
+        Application.EnableVisualStyles()
         'Show Splash Screen
         Splash = New frmSplashScreen
         ' ShowDialog blocks, so nothing below runs until the splash screen closes.
