@@ -377,6 +377,8 @@ Partial Module DatabaseOperations
         FeedData.Add("RUN_Ross", DR4("RUN_Ross"))
         FeedData.Add("IUN_Ross", DR4("IUN_Ross"))
 
+        DR4.Close()
+
         Data = Nothing
         Com = Nothing
         DR4 = Nothing
