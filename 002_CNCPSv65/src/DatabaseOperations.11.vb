@@ -32,13 +32,19 @@ Partial Module DatabaseOperations
 
         ' Precondition: Sim_CN must already be assigned; it is opened here only when closed.
         If Sim_CN.State = ConnectionState.Closed Then Sim_CN.Open()
+        Dim tx As OleDbTransaction = Sim_CN.BeginTransaction()
 
         'Delete previous farm record
         Dim sSQLi As String = "DELETE FROM Farm"
-        Dim CMDi As New OleDbCommand(sSQLi, Sim_CN)
+        Dim CMDi As New OleDbCommand(sSQLi, Sim_CN, tx)
         ' Clearing the whole table keeps the Farm table at one row, which FarmDB_Edit_Farm relies
         ' on because its UPDATE has no WHERE clause.
-        CMDi.ExecuteNonQuery()
+        Try
+            CMDi.ExecuteNonQuery()
+        Catch
+            tx.Rollback()
+            Throw
+        End Try
 
         'Add new farm record
         sSQLi = "INSERT INTO Farm (FarmName, ProgramVersion, CreationDate, FarmType, OwnerName, ContactName, " & _
@@ -47,7 +53,7 @@ Partial Module DatabaseOperations
             "?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)"
         ' The 23 placeholders are filled in the same order as the column list, ProgramVersion
         ' second and CreationDate third.
-        CMDi = New OleDbCommand(sSQLi, Sim_CN)
+        CMDi = New OleDbCommand(sSQLi, Sim_CN, tx)
         AddSqlParameter(CMDi, newFarm.Name)
         ' ProgramVersion comes from the running application's version, not from newFarm, so
         ' re-saving a farm stamps it with the current build.
@@ -79,11 +85,13 @@ Partial Module DatabaseOperations
             CMDi.ExecuteNonQuery()
 
         Catch ex As Exception
+            tx.Rollback()
             ' Only the message text is carried into the new exception; the original exception is
             ' not attached.
             Throw New ApplicationException("Error: " & ex.Message)
 
         End Try
+        tx.Commit()
 
     End Sub
 
