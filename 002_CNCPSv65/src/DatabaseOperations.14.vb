@@ -10,8 +10,8 @@ Partial Module DatabaseOperations
 	''' those rows are deleted from FeedData1 through FeedData4, and four INSERT statements write
 	''' the feed's fields back, split across the same four tables. Text fields travel as positional
 	''' OLE DB parameters, while every numeric field is spliced into the SQL text. Each step is its
-	''' own command with no transaction, so if an insert throws, the deletes and any inserts before
-	''' it have already taken effect.
+	''' own command inside one transaction, so if any step throws, the deletes and any inserts before
+	''' it are rolled back.
 	''' </summary>
 	Public Sub FarmDB_Add_SingletonFeed(ByVal newFd As clsFeed)
 		' Each command variable is used twice: first for the DELETE on its table, then,
@@ -35,32 +35,38 @@ Partial Module DatabaseOperations
 		If Sim_CN.State = ConnectionState.Closed Then
 			Sim_CN.Open()
 		End If
+		Dim tx As OleDbTransaction = Sim_CN.BeginTransaction()
+		Try
 
 		' OLE DB binds parameters by position, not by name, so the three values must be added in
 		' the order Source, SourceID, FeedName to match the three placeholders. Deleting a feed
 		' that has no rows yet affects nothing and raises no error, so new and existing feeds take
 		' the same path.
 		Sql1 = "DELETE FROM FeedData1 WHERE Source = ? AND SourceID = ? AND FeedName = ?"
-		cmd1 = New OleDbCommand(Sql1, Sim_CN)
+		cmd1 = New OleDbCommand(Sql1, Sim_CN, tx)
 		' The helper turns Nothing into an empty string, so a key part that is Nothing matches
 		' only stored empty strings. SQL equality never matches a Null column, so rows with Null
 		' in a key column are left in place.
 		AddFeedTextParameters(cmd1, source, sid, Name)
 		cmd1.ExecuteNonQuery()
+		cmd1.Dispose()
 		' The same key is deleted from every table, so after these four statements no table holds
 		' a partial older copy of this feed, whichever tables had rows before.
 		Sql2 = "DELETE FROM FeedData2 WHERE Source = ? AND SourceID = ? AND FeedName = ?"
-		cmd2 = New OleDbCommand(Sql2, Sim_CN)
+		cmd2 = New OleDbCommand(Sql2, Sim_CN, tx)
 		AddFeedTextParameters(cmd2, source, sid, Name)
 		cmd2.ExecuteNonQuery()
+		cmd2.Dispose()
 		Sql3 = "DELETE FROM FeedData3 WHERE Source = ? AND SourceID = ? AND FeedName = ?"
-		cmd3 = New OleDbCommand(Sql3, Sim_CN)
+		cmd3 = New OleDbCommand(Sql3, Sim_CN, tx)
 		AddFeedTextParameters(cmd3, source, sid, Name)
 		cmd3.ExecuteNonQuery()
+		cmd3.Dispose()
 		Sql4 = "DELETE FROM FeedData4 WHERE Source = ? AND SourceID = ? AND FeedName = ?"
-		cmd4 = New OleDbCommand(Sql4, Sim_CN)
+		cmd4 = New OleDbCommand(Sql4, Sim_CN, tx)
 		AddFeedTextParameters(cmd4, source, sid, Name)
 		cmd4.ExecuteNonQuery()
+		cmd4.Dispose()
 		' Inside the With block the leading dot reads from newFd. The block only builds the four
 		' INSERT strings; nothing runs against the database until the Try blocks below.
 		With newFd
@@ -176,20 +182,20 @@ Partial Module DatabaseOperations
 		Try
 			' A fresh command is built because the delete command already holds three parameters.
 			' Appending six more to it would not match this statement's placeholders.
-			cmd1 = New OleDbCommand(Sql1, Sim_CN)
+			cmd1 = New OleDbCommand(Sql1, Sim_CN, tx)
 			' Six values go in placeholder order: the three keys, FeedType, LastEditedBy, then the
 			' blank-adjusted dataSource rather than newFd.FeedDataSource.
 			AddFeedTextParameters(cmd1, newFd.Source, newFd.SourceID, newFd.Name, newFd.FeedType, newFd.LastEditedBy, dataSource)
 			cmd1.ExecuteNonQuery()
-			' Dispose is reached only when the insert succeeds; on an exception, control goes
-			' straight to the Catch.
+			' Dispose here is reached only when the insert succeeds; on an exception, the outer
+			' Finally disposes the command.
 			cmd1.Dispose()
 		Catch ex As Exception
 			Throw New ApplicationException("Error: " & ex.Message)
 		End Try
 
 		Try
-			cmd2 = New OleDbCommand(Sql2, Sim_CN)
+			cmd2 = New OleDbCommand(Sql2, Sim_CN, tx)
 			' FeedData2 has only the three key placeholders, in Source, SourceID, FeedName order.
 			AddFeedTextParameters(cmd2, newFd.Source, newFd.SourceID, newFd.Name)
 			cmd2.ExecuteNonQuery()
@@ -198,10 +204,10 @@ Partial Module DatabaseOperations
 			Throw New ApplicationException("Error: " & ex.Message)
 		End Try
 
-		' Earlier inserts are not undone, so if this insert fails, the feed is left with rows in
-		' FeedData1 and FeedData2 only.
+		' If this insert fails, the transaction is rolled back, so the earlier inserts and the
+		' deletes are undone.
 		Try
-			cmd3 = New OleDbCommand(Sql3, Sim_CN)
+			cmd3 = New OleDbCommand(Sql3, Sim_CN, tx)
 			AddFeedTextParameters(cmd3, newFd.Source, newFd.SourceID, newFd.Name)
 			cmd3.ExecuteNonQuery()
 			cmd3.Dispose()
@@ -210,7 +216,7 @@ Partial Module DatabaseOperations
 		End Try
 
 		Try
-			cmd4 = New OleDbCommand(Sql4, Sim_CN)
+			cmd4 = New OleDbCommand(Sql4, Sim_CN, tx)
 			' The order Name, Source, SourceID matches FeedData4's column list. The order used
 			' above would store the feed name in Source and Source in SourceID, with no error
 			' raised, since all three are text.
@@ -219,6 +225,17 @@ Partial Module DatabaseOperations
 			cmd4.Dispose()
 		Catch ex As Exception
 			Throw New ApplicationException("Error: " & ex.Message)
+		End Try
+		tx.Commit()
+		Catch
+			tx.Rollback()
+			Throw
+		Finally
+			If cmd1 IsNot Nothing Then cmd1.Dispose()
+			If cmd2 IsNot Nothing Then cmd2.Dispose()
+			If cmd3 IsNot Nothing Then cmd3.Dispose()
+			If cmd4 IsNot Nothing Then cmd4.Dispose()
+			tx.Dispose()
 		End Try
 
 		' Only the local command references are cleared; Sim_CN stays open after the sub returns.
