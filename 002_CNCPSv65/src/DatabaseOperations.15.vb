@@ -13,21 +13,22 @@ Partial Module DatabaseOperations
     ''' fresh row per table built from newFd's properties. All eight statements run one after
     ''' another on the shared connection Sim_CN, which is opened here if it is closed and is left
     ''' open afterwards. The deletes must come before the inserts, because the inserts write the
-    ''' same six key values. No transaction is used, so if a step fails, the deletes and inserts
-    ''' that already finished stay in place.
+    ''' same six key values. All eight statements run in one transaction, so if a step fails, the
+    ''' deletes and inserts that already finished are rolled back.
     ''' </summary>
     Public Sub FarmDB_Add_CompositeSingletonFeed(ByVal Source As String, ByVal SourceID As String, ByVal CompositeName As String, ByVal newFd As CNCPS_Class_Library.clsFeed)
         ' Each table gets one SQL string and one command variable. Each pair is used twice: first
         ' for that table's delete and later for its insert, so the variable holds a different
         ' command after the inserts start.
         Dim sSQL1 As String
-        Dim CMD1 As OleDbCommand
+        Dim CMD1 As OleDbCommand = Nothing
         Dim sSQL2 As String
-        Dim CMD2 As OleDbCommand
+        Dim CMD2 As OleDbCommand = Nothing
         Dim sSQL3 As String
-        Dim CMD3 As OleDbCommand
+        Dim CMD3 As OleDbCommand = Nothing
         Dim sSQL4 As String
-        Dim CMD4 As OleDbCommand
+        Dim CMD4 As OleDbCommand = Nothing
+        Dim trans As OleDbTransaction
         Dim FeedSource As String
         Dim FeedSourceID As String
         Dim FeedName As String
@@ -41,6 +42,8 @@ Partial Module DatabaseOperations
         ' as it is. This method never closes the connection, so the caller keeps ownership of it
         ' and of its lifetime.
         If (Sim_CN.State = ConnectionState.Closed) Then Sim_CN.Open()
+        trans = Sim_CN.BeginTransaction()
+        Try
 
         ' Inside the With block a leading dot reads a property of newFd. So .Source and .SourceID
         ' mean the feed's values, while the bare Source and SourceID mean the method's parameters.
@@ -54,37 +57,41 @@ Partial Module DatabaseOperations
             sSQL1 = "DELETE FROM CompositeFeedData1 WHERE Source = '" & Replace(Source, "'", "''") & "' AND SourceID = '" & Replace(SourceID, "'", "''") & "'" & _
                 " AND CompositeName = '" & Replace(CompositeName, "'", "''") & "' AND FeedSource = '" & Replace(FeedSource, "'", "''") & "' AND FeedSourceID = '" & Replace(FeedSourceID, "'", "''") & "'" & _
                 " AND FeedName = '" & Replace(FeedName, "'", "''") & "'"
-            ' The deletes run outside any Try block, unlike the inserts below.
-            CMD1 = New OleDbCommand(sSQL1, Sim_CN)
+            ' The deletes run outside the per-insert Try blocks, unlike the inserts below.
+            CMD1 = New OleDbCommand(sSQL1, Sim_CN, trans)
             ' A feed that was never saved before matches no rows and deletes nothing, which is not
             ' an error, so the same method handles both a first save and a re-save. If this delete
             ' fails, the original OleDb exception reaches the caller unwrapped.
             CMD1.ExecuteNonQuery()
+            CMD1.Dispose()
             ' Same six-column match against CompositeFeedData2, so its old row is gone before the
             ' new one is inserted.
             sSQL2 = "DELETE FROM CompositeFeedData2 WHERE Source = '" & Replace(Source, "'", "''") & "' AND SourceID = '" & Replace(SourceID, "'", "''") & "'" & _
                     " AND CompositeName = '" & Replace(CompositeName, "'", "''") & "' AND FeedSource = '" & Replace(FeedSource, "'", "''") & "' AND FeedSourceID = '" & Replace(FeedSourceID, "'", "''") & "'" & _
                     " AND FeedName = '" & Replace(FeedName, "'", "''") & "'"
-            CMD2 = New OleDbCommand(sSQL2, Sim_CN)
+            CMD2 = New OleDbCommand(sSQL2, Sim_CN, trans)
             ' Like the first delete, a failure here goes straight to the caller. In that case
             ' CompositeFeedData1 has already lost this feed's row and nothing has been inserted
             ' yet.
             CMD2.ExecuteNonQuery()
+            CMD2.Dispose()
             ' Same six-column match against CompositeFeedData3.
             sSQL3 = "DELETE FROM CompositeFeedData3 WHERE Source = '" & Replace(Source, "'", "''") & "' AND SourceID = '" & Replace(SourceID, "'", "''") & "'" & _
                     " AND CompositeName = '" & Replace(CompositeName, "'", "''") & "' AND FeedSource = '" & Replace(FeedSource, "'", "''") & "' AND FeedSourceID = '" & Replace(FeedSourceID, "'", "''") & "'" & _
                     " AND FeedName = '" & Replace(FeedName, "'", "''") & "'"
-            CMD3 = New OleDbCommand(sSQL3, Sim_CN)
+            CMD3 = New OleDbCommand(sSQL3, Sim_CN, trans)
             CMD3.ExecuteNonQuery()
+            CMD3.Dispose()
             ' Same six-column match against CompositeFeedData4, the last of the four tables
             ' cleared.
             sSQL4 = "DELETE FROM CompositeFeedData4 WHERE Source = '" & Replace(Source, "'", "''") & "' AND SourceID = '" & Replace(SourceID, "'", "''") & "'" & _
                     " AND CompositeName = '" & Replace(CompositeName, "'", "''") & "' AND FeedSource = '" & Replace(FeedSource, "'", "''") & "' AND FeedSourceID = '" & Replace(FeedSourceID, "'", "''") & "'" & _
                     " AND FeedName = '" & Replace(FeedName, "'", "''") & "'"
-            CMD4 = New OleDbCommand(sSQL4, Sim_CN)
+            CMD4 = New OleDbCommand(sSQL4, Sim_CN, trans)
             ' After this line none of the four tables holds a row for this six-part key, so each
             ' insert below adds the only row for this feed in its table.
             CMD4.ExecuteNonQuery()
+            CMD4.Dispose()
 
             Dim strFeedDataSource As String
             strFeedDataSource = .FeedDataSource
@@ -212,10 +219,9 @@ Partial Module DatabaseOperations
             ' All four insert strings are fully built before any of them runs, so a property read
             ' or formatting error while building them stops the method after the deletes but
             ' before any insert. Each insert then runs in its own Try, so a failure stops at that
-            ' table: earlier tables keep their new rows, and that table and later ones have no row
-            ' for this feed.
+            ' table, and the whole transaction, deletes included, is then rolled back.
             Try
-                CMD1 = New OleDbCommand(sSQL1, Sim_CN)
+                CMD1 = New OleDbCommand(sSQL1, Sim_CN, trans)
                 CMD1.ExecuteNonQuery()
                 ' Dispose is reached only when ExecuteNonQuery returns. On a failure, control goes
                 ' to Catch first.
@@ -231,7 +237,7 @@ Partial Module DatabaseOperations
             ' Runs only if the first insert succeeded, because the Catch above throws and ends the
             ' method.
             Try
-                CMD2 = New OleDbCommand(sSQL2, Sim_CN)
+                CMD2 = New OleDbCommand(sSQL2, Sim_CN, trans)
                 CMD2.ExecuteNonQuery()
                 CMD2.Dispose()
             Catch ex As Exception
@@ -242,7 +248,7 @@ Partial Module DatabaseOperations
             ' Inserts the CompositeFeedData3 row. It is reached only after the first two inserts
             ' succeeded.
             Try
-                CMD3 = New OleDbCommand(sSQL3, Sim_CN)
+                CMD3 = New OleDbCommand(sSQL3, Sim_CN, trans)
                 CMD3.ExecuteNonQuery()
                 CMD3.Dispose()
             Catch ex As Exception
@@ -253,7 +259,7 @@ Partial Module DatabaseOperations
             ' Last insert. Once it returns, all four tables hold exactly one row each for this
             ' six-part key.
             Try
-                CMD4 = New OleDbCommand(sSQL4, Sim_CN)
+                CMD4 = New OleDbCommand(sSQL4, Sim_CN, trans)
                 CMD4.ExecuteNonQuery()
                 CMD4.Dispose()
             Catch ex As Exception
@@ -263,7 +269,18 @@ Partial Module DatabaseOperations
                 Throw New ApplicationException("Error: " & ex.Message)
             End Try
 
+            trans.Commit()
         End With
+        Catch
+            trans.Rollback()
+            Throw
+        Finally
+            If CMD1 IsNot Nothing Then CMD1.Dispose()
+            If CMD2 IsNot Nothing Then CMD2.Dispose()
+            If CMD3 IsNot Nothing Then CMD3.Dispose()
+            If CMD4 IsNot Nothing Then CMD4.Dispose()
+            trans.Dispose()
+        End Try
         ' Clears the four local references after the With block. Each was last assigned an insert
         ' command that was disposed once it had run.
         CMD1 = Nothing
