@@ -15,7 +15,7 @@ Partial Module DatabaseOperations
         Dim Query As String = ""
         ' Vals starts as the caller's object, so a case that does not convert it passes Val
         ' through unchanged. Only the parameter branch below reads Vals, so a conversion made in a
-        ' case takes effect only when Val is not numeric.
+        ' case takes effect only when Val is not numeric or the target column holds text.
         Dim Vals As Object = Val
         ' Tbl keeps its default of 0 unless a matched case sets it. Every case sets it explicitly,
         ' Password included.
@@ -59,7 +59,7 @@ Partial Module DatabaseOperations
             ' Metric and imperial labels write to the same Density column. The value is stored
             ' exactly as given, and nothing here converts units.
             Case "Density", "Density (kg/cu. m)", "Density (lbs/cu. ft)" : DBCol = "Density" : Tbl = 1
-            Case "Feed Data Source", "Data Source", "FeedDataSource", "DataSource" : DBCol = "FeedDataSource" : Tbl = 1
+            Case "Feed Data Source", "Data Source", "FeedDataSource", "DataSource" : DBCol = "FeedDataSource" : Vals = CStr(Val) : Tbl = 1
             Case "MinCompAmt", "Min Composite Amt" : DBCol = "MinCompAmt" : Tbl = 1
             Case "MaxCompAmt", "Max Composite Amt" : DBCol = "MaxCompAmt" : Tbl = 1
 
@@ -314,8 +314,9 @@ Partial Module DatabaseOperations
             Case 0
                 ' IsNumeric decides between two forms. A numeric Val is written into the SQL text
                 ' as a literal, while anything else, including Nothing, strings that do not parse
-                ' and Date values, is bound as the first positional parameter.
-                If IsNumeric(Val) = False Then
+                ' and Date values, is bound as the first positional parameter. The text column PWD
+                ' is always bound, so its value is stored as the exact text.
+                If IsNumeric(Val) = False OrElse DBCol = "PWD" Then
                     Query = "UPDATE FarmFeeds SET " & DBCol & " = ?" &
                         " WHERE Source = ? AND SourceID = ? AND FeedName = ?"
                 Else
@@ -333,7 +334,7 @@ Partial Module DatabaseOperations
                 ' must be added before the three key parameters. In the numeric branch it is
                 ' skipped, so the key parameters fill the only three placeholders. A Nothing value
                 ' is sent as DBNull, which clears the column.
-                If IsNumeric(Val) = False Then Cmd.Parameters.AddWithValue("?", If(Vals, DBNull.Value))
+                If IsNumeric(Val) = False OrElse DBCol = "PWD" Then Cmd.Parameters.AddWithValue("?", If(Vals, DBNull.Value))
                 ' Nothing keys become empty strings, because a comparison with DBNull using =
                 ' never matches a row. An empty key therefore matches only rows whose key is
                 ' stored as an empty string.
@@ -350,7 +351,7 @@ Partial Module DatabaseOperations
             ' FeedData1 holds the descriptive, pricing, availability, default-amount and
             ' optimisation-bound columns chosen above.
             Case 1
-                If IsNumeric(Val) = False Then
+                If IsNumeric(Val) = False OrElse DBCol = "FeedType" OrElse DBCol = "LastEditedBy" OrElse DBCol = "FeedDataSource" Then
                     Query = "UPDATE FeedData1 SET " & DBCol & " = ?" &
                         " WHERE Source = ? AND SourceID = ? AND FeedName = ?"
                 Else
@@ -359,8 +360,8 @@ Partial Module DatabaseOperations
                 End If
                 Cmd = New OleDb.OleDbCommand(Query, Sim_CN)
                 ' This is where the truncated LastUpdateDate value and the CStr-converted text
-                ' labels are bound. A numeric Val never reaches this line's parameter.
-                If IsNumeric(Val) = False Then Cmd.Parameters.AddWithValue("?", If(Vals, DBNull.Value))
+                ' labels are bound. A numeric Val reaches this line's parameter only for text columns.
+                If IsNumeric(Val) = False OrElse DBCol = "FeedType" OrElse DBCol = "LastEditedBy" OrElse DBCol = "FeedDataSource" Then Cmd.Parameters.AddWithValue("?", If(Vals, DBNull.Value))
                 Cmd.Parameters.AddWithValue("?", If(Source, ""))
                 Cmd.Parameters.AddWithValue("?", If(SourceID, ""))
                 Cmd.Parameters.AddWithValue("?", If(FeedName, ""))
