@@ -45,7 +45,7 @@ Partial Module DatabaseOperations
                 NewValue = CStr(Val)
                 IncludeFlag = 1
             ' Feed Type accepts both the spaced label and the bare name. Both write FeedType as
-            ' text unless Val passes the numeric check below.
+            ' text.
             Case "Feed Type", "FeedType"
                 NewVarName = "FeedType"
                 NewValue = CStr(Val)
@@ -711,12 +711,13 @@ Partial Module DatabaseOperations
                 GoTo NextStep2
         End Select
 
-        ' This check runs after every Case, whatever conversion the Case made. Any Val that
-        ' IsNumeric accepts is replaced by a Single: numeric text, a Boolean, or digits typed for
-        ' Feed Type or Password. So "12" becomes 12, True becomes -1, and a value with more than
-        ' about seven significant digits is rounded; for example, 123456789 is sent as 123456792.
+        ' This check runs after every Case except the text columns Password, FeedType,
+        ' LastEditedBy and FeedDataSource, whatever conversion the Case made. Any other Val that
+        ' IsNumeric accepts is replaced by a Single: numeric text or a Boolean. So "12" becomes 12,
+        ' True becomes -1, and a value with more than about seven significant digits is rounded;
+        ' for example, 123456789 is sent as 123456792.
         ' Non-numeric text, Nothing and Date values are left as they are.
-        If IsNumeric(Val) Then NewValue = CSng(Val)
+        If IsNumeric(Val) AndAlso NewVarName <> "Password" AndAlso NewVarName <> "FeedType" AndAlso NewVarName <> "LastEditedBy" AndAlso NewVarName <> "FeedDataSource" Then NewValue = CSng(Val)
 
         ' *Makes a sql command line based on the number of the include flag
         Select Case IncludeFlag
@@ -737,34 +738,46 @@ Partial Module DatabaseOperations
                 ' The returned row count is not checked. A key with no match updates nothing
                 ' silently, and if several rows share all six keys, each of them receives the
                 ' value.
-                SqlCmd.ExecuteNonQuery()
-                ' Disposing releases the command only; the shared connection stays open for later
-                ' calls.
-                SqlCmd.Dispose()
+                Try
+                    SqlCmd.ExecuteNonQuery()
+                Finally
+                    ' Disposing releases the command only; the shared connection stays open for later
+                    ' calls.
+                    SqlCmd.Dispose()
+                End Try
             Case 2
                 ' Same statement shape and parameter order as flag 1, aimed at CompositeFeedData2.
                 StrSql = "UPDATE CompositeFeedData2 SET " & NewVarName & " = ? WHERE Source = ? AND SourceID = ? AND CompositeName = ? AND FeedSource = ? AND FeedSourceID = ? AND FeedName = ?"
                 SqlCmd = New OleDbCommand(StrSql, Sim_CN)
                 AddCompositeSingletonFeedValue(SqlCmd, NewValue)
                 AddCompositeSingletonFeedKeys(SqlCmd, Source, SourceID, CompositeName, FeedSource, FeedSourceID, FeedName)
-                SqlCmd.ExecuteNonQuery()
-                SqlCmd.Dispose()
+                Try
+                    SqlCmd.ExecuteNonQuery()
+                Finally
+                    SqlCmd.Dispose()
+                End Try
             Case 3
                 ' Same statement shape and parameter order, aimed at CompositeFeedData3.
                 StrSql = "UPDATE CompositeFeedData3 SET " & NewVarName & " = ? WHERE Source = ? AND SourceID = ? AND CompositeName = ? AND FeedSource = ? AND FeedSourceID = ? AND FeedName = ?"
                 SqlCmd = New OleDbCommand(StrSql, Sim_CN)
                 AddCompositeSingletonFeedValue(SqlCmd, NewValue)
                 AddCompositeSingletonFeedKeys(SqlCmd, Source, SourceID, CompositeName, FeedSource, FeedSourceID, FeedName)
-                SqlCmd.ExecuteNonQuery()
-                SqlCmd.Dispose()
+                Try
+                    SqlCmd.ExecuteNonQuery()
+                Finally
+                    SqlCmd.Dispose()
+                End Try
             Case 4
                 ' Same statement shape and parameter order, aimed at CompositeFeedData4.
                 StrSql = "UPDATE CompositeFeedData4 SET " & NewVarName & " = ? WHERE Source = ? AND SourceID = ? AND CompositeName = ? AND FeedSource = ? AND FeedSourceID = ? AND FeedName = ?"
                 SqlCmd = New OleDbCommand(StrSql, Sim_CN)
                 AddCompositeSingletonFeedValue(SqlCmd, NewValue)
                 AddCompositeSingletonFeedKeys(SqlCmd, Source, SourceID, CompositeName, FeedSource, FeedSourceID, FeedName)
-                SqlCmd.ExecuteNonQuery()
-                SqlCmd.Dispose()
+                Try
+                    SqlCmd.ExecuteNonQuery()
+                Finally
+                    SqlCmd.Dispose()
+                End Try
         End Select
 ' Target of the Case Else jump. Both the write path and the unknown-label path end here.
 NextStep2:
@@ -776,7 +789,7 @@ NextStep2:
     ''' matches ? placeholders in the order parameters are added.
     ''' </summary>
     Private Sub AddCompositeSingletonFeedValue(ByVal SqlCmd As OleDbCommand, ByVal Value As Object)
-        ' Nothing is sent as DBNull.Value, which sets the column to NULL. Non-numeric text and
+        ' Nothing is sent as DBNull.Value, which sets the column to NULL. Text and
         ' Singles go on to the Else branch.
         If Value Is Nothing Then
             SqlCmd.Parameters.AddWithValue("@Value", DBNull.Value)
