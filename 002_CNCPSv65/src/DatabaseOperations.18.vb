@@ -447,8 +447,8 @@ Partial Module DatabaseOperations
             Case 0
                 ' IsNumeric picks the literal form: numbers, Booleans and numeric-looking text
                 ' take the numeric branch, and everything else uses TextVal. The TextVal overrides
-                ' set above therefore apply only when Val is not numeric.
-                If IsNumeric(Val) = False Then
+                ' set above apply whenever the column holds text, and otherwise only when Val is not numeric.
+                If IsNumeric(Val) = False OrElse VarStr = "PWD" Then
                     CommandText = "UPDATE CompositeFeeds SET " & VarStr & " = " & TextVal & " WHERE FeedSource = ? AND FeedSourceID = ? AND FeedName = ?"
                 Else
                     ' CSng narrows the value to about seven significant digits, and the invariant
@@ -469,13 +469,16 @@ Partial Module DatabaseOperations
                 Command.Parameters.AddWithValue("@FeedName", If(FeedName, ""))
                 ' Updates every row that shares all three keys. If none match, nothing changes and
                 ' no error is raised, and the returned row count is not used.
-                Command.ExecuteNonQuery()
-                ' Releases the command, while Sim_CN stays open for the next call.
-                Command.Dispose()
+                Try
+                    Command.ExecuteNonQuery()
+                Finally
+                    ' Releases the command, while Sim_CN stays open for the next call.
+                    Command.Dispose()
+                End Try
             ' CompositeFeedData1 holds the composite amounts, optimisation bounds, price, flags
             ' and edit stamps mapped above.
             Case 1
-                If IsNumeric(Val) = False Then
+                If IsNumeric(Val) = False OrElse VarStr = "FeedType" OrElse VarStr = "LastEditedBy" OrElse VarStr = "FeedDataSource" Then
                     CommandText = "UPDATE CompositeFeedData1 SET " & VarStr & " = " & TextVal & " WHERE FeedSource = ? AND FeedSourceID = ? AND FeedName = ?"
                 Else
                     CommandText = "UPDATE CompositeFeedData1 SET " & VarStr & " = " & CSng(Val).ToString(Globalization.CultureInfo.InvariantCulture) & " WHERE FeedSource = ? AND FeedSourceID = ? AND FeedName = ?"
@@ -484,8 +487,11 @@ Partial Module DatabaseOperations
                 Command.Parameters.AddWithValue("@FeedSource", If(FeedSource, ""))
                 Command.Parameters.AddWithValue("@FeedSourceID", If(FeedSourceID, ""))
                 Command.Parameters.AddWithValue("@FeedName", If(FeedName, ""))
-                Command.ExecuteNonQuery()
-                Command.Dispose()
+                Try
+                    Command.ExecuteNonQuery()
+                Finally
+                    Command.Dispose()
+                End Try
             ' CompositeFeedData2 holds the chemistry, rates and digestibilities.
             Case 2
                 If IsNumeric(Val) = False Then
@@ -497,8 +503,11 @@ Partial Module DatabaseOperations
                 Command.Parameters.AddWithValue("@FeedSource", If(FeedSource, ""))
                 Command.Parameters.AddWithValue("@FeedSourceID", If(FeedSourceID, ""))
                 Command.Parameters.AddWithValue("@FeedName", If(FeedName, ""))
-                Command.ExecuteNonQuery()
-                Command.Dispose()
+                Try
+                    Command.ExecuteNonQuery()
+                Finally
+                    Command.Dispose()
+                End Try
             ' CompositeFeedData3 holds the minerals, vitamins, amino acids and additives.
             Case 3
                 If IsNumeric(Val) = False Then
@@ -510,8 +519,11 @@ Partial Module DatabaseOperations
                 Command.Parameters.AddWithValue("@FeedSource", If(FeedSource, ""))
                 Command.Parameters.AddWithValue("@FeedSourceID", If(FeedSourceID, ""))
                 Command.Parameters.AddWithValue("@FeedName", If(FeedName, ""))
-                Command.ExecuteNonQuery()
-                Command.Dispose()
+                Try
+                    Command.ExecuteNonQuery()
+                Finally
+                    Command.Dispose()
+                End Try
             ' CompositeFeedData4 holds the intake and digestion coefficients.
             Case 4
                 If IsNumeric(Val) = False Then
@@ -523,8 +535,11 @@ Partial Module DatabaseOperations
                 Command.Parameters.AddWithValue("@FeedSource", If(FeedSource, ""))
                 Command.Parameters.AddWithValue("@FeedSourceID", If(FeedSourceID, ""))
                 Command.Parameters.AddWithValue("@FeedName", If(FeedName, ""))
-                Command.ExecuteNonQuery()
-                Command.Dispose()
+                Try
+                    Command.ExecuteNonQuery()
+                Finally
+                    Command.Dispose()
+                End Try
         End Select
 
     End Sub
