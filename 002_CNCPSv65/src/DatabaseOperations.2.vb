@@ -54,9 +54,10 @@ Partial Module DatabaseOperations
         ' saves.
         myCmd.CommandText = "DELETE * FROM Advanced_Inputs"
         ' ExecuteNonQuery returns the number of rows removed, and that count is ignored, so an
-        ' already empty table is not an error. From here to Close nothing is wrapped in Try, so an
-        ' exception from the delete or from any row write propagates to the caller instead of
-        ' ending the program.
+        ' already empty table is not an error. From here to Close the work sits in Try/Finally, so an
+        ' exception from the delete or from any row write propagates to the caller, after the
+        ' connection is closed, instead of ending the program.
+        Try
         myCmd.ExecuteNonQuery()
 
         ' Every call shares the open myConn and the table name, so AddVarValRow must only run
@@ -333,9 +334,12 @@ Partial Module DatabaseOperations
         AddVarValRow(myConn, "Advanced_Inputs", "MVA_kp_Switch", CNCPS_Main.Settings.MVA_kp_Switch)
         AddVarValRow(myConn, "Advanced_Inputs", "NFC_Peptide_N_To_NFCBact_N", CNCPS_Main.Settings.NFC_Peptide_N_To_NFCBact_N)
 
-        ' Close is reached only if the delete and every row write completed without an exception.
+        Finally
+        ' Close runs whether or not the delete and every row write completed without an exception.
         ' It releases the database file for other connections.
         myConn.Close()
+        myCmd.Dispose()
+        End Try
     End Sub
 
 
