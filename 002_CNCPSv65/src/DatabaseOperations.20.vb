@@ -7,8 +7,8 @@ Partial Module DatabaseOperations
     ''' <summary>
     ''' Replaces the stored inputs for one cattle group by deleting any row that matches its name
     ''' and location, then inserting one fresh row. The delete and the insert run as separate
-    ''' commands with no transaction. If the insert fails, the old row is already gone and the group
-    ''' has no record.
+    ''' commands inside one transaction. If the insert fails, the transaction is rolled back and the
+    ''' old row stays.
     ''' </summary>
     Public Sub FarmDB_Add_Cattle(ByVal newCattle As clsCattle)
 
@@ -18,14 +18,21 @@ Partial Module DatabaseOperations
 
         ' OleDb binds "?" placeholders by position, not by name. The two values below must be
         ' added in the same order as CattleName and LocationName.
-        Dim objCmd As OleDbCommand = New OleDbCommand("DELETE FROM Cattle_Inputs WHERE CattleName = ? AND LocationName = ?", Sim_CN)
+        Dim objTrans As OleDbTransaction = Sim_CN.BeginTransaction()
+        Dim objCmd As OleDbCommand = New OleDbCommand("DELETE FROM Cattle_Inputs WHERE CattleName = ? AND LocationName = ?", Sim_CN, objTrans)
         ' A null name or location becomes an empty string, so this delete matches the same key
         ' that the insert below stores.
         objCmd.Parameters.AddWithValue("?", If(newCattle.Name, ""))
         objCmd.Parameters.AddWithValue("?", If(newCattle.Location, ""))
         ' Zero matching rows is not an error, so a group saved for the first time passes straight
         ' on to the insert.
-        objCmd.ExecuteNonQuery()
+        Try
+            objCmd.ExecuteNonQuery()
+        Catch
+            objTrans.Rollback()
+            objCmd.Dispose()
+            Throw
+        End Try
 
         With newCattle
             ' Numeric fields are written straight into the SQL text with invariant culture, so the
@@ -39,7 +46,8 @@ Partial Module DatabaseOperations
             ' order of the "?" marks: the first three columns, then SolutionLevel, LocationType,
             ' FarmType, AnimalType, the six breed and additive columns, CoatCondition, Panting,
             ' and HowToComputeGain.
-            objCmd = New OleDbCommand(SQL, Sim_CN)
+            objCmd.Dispose()
+            objCmd = New OleDbCommand(SQL, Sim_CN, objTrans)
             ' Each text value is coalesced to an empty string, so a missing value is stored as ""
             ' rather than as a database null.
             objCmd.Parameters.AddWithValue("?", If(.Name, ""))
@@ -60,7 +68,10 @@ Partial Module DatabaseOperations
             objCmd.Parameters.AddWithValue("?", If(.HowToComputeGain, ""))
             Try
                 objCmd.ExecuteNonQuery()
+                objTrans.Commit()
             Catch ex As Exception
+                objTrans.Rollback()
+                objCmd.Dispose()
                 ' Rethrows any database error as an ApplicationException. Only the original
                 ' message is carried over, prefixed with "Error: ".
                 Throw New ApplicationException("Error: " & ex.Message)
