@@ -41,7 +41,7 @@ Partial Module DatabaseOperations
                 Var_String = "LocationType"
                 Val_In = "?"
             Case "Farm Type"
-                Var_String = "Farm Type"
+                Var_String = "FarmType"
                 Val_In = "?"
             Case "Number of Animals"
                 Var_String = "NumAnimals"
