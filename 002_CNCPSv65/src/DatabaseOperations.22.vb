@@ -132,11 +132,13 @@ Partial Module DatabaseOperations
         Dim strSQL As String = "DELETE FROM OptNCs WHERE Location = '" & Replace(Location, "'", "''") & "' AND Cattle = '" & Replace(Cattle, "'", "''") & "'"
         Dim Comm As New OleDbCommand(strSQL, Sim_CN)
         Comm.ExecuteNonQuery()
+        Comm.Dispose()
 
         ' Feed constraints for the same pair are cleared before any insert runs.
         strSQL = "DELETE FROM OptFCs WHERE Location = '" & Replace(Location, "'", "''") & "' AND Cattle = '" & Replace(Cattle, "'", "''") & "'"
         Dim Comm2 As New OleDbCommand(strSQL, Sim_CN)
         Comm2.ExecuteNonQuery()
+        Comm2.Dispose()
 
         With Opt
             ' Each nutrient constraint becomes one row holding its name, its Selected value as
