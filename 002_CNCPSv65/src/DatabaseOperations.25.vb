@@ -69,6 +69,7 @@ Partial Module DatabaseOperations
         ' A single connection serves every statement. It is opened just before each one and closed
         ' just after, so on the normal path the database is not held open between steps.
         Dim objConn As New OleDbConnection(DBConn)
+        Try
 
         'First remove the feed if it exists (just in case)
         sSQL = "DELETE FROM Feeds WHERE Source = ? AND SourceID = ? AND FeedName = ?"
@@ -434,6 +435,9 @@ Partial Module DatabaseOperations
             'It's a composite feed
             AddCompositeFeedToFeedLibrary(FeedLibPathName, Pwd, CompositeFeed)
         End If
+        Finally
+            objConn.Close()
+        End Try
 
 
     End Sub
