@@ -53,6 +53,7 @@ Partial Module DatabaseOperations
 
         clsComposite = Comp
 
+        Try
         ' An empty composite writes and deletes nothing; the connection is just opened and closed.
         If clsComposite.Feeds.Count > 0 Then
             For j = 0 To clsComposite.Feeds.Count - 1
@@ -175,9 +176,11 @@ Partial Module DatabaseOperations
         End If
 
         clsComposite = Nothing
-        ' The connection is closed only after all ingredients, including those handled by nested
-        ' calls, have been processed.
+        Finally
+        ' The connection is closed after all ingredients, including those handled by nested
+        ' calls, have been processed, or when an error leaves this call.
         cnLocal.Close()
+        End Try
 
     End Sub
 
