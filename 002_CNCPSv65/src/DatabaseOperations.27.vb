@@ -65,6 +65,7 @@ Partial Module DatabaseOperations
         ' First delete: clears CompositeFeeds_Chemical for the six-part key, so after the INSERT
         ' further down the table holds a single row for this key, whether or not the feed was
         ' saved before.
+        Try
         con.Open()
         With cmd
             .Connection = con
@@ -455,6 +456,9 @@ Partial Module DatabaseOperations
         ' The method returns nothing and reports failure only by throwing; reaching this close
         ' means all six statements ran.
         con.Close()
+        Finally
+            con.Close()
+        End Try
 
     End Sub
 
