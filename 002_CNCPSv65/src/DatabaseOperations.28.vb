@@ -61,6 +61,7 @@ Partial Module DatabaseOperations
         ' Open sits outside the Try, so a failure to open the library surfaces as the provider's
         ' own exception rather than as the wrapped ApplicationException.
         FeedConnection.Open()
+        Try
 
         'Open data set
         Try
@@ -436,6 +437,9 @@ Partial Module DatabaseOperations
         ' Only the non-composite path reaches this line, so the value returned here is always the
         ' new clsFeed, never the initial Nothing.
         Return Feed
+        Finally
+            FeedConnection.Close()
+        End Try
     End Function
 
 
