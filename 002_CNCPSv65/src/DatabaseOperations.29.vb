@@ -45,6 +45,8 @@ Partial Module DatabaseOperations
         Try
             ReadData = SelectCmd.ExecuteReader()
         Catch E As Exception
+            SelectCmd.Dispose()
+            FeedLibConn.Close()
             Throw New System.ApplicationException("Load Feed Library Error (CompositeFeeds):  " & E.Message)
         End Try
 
@@ -116,6 +118,7 @@ Partial Module DatabaseOperations
         ' after this query has been fully read.
         ReadData.Close()
         SelectCmd.Dispose()
+        FeedLibConn.Close()
         ReadData = Nothing
         SelectCmd = Nothing
 
