@@ -52,6 +52,7 @@ Partial Module DatabaseOperations
         ' wrong path or password) reaches the caller as the raw OleDb exception, not as the
         ' wrapped "Retrieve Feed Error".
         cn.Open()
+        Try
         Dim dr As OleDbDataReader
         Try
             dr = cmd.ExecuteReader
@@ -346,9 +347,10 @@ Partial Module DatabaseOperations
         End While
 
 
-        ' This line is reached only when all three reads succeed. An exception above leaves the
-        ' function before this close.
+        ' The close runs whether all three reads succeed or an exception leaves the reads above.
+        Finally
         cn.Close() 'close the library connection
+        End Try
         ' The merged table holds the nine argument keys plus whatever columns the matching rows
         ' supplied. An ingredient missing from any table produces a partial table, and clsFeed
         ' gets no separate sign of which table had no row.
