@@ -19,9 +19,11 @@ Partial Module DatabaseOperations
         'Load Advanced_Inputs_Table
         Dim CmdAdvInp As New OleDb.OleDbCommand
         Dim PrgSettingReader As OleDb.OleDbDataReader
-        ' The connection is opened once and shared by both queries until the single Close at the
+        Dim BreedDefReader As OleDb.OleDbDataReader = Nothing
+        ' The connection is opened once and shared by both queries until it is closed at the
         ' end, so nothing between here and there may close it.
         Conn.Open()
+        Try
 
         ' SELECT * returns every column, and the loop below reads them by name, so the table must
         ' have columns named Variable, boolVal, numVal and strVal whatever else it holds.
@@ -485,7 +487,6 @@ Partial Module DatabaseOperations
         End With
         '////Load the Breed Defaults
 
-        Dim BreedDefReader As OleDb.OleDbDataReader
         ' Declared once but assigned a new instance inside the loop. Each breed row then fills its
         ' own object instead of overwriting the fields of an object already added.
         Dim Breeds As clsBreedDefaults
@@ -532,6 +533,12 @@ Partial Module DatabaseOperations
         ' sure no later line in this method can use the disposed command.
         CmdAdvInp.Dispose()
         CmdAdvInp = Nothing
+        Finally
+            If PrgSettingReader IsNot Nothing Then PrgSettingReader.Close()
+            If BreedDefReader IsNot Nothing Then BreedDefReader.Close()
+            Conn.Close()
+            If CmdAdvInp IsNot Nothing Then CmdAdvInp.Dispose()
+        End Try
     End Sub
 
 End Module
