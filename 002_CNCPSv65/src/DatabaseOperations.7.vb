@@ -626,6 +626,7 @@ Partial Module DatabaseOperations
                 Sim_Cattle_Inputs_DR = Sim_Cattle_Inputs_CMD.ExecuteReader
             Catch Exc As Exception
                 MsgBox("Error:  " & Exc.Message)
+                Continue For
             End Try
 
             'Loading the Cattle information
@@ -656,6 +657,7 @@ Partial Module DatabaseOperations
                     Sim_Cattle_Inputs_DR = Sim_Cattle_Inputs_CMD.ExecuteReader
                 Catch Exc As Exception
                     MsgBox("Error:  " & Exc.Message)
+                    Continue For
                 End Try
 
                 ' A single Read positions the reader on the group's row, and every database value
@@ -1225,6 +1227,9 @@ Partial Module DatabaseOperations
 
                     End If
 
+                    Sim_Constraint_DR.Close()
+                    Sim_Constraint_CMD.Dispose()
+
                 Next
 
                 'Here we are loading the Feed Constraints from the database
@@ -1255,6 +1260,9 @@ Partial Module DatabaseOperations
                     End While
 
                 End If
+
+                Sim_FeedConstraints_DR.Close()
+                Sim_FeedConstraints_CMD.Dispose()
 
                 ' An optimizer entry is kept only when the group has at least one nutrient
                 ' constraint and at least one feed constraint. Example: nutrient rows with no
