@@ -355,6 +355,7 @@ Partial Module DatabaseOperations
         hsProperties.Add("Use_UN_Ross", FeedData4_Reader("Use_UN_Ross"))
         hsProperties.Add("RUN_Ross", FeedData4_Reader("RUN_Ross"))
         hsProperties.Add("IUN_Ross", FeedData4_Reader("IUN_Ross"))
+        FeedData4_Reader.Close()
 
         'cleanup
         FeedData1_Reader = Nothing 'release
