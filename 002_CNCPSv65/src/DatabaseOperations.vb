@@ -206,6 +206,7 @@ Partial Module DatabaseOperations
 
         ' Clearing the table first leaves only the current breeds afterwards; if BreedDefaults is
         ' empty, the table ends up empty.
+        Try
         cmd.CommandText = "DELETE * FROM Breed_Defaults"
         cmd.ExecuteNonQuery()
 
@@ -232,7 +233,9 @@ Partial Module DatabaseOperations
             cmd.ExecuteNonQuery()
         Next
 
+        Finally
         cn.Close()
+        End Try
 
     End Sub
 
