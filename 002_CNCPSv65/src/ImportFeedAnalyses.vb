@@ -53,6 +53,7 @@ Module ImportFeedAnalyses
         ' Read advances one node at a time in document order and returns False at end of file,
         ' which ends the loop. Whitespace between elements arrives as its own node type, which no
         ' Case below handles, so it is skipped.
+        Try
         Do While (xmlReader.Read())
             Select Case xmlReader.NodeType
                 Case Xml.XmlNodeType.Document
@@ -140,9 +141,10 @@ Module ImportFeedAnalyses
                     Tag = ""
             End Select
         Loop
-
+        Finally
         'Close XMLReader
-        xmlReader.Close()
+        If xmlReader IsNot Nothing Then xmlReader.Close()
+        End Try
     End Function
 
     ''' <summary>
@@ -353,7 +355,7 @@ Module ImportFeedAnalyses
             Case "Prt_B3_kd"
                 Return "Prt-B2 kd (%/hr)"
             Case "Prt_C_kd"
-                Return "Prt-C kd (%kd)"
+                Return "Prt-C kd (%/hr)"
             Case "LipolysisRate"
                 Return "Lipolysis Rate (%/hr)"
             Case "AdjFactor"
@@ -1038,12 +1040,11 @@ Module ImportFeedAnalyses
                 Return "CHO-B3 kd (%/hr)"
             Case "CHO_C_kd"
                 Return "CHO-C kd (%/hr)"
-            ' Protein rate codes here are Prot_A1 and Prot_A2 rather than Prot_A and Prot_B1 as in
-            ' GetFeedValFromTag. There is no Prot_B1_kd entry, so that code returns an empty
-            ' string.
-            Case "Prot_A1_kd"
+            ' Protein rate codes here accept Prot_A1 and Prot_A2 as well as Prot_A and Prot_B1 as
+            ' in GetFeedValFromTag.
+            Case "Prot_A1_kd", "Prot_A_kd"
                 Return "Prt-A1 kd (%/hr)"
-            Case "Prot_A2_kd"
+            Case "Prot_A2_kd", "Prot_B1_kd"
                 Return "Prt-A2 kd (%/hr)"
             Case "Prot_B2_kd"
                 Return "Prt-B1 kd (%/hr)"
