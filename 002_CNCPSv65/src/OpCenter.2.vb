@@ -136,7 +136,7 @@ Partial Module OpCenter
 
         ' The current cattle group becomes the first group of the new current location. A missing
         ' or empty name list gives an empty string.
-        If Farm.Locations(curLocation).CattleNames IsNot Nothing Then
+        If curLocation <> "" AndAlso Farm.Locations(curLocation).CattleNames IsNot Nothing Then
             If Farm.Locations(curLocation).CattleNames.Count > 0 Then
                 curCattle = Farm.Locations(curLocation).CattleNames(0)
             Else
@@ -264,7 +264,7 @@ Partial Module OpCenter
                 Case "Dry Lot (> 200 sq. ft/hd)"
                     .HrsStanding = 18
                     .NumPositionChanges = 6
-                    .FlatDistance = 100
+                    .FlatDistance = 1500
                     .SlopedDistance = 1
             End Select
         End With
