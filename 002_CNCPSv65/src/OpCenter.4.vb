@@ -399,9 +399,9 @@ Partial Module OpCenter
         End If
     End Select
 
-    ' These fields hold the names passed in, not the new name or location carried in Value.
-    curLocation = LocationName
-    curCattle = CattleName
+    ' These fields hold the group's current location and name, taken from Value after a move or rename.
+    curLocation = If(Variable = "Location", CStr(Value), LocationName)
+    curCattle = If(Variable = "Name", CStr(Value), CattleName)
 
   End Sub
 
