@@ -219,6 +219,8 @@ Partial Module OpCenter
         Catch ex As Exception
             Throw New ApplicationException(ex.Message)
         End Try
+        If Variable2 = "FeedName" Then Name = CStr(Value2)
+        If Variable2 = "SourceID" Then SourceID = CStr(Value2)
 
         '** Now Update Feeds Form if it is open. This includes updating the current feed info on the 
         '** Feeds Page and adding another column of feed info if necessary and making sure formulation
@@ -392,7 +394,8 @@ Partial Module OpCenter
             Try
                 FarmDB_ChangeFeedIndices(FeedIDs, Ranks)
             Catch ex As Exception
-
+                MainForm.EndProgress("")
+                Throw New ApplicationException(ex.Message)
             End Try
         End If
 
