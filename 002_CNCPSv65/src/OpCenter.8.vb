@@ -263,7 +263,7 @@ Partial Module OpCenter
     ''' <param name="Ranks">New index order to reorder the feeds contained within the recipes</param>
     Public Sub ReorderRecipeFeeds(ByVal RecipeName As String, ByVal FeedIDs As ArrayList, ByVal Ranks As ArrayList)
         ' Nothing is moved unless CheckIndexes accepts Ranks. Memory is reordered first, then the
-        ' database, and any database error is discarded here.
+        ' database, and any database error is rethrown as ApplicationException.
         If CheckIndexes(Ranks) = True Then
             'Try to move the feeds around in the recipe
             Farm.ReOrderRecipeFeeds(RecipeName, FeedIDs, Ranks)
@@ -272,7 +272,8 @@ Partial Module OpCenter
                 'Try to update the database
                 FarmDB_ChangeRecipeFeedIndices(RecipeName, FeedIDs, Ranks)
             Catch ex As Exception
-
+                MainForm.EndProgress()
+                Throw New ApplicationException(ex.Message)
             End Try
         End If
         ' The progress display is ended on every path, including when the ranks are rejected.
@@ -304,6 +305,7 @@ Partial Module OpCenter
         If TypeOf Farm.Feeds(CompID) Is CNCPS_Class_Library.clsComposite Then
             C = New CNCPS_Class_Library.clsComposite(CType(Farm.Feeds(CompID), CNCPS_Class_Library.clsComposite))
         Else
+            MainForm.EndProgress()
             Exit Sub
         End If
 
@@ -313,6 +315,7 @@ Partial Module OpCenter
         If C.Locked = True Then
             Dim st As String = "This composite if locked with a Password that is not in your Feed Passwords list.  Please add this password, or unlock this composite, and try again."
             MsgBox(st, MsgBoxStyle.Information, "Composite Password Protected")
+            MainForm.EndProgress()
             Exit Sub
         End If
         MainForm.IncrementProgress()
@@ -328,7 +331,8 @@ Partial Module OpCenter
             C.Decompose(PerDM, NewFeeds, NewDMs)
         Catch ex As Exception
             R = "Error in Decompose Function."
-            Exit Sub
+            MainForm.EndProgress()
+            Throw New ApplicationException(ex.Message)
         End Try
         MainForm.IncrementProgress(20)
         ' The ingredients are added before the composite is removed, so the recipe never loses the
