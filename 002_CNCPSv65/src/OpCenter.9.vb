@@ -473,6 +473,7 @@ Partial Module OpCenter
 		' renamed to the user's source, keeping its source ID and name, so the edits below are
 		' made to the user's copy.
 		Dim r As Integer
+		Dim FailedVars As String = ""
 
 		' Get userid-source-name of feed from feedid.
 		If (source <> Settings.UserID) Then
@@ -492,13 +493,13 @@ Partial Module OpCenter
 				' Pairs without a variable name, or whose value fails the Nothing test, are
 				' skipped silently.
 				If (VarName <> "" And Val <> Nothing) Then
-					' A failing EditFeed is swallowed, so one bad variable does not stop the
+					' A failing EditFeed is noted, so one bad variable does not stop the
 					' remaining pairs from being applied.
 					Try
 						' Set the value in the feed database for the user's name feeds.
 						EditFeed(Settings.UserID, SourceID, Feedname, VarName, Val)
 					Catch ex As Exception
-						' do nothing
+						FailedVars = FailedVars & vbCrLf & VarName & ": " & ex.Message
                     End Try
 				Else
 					'Invalid Value
@@ -506,6 +507,12 @@ Partial Module OpCenter
 				End If
 
 			Next
+		End If
+
+		' Tell the user which analysis values could not be stored.
+		If FailedVars <> "" Then
+			MsgBox("Some analysis values were not stored for feed " & Feedname & ":" & vbCrLf & FailedVars, _
+				   MsgBoxStyle.Exclamation, "Error Transferring Feed Analysis")
 		End If
 
     End Sub
