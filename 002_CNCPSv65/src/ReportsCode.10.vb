@@ -164,7 +164,7 @@ Partial Module ReportsCode
                                     Else
                                         NewAsFed = Math.Round(AsFed(rR) * N(rC) * NumFeeds, 0)
                                     End If
-                                    If rC = 2 Then RunT(rC) += NewAsFed
+                                    If rR = 2 Then RunT(rC) += NewAsFed
                                     .Cells(rY, rC + 2).Text = Format(DisplayWeight(NewAsFed), "0")
                                 Next
                             Next
@@ -394,12 +394,14 @@ Partial Module ReportsCode
                 curY += 1
                 Dim CompTable As New RenderTable
                 CompTable = CompositeReportTable(objDoc, CompFeed)
-                CompTable.X = New C1.C1Preview.Unit(curX, UnitTypeEnum.Cm)
-                CompTable.Y = New C1.C1Preview.Unit(curY, UnitTypeEnum.Cm)
-                ' Rows 0 and 1 form the table's header, which this makes repeat at the top of each
-                ' page when the table breaks.
-                CompTable.RowGroups(0, 2).Header = TableHeaderEnum.Page
-                .Body.Children.Add(CompTable)
+                If CompTable IsNot Nothing Then
+                    CompTable.X = New C1.C1Preview.Unit(curX, UnitTypeEnum.Cm)
+                    CompTable.Y = New C1.C1Preview.Unit(curY, UnitTypeEnum.Cm)
+                    ' Rows 0 and 1 form the table's header, which this makes repeat at the top of each
+                    ' page when the table breaks.
+                    CompTable.RowGroups(0, 2).Header = TableHeaderEnum.Page
+                    .Body.Children.Add(CompTable)
+                End If
                 ' Generate runs after every child has been added, so the preview lays out the
                 ' finished body.
                 .Generate()
