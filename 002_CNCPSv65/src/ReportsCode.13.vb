@@ -145,7 +145,7 @@ Partial Module ReportsCode
 					Else
 						For k = 0 To CattleArr.Count - 1
 							ForageAmtStr = ForageAmtStr & CattleArr.Item(k)
-							If k > 0 And k < CattleArr.Count - 1 Then ForageAmtStr = ForageAmtStr & "/"
+							If k < CattleArr.Count - 1 Then ForageAmtStr = ForageAmtStr & "/"
 						Next k
 					End If
 				Else
@@ -373,7 +373,7 @@ Partial Module ReportsCode
 				' FeedBasis and stays empty when no case matches.
 				LocTotalCost(0, j) = Format(TotalDM / LocFeedTotalCost.Count, "0.00")
 				Select Case FeedBasis
-					Case "DM_Basis"
+					Case "DM Basis"
 						LocTotalCost(1, j) = Format(TotalAF / LocFeedUnitCostDM.Count, "0.00")
 					Case "As-Fed Basis"
 						LocTotalCost(1, j) = Format(AFPeriodWeight / LocFeedUnitCostAF.Count, "0.00")
