@@ -280,7 +280,11 @@ Partial Module ReportsCode
         Values.Add(Format(Animal.GIT.MP_Total, "0") & " g/day")
 
         Labels.Add("MP Bact")
-        Values.Add(Format(Animal.GIT.MP_Bact / Animal.GIT.MP_Total * 100, "0.0") & " %MP")
+        If Animal.GIT.MP_Total > 0 Then
+            Values.Add(Format(Animal.GIT.MP_Bact / Animal.GIT.MP_Total * 100, "0.0") & " %MP")
+        Else
+            Values.Add(Format(0, "0.0") & " %MP")
+        End If
 
         ' Lactating types show allowable milk and growing types show allowable gain. All other
         ' types, including Dry Cow, fall back to the ME balance.
