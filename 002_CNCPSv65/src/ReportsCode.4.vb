@@ -260,8 +260,8 @@ Partial Module ReportsCode
 
     ''' <summary>
     ''' Builds a three-column table listing nutrients on a dry-matter (DM) and an as-fed (AF) basis.
-    ''' Most DM values are the group's GIT fractions times 100, and each AF value is the DM value
-    ''' times the ration's dry-matter fraction.
+    ''' Most DM values are the group's GIT fractions times 100, and each AF value except cost is the
+    ''' DM value times the ration's dry-matter fraction.
     ''' </summary>
     Function DietSummaryMacros(ByVal Doc As C1PrintDocument, ByVal Location As String, ByVal Cattle As String) As RenderTable
         Dim MyTable As New RenderTable
@@ -328,12 +328,12 @@ Partial Module ReportsCode
         Headings.Add("EE (%)") : DMvals.Add(Format(Group.GIT.DietEEConc * 100, "0.00")) : AFvals.Add(Format(Group.GIT.DietEEConc * DMpct * 100, "0.00"))
         Headings.Add("LCFA (%)") : DMvals.Add(Format(Group.GIT.LCFAConc * 100, "0.00")) : AFvals.Add(Format(Group.GIT.LCFAConc * DMpct * 100, "0.00"))
         Headings.Add("Ash (%)") : DMvals.Add(Format(Group.GIT.AshConc * 100, "0.00")) : AFvals.Add(Format(Group.GIT.AshConc * DMpct * 100, "0.00"))
-        ' The DM column shows the total daily ration cost, and the AF column scales it by DMpct.
-        ' Without a ration both cells show 0.00.
+        ' The DM and AF columns both show the total daily ration cost, which does not depend on
+        ' the basis. Without a ration both cells show 0.00.
         Headings.Add("Cost (" & Settings.CurrencyUnits & "/day)")
         If Not IsNothing(aRec) Then
             DMvals.Add(Format(aRec.TotalCost, "0.00"))
-            AFvals.Add(Format(aRec.TotalCost * DMpct, "0.00"))
+            AFvals.Add(Format(aRec.TotalCost, "0.00"))
         Else
             DMvals.Add("0.00")
             AFvals.Add("0.00")
