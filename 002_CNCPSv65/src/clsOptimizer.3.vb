@@ -1751,7 +1751,7 @@ Partial Public Class clsOptimizer
         With Megalac
             .Source = "Elrelor"
             .SourceID = "OPT00011"
-            .Name = "Meglac"
+            .Name = "Megalac"
             .FeedType = "Commercial Energy"
             .BasePrice = 0
             .DM = 97
