@@ -51,7 +51,7 @@ Partial Public Class clsOptimizer
                 ' row covers Conc_BW from its own threshold up to the one above it. For example,
                 ' 2.5 fails 2.94, 2.84, 2.7 and 2.58 and lands on the 2.45 row: 12.9 corn, 10.8
                 ' hay, 1.5 soy meal, 0.14 CaCO3, 0.06 salt, 0.07 CaPhosDi and 1.9 SoyPLUS.
-                Select Case Conc_BW
+                Select Case CDec(Conc_BW)
                     ' Every Conc_BW above 2.94 also lands on this row, so these are the largest
                     ' amounts the table gives.
                     Case Is >= 2.94 : CGAmount = 15.8 : GHAmount = 9.8 : SoyBrAmount = 1.5 : CaCO3Amount = 0.16 : SaltAmount = 0.08 : CaPhosDiAmount = 0.09 : AltSoyBrAmount = 2.3
@@ -88,7 +88,7 @@ Partial Public Class clsOptimizer
             ' Heifer rows leave AltSoyBr, AltCG and FatVegBlnd at zero, and only the top row adds
             ' CaPhosDi.
             Case "Replacement Heifer"
-                Select Case Conc_BW
+                Select Case CDec(Conc_BW)
                     ' Any Conc_BW of 0.95 or more gets this row.
                     Case Is >= 0.95 : CGAmount = 2.21 : GHAmount = 3.7 : SoyBrAmount = 0.2 : CaCO3Amount = 0.03 : SaltAmount = 0.0 : CaPhosDiAmount = 0.02 : AltSoyBrAmount = 0.0
                     Case Is >= 0.78 : CGAmount = 1.8 : GHAmount = 4.1 : SoyBrAmount = 0.2 : CaCO3Amount = 0.03 : SaltAmount = 0.0 : CaPhosDiAmount = 0.0 : AltSoyBrAmount = 0.0
@@ -102,7 +102,7 @@ Partial Public Class clsOptimizer
             ' Growing/Finishing rows never set CaPhosDi or AltSoyBr, so those stay at zero; these
             ' rows fill AltCG, which goes to Urea, instead.
             Case "Growing/Finishing"
-                Select Case Conc_BW
+                Select Case CDec(Conc_BW)
                     ' Only this row sets FatVegBlnd, and every lower row leaves it at its initial
                     ' zero.
                     Case Is >= 2.14
