@@ -351,10 +351,13 @@ Partial Public Class clsOptimizer
             intPerMin = aNC.intPerMin
             [step] = 1.0#
             valid = True
+            loopCount = 0
             ' Probe in 1s. A valid in-range solve raises the bound by 1. A valid out-of-range
-            ' solve applies -2 and then +1, a net -1. A failed solve applies only +1. From 74,
+            ' solve applies -2 and then +1, a net -1. A failed solve does the same. From 74,
             ' with 75 to 77 passing and 78 feasible but out of range, the loop ends at 77.
-            Do While valid = True
+            ' loopCount caps the probe at 51 solves; when the cap is hit, the probe value is put
+            ' back to the internal max on entry.
+            Do While valid = True And loopCount <= 50
                 returnMessage = RunSimplex(BaseRation, False, False)
                 Select Case ncType
                     Case "ME"
@@ -380,8 +383,13 @@ Partial Public Class clsOptimizer
                         End If
                     Case Else
                         valid = False
+                        aNC.intPerMin = aNC.intPerMin - 2 * [step]
                 End Select
                 aNC.intPerMin = aNC.intPerMin + [step]
+                loopCount += 1
+                If loopCount > 50 Then
+                    aNC.intPerMin = oldPerMax
+                End If
                 Select Case ncType
                     Case "ME"
                         _NCs(1) = aNC
@@ -534,7 +542,7 @@ Partial Public Class clsOptimizer
                         ElseIf total = oldBest Then
                             valid = True
                             'We have found a max and min that are somehow an infinate solution so let's just stick with the min and not grab min for this solution.
-                            aNC.intPerMax = aNC.perMax - diffMin
+                            aNC.intPerMin = aNC.perMax - diffMin
                             'We have another issue of sticky min.  Need one for max
                         End If
                     Case Else
@@ -681,7 +689,7 @@ Partial Public Class clsOptimizer
                         ElseIf total = oldBest Then
                             valid = True
                             'We have found a min and max that are somehow an infinate solution so let's just stick with the max and not grab max for this solution.
-                            aNC.intPerMin = aNC.perMin - diffMax
+                            aNC.intPerMax = aNC.perMin - diffMax
                             'We have another issue of sticky ME for min.  Need one for max
                         End If
                     Case Else
