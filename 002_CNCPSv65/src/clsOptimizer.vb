@@ -50,7 +50,7 @@ Partial Public Class clsOptimizer
                 "%, PerMax: " & Format(nc.perMax, "##0.000").PadLeft(7) & "%" & vbCrLf
         Next
 
-        outText &= vbCrLf & vbCrLf & "Nutrient Constraints" & vbCrLf & vbCrLf
+        outText &= vbCrLf & vbCrLf & "Feed Constraints" & vbCrLf & vbCrLf
 
         For Each fc In _FCs
             outText &= fc.FeedID.PadRight(22) & " ("
