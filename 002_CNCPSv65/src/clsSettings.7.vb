@@ -96,7 +96,7 @@ Partial Public Class clsSettings
             .PeakMilk = 8
             .MilkFat = 4
             .MilkProtein = 3.8
-            .Target_1st_Breeding = 0.62
+            .Target_1st_Breeding = 0.65
             .HideThickness = 1
         End With
         BreedDefaults.Add(x.Breed, x)
