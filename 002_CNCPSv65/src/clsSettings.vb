@@ -958,7 +958,7 @@ Partial Public Class clsSettings
             While BDEnumerator.MoveNext
                 ' Each enumerated item is cast to clsBreedDefaults. An item that is not that type
                 ' throws InvalidCastException, leaving only the items added before it.
-                cBD = CType(BDEnumerator.Current(), clsBreedDefaults)
+                cBD = CType(BDEnumerator.Value, clsBreedDefaults)
                 ' Each object is re-keyed by its own Breed, so Value's keys are ignored. Two
                 ' objects with the same Breed make Add throw ArgumentException partway through the
                 ' refill.
@@ -1021,7 +1021,7 @@ Partial Public Class clsSettings
             Dim cCID As clsCattleInputsDefaults
             Dim CIDEnumerator As IDictionaryEnumerator = Value.GetEnumerator()
             While CIDEnumerator.MoveNext
-                cCID = CType(CIDEnumerator.Current(), clsCattleInputsDefaults)
+                cCID = CType(CIDEnumerator.Value, clsCattleInputsDefaults)
                 ' Re-keys by each object's AnimalType; a repeated AnimalType makes Add throw
                 ' ArgumentException partway through.
                 Me._CattleInputsDefaults.Add(cCID.AnimalType, cCID)
@@ -1061,7 +1061,7 @@ Partial Public Class clsSettings
             Dim cONC As clsCattleOptNCDefaults
             Dim ONCEnumerator As IDictionaryEnumerator = Value.GetEnumerator()
             While ONCEnumerator.MoveNext
-                cONC = CType(ONCEnumerator.Current(), clsCattleOptNCDefaults)
+                cONC = CType(ONCEnumerator.Value, clsCattleOptNCDefaults)
                 ' Keyed by each object's AnimalType; duplicates throw ArgumentException from Add.
                 Me._OptNutrientConstraints.Add(cONC.AnimalType, cONC)
             End While
