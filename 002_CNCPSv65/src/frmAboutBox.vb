@@ -27,12 +27,13 @@ Public NotInheritable Class frmAboutBox
     End Sub
 
     Private Sub lnkIxsaLix_Com_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        Dim wb As New WebBrowser
-        Try
-            wb.Navigate("http://www.ration-model.example", True)
-        Catch ex As Exception
+        Using wb As New WebBrowser
+            Try
+                wb.Navigate("http://www.ration-model.example", True)
+            Catch ex As Exception
 
-        End Try
+            End Try
+        End Using
     End Sub
 
 #Region "License Details"
@@ -68,8 +69,9 @@ Public NotInheritable Class frmAboutBox
     ''' A new disclaimer form is made and shown modally on every click.
     ''' </summary>
     Private Sub btnViewDisclaimer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnViewDisclaimer.Click
-        Dim FDsc As New frmDisclaimer
-        FDsc.ShowDialog()
+        Using FDsc As New frmDisclaimer
+            FDsc.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
