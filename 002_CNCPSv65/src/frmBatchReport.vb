@@ -383,7 +383,7 @@ Public Class frmBatchReport
                     TotalWidth += .Columns(2).GetPreferredWidth
                 Else : .Columns(2).Visible = False
                 End If
-                For j As Integer = 1 To .Columns.Count() - 1
+                For j As Integer = 3 To .Columns.Count() - 1
                     .Columns(j).Width = .Columns(j).GetPreferredWidth()
                     TotalWidth += .Columns(j).GetPreferredWidth
                 Next
