@@ -1914,7 +1914,7 @@ Public Class frmCattleInputs
             .Cells(r, col).Value = thisCattle.HowToComputeGain
             r = r + 1
 
-            .Cells(r, col).CellType = CNCPS_Main.Decimal0Cell
+            .Cells(r, col).CellType = CNCPS_Main.Decimal3Cell
             .Cells(r, col).Value = ConversionFunctions.DisplayWeight(thisCattle.MeanSBW)
             If thisCattle.HowToComputeGain = "Use Period In/Out" Then
                 .Cells(r, col).Locked = True
@@ -1923,7 +1923,7 @@ Public Class frmCattleInputs
             End If
             r = r + 1
 
-            .Cells(r, col).CellType = CNCPS_Main.Decimal0Cell
+            .Cells(r, col).CellType = CNCPS_Main.Decimal3Cell
             .Cells(r, col).Value = ConversionFunctions.DisplayWeight(thisCattle.MeanFBW)
             If thisCattle.HowToComputeGain = "Use Period In/Out" Then
                 .Cells(r, col).Locked = True
@@ -2337,6 +2337,7 @@ Public Class frmCattleInputs
             ' a Copy of name.
             newCattleName = GetUniqueCattleName(sheetCattleLocationName, OpCenter.clipCattle.Name)
         Else
+            If Not CNCPS_Main.Farm.LocationNames.Contains(OpCenter.clipCattle.Location) Then Exit Sub
             newCattleName = GetUniqueCattleName(OpCenter.clipCattle.Location, OpCenter.clipCattle.Name)
         End If
 
