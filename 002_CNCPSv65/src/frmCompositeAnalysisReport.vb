@@ -698,8 +698,8 @@ Public Class frmCompositeAnalysisReport
 
         End With
 
-        ' With zero constituents, Exit Sub returns before any table is placed or the preview is
-        ' shown. By then the document has already been cleared and given the new header.
+        ' With zero constituents, the constituent table holds only its header and a message row,
+        ' and the tables are then placed and previewed as usual.
         If Comp.Feeds.Count > 0 Then
             'Gather feed data for the composite
             If Not CheckComp Then
@@ -921,7 +921,6 @@ Public Class frmCompositeAnalysisReport
                 .Cells(2, 0).Text = "NO CONSTITUENT FEEDS"
                 .Cells(2, 0).SpanCols = 5
             End With
-            Exit Sub
         End If
 
         'Format the constituent feeds table
@@ -952,11 +951,11 @@ Public Class frmCompositeAnalysisReport
         LastY = startY + 1
 
         If selCF = True Then
-            ' If the table's bottom would pass footY (26.9 cm), it moves to a second column at
-            ' startX2, back at startY. If it is already in the second column, an EmptyPage
-            ' carrying a page break is added and placement restarts at startX1. For example, 50
+            ' If the table's bottom would pass footY (26.9 cm), it moves back up to startY and
+            ' LastX is set to startX2, so the next table starts on a new page. The table itself
+            ' stays at startX1 because it is as wide as the page body. For example, 50
             ' constituents make 53 rows, or 26.5 cm; 4 + 26.5 = 30.5 exceeds 26.9, so the table
-            ' goes to (11.34, 3).
+            ' goes to (2, 3).
             If LastY + RightColDef.Height.Value > footY Then
                 If LastX = startX1 Then
                     LastX = startX2
@@ -968,7 +967,7 @@ Public Class frmCompositeAnalysisReport
                     LastY = startY
                 End If
             End If
-            RightColDef.X = New C1.C1Preview.Unit(LastX, C1.C1Preview.UnitTypeEnum.Cm)
+            RightColDef.X = New C1.C1Preview.Unit(startX1, C1.C1Preview.UnitTypeEnum.Cm)
             RightColDef.Y = New C1.C1Preview.Unit(LastY, C1.C1Preview.UnitTypeEnum.Cm)
             ca_rpt.Body.Children.Add(RightColDef)
             ' The next table starts 1 cm below this one. A 3 cm table at Y 4 puts the weighted
