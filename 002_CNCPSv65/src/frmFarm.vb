@@ -339,7 +339,7 @@ Public Class frmFarm
                      "Net Milk Price (" & Settings.CurrencyUnits & perkgORlb() & ")"
                     ' A money cell left with non-numeric content ends the check here without
                     ' saving.
-                    If IsNumeric(FarmNewVal) = False Then
+                    If Not IsNothing(FarmNewVal) AndAlso IsNumeric(FarmNewVal) = False Then
                         Return "EXIT"
                     End If
             End Select
