@@ -194,7 +194,7 @@ Partial Public Class frmFeeds
         With fpFeeds.Sheets(0)
             ' Adds c+1 columns at the end when the composite and its ingredients would run past
             ' the sheet. Nested composites check again for their own columns.
-            If .Columns.Count < col + c + 1 Then
+            If .Columns.Count < col + c + 2 Then
                 .Columns.Add(.Columns.Count, c + 1)
             End If
 
