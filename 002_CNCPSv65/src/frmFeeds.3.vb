@@ -678,9 +678,9 @@ Partial Public Class frmFeeds
             ' the last row (132).
             RowNumber = RowNumber + 1
 
-            ' Column 0 is sized from the row header's first column using GetPreferredWidth instead
+            ' Column 0 is sized from its own label text using GetPreferredWidth instead
             ' of a fixed number of pixels.
-            .Columns(0).Width = .RowHeader.Columns(0).GetPreferredWidth()
+            .Columns(0).Width = .Columns(0).GetPreferredWidth()
             ' Locking column 0 keeps the labels from being edited in the grid, since they live in
             ' a normal data column and not in the row header.
             .Columns(0).Locked = True
