@@ -534,6 +534,7 @@ Partial Public Class frmFeeds
     ''' Feed_Rename for prompting and validation.
     ''' </summary>
     Private Sub mnuRenameFeed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmRenameFeed.Click
+        If sender Is tsmRenameFeed Then Exit Sub
         Dim FeedID As String = CType(sender, ToolStripMenuItem).Text
         Dim Splitter() As Char = {"-"}
         Dim sNames() As String = FeedID.Split(Splitter)
@@ -549,6 +550,7 @@ Partial Public Class frmFeeds
     ''' block re-enables them even when the transfer throws, and the exception's message is shown.
     ''' </summary>
     Private Sub mnuTransferFeed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmTransferFeedToUFL.Click
+        If sender Is tsmTransferFeedToUFL Then Exit Sub
         Dim msg As String
         Dim FeedID As String = CType(sender, ToolStripMenuItem).Text
         Dim Splitter() As Char = {"-"}
