@@ -251,6 +251,7 @@ Partial Public Class frmFeeds
         Dim answer As MsgBoxResult
         Dim FeedIDsNotDeleted As New ArrayList
 
+        Srcs = Nothing
         dlgDMF = New frmDeleteMultipleFeeds
         dlgDMF.ShowDialog()
 
@@ -314,7 +315,7 @@ Partial Public Class frmFeeds
         delFndID = GetFeedID(Name, Source, SourceID)
         fdid = ""
         Feeds_holdVal = Nothing
-        Me.fpFeeds.EditingControl.Text = ""
+        If Me.fpFeeds.EditingControl IsNot Nothing Then Me.fpFeeds.EditingControl.Text = ""
         With fpFeeds.Sheets(0)
             If .ColumnCount > 0 Then
                 ' Scanning starts at column 1; column 0 is never examined or removed.
