@@ -56,8 +56,9 @@ Public Class frmGrpCompReport
                     End Try
 
                     If tmpRecipe IsNot Nothing Then
-                        chkGroups.Items.Add(tmpStr, Checked)
-                        If Checked Then numChecked += 1
+                        Dim isChecked As Boolean = Checked AndAlso numChecked < 6
+                        chkGroups.Items.Add(tmpStr, isChecked)
+                        If isChecked Then numChecked += 1
                     End If
                 Next
 
