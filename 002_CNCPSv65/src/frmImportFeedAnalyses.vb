@@ -227,7 +227,7 @@ Public Class frmImportFeedAnalyses
 
         With fpFeedData.Sheets(0)
             For ValNum As Integer = 0 To FdVals.Count - 1
-                FdVal = .Cells(ValNum, 0).Value
+                FdVal = Convert.ToSingle(.Cells(ValNum, 0).Value, Globalization.CultureInfo.InvariantCulture)
                 CurFdVal = GetFeedValFromTag(FeedID, CType(FdVals(ValNum), FdImportVal).Component)
                 ' A current value of 0 gives Infinity (or NaN when the lab value is also 0), and
                 ' both show as N/A. For example, lab 12 against current 10 gives (12 - 10) / 10 *
@@ -363,7 +363,9 @@ Public Class frmImportFeedAnalyses
             End If
         Next
         ' Setting SelectedIndex raises the farm-feed handler, which fills the comparison columns
-        ' when a match was found. With -1, Text is empty and that handler exits.
+        ' when a match was found. With -1, Text is empty and that handler exits. The selection is
+        ' cleared first so that re-selecting the same farm feed still raises the handler.
+        cboFarmFeed.SelectedIndex = -1
         cboFarmFeed.SelectedIndex = FeedIndex
 
         Call AdjustForm()
@@ -415,6 +417,8 @@ Public Class frmImportFeedAnalyses
         MsgBox("Transfer Complete", MsgBoxStyle.Information, "Import Feed Analyses")
         ' SetUp rebuilds both lists, hides the farm controls and the transfer button, and clears
         ' the lab selection, so each transfer starts from a fresh choice.
+        SampleID = ""
+        SampleDate = ""
         Call SetUp()
     End Sub
 
