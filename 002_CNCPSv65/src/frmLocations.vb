@@ -461,6 +461,7 @@ Public Class frmLocations
         Dim NewLocName As String = ""
         Dim x As Integer = 2
         Dim b As Boolean = False
+        Dim SourceName As String = LocationName
 
         If InStr(LocationName, "Copy of ") = 1 Then
             ' "Copy of " is 8 characters long, so Mid from position 9 keeps everything after it.
@@ -469,7 +470,9 @@ Public Class frmLocations
 
         If LocationName.EndsWith(")") Then
             Dim position As Integer = LocationName.LastIndexOf(" (")
-            LocationName = LocationName.Remove(position)
+            If position >= 0 Then
+                LocationName = LocationName.Remove(position)
+            End If
         End If
 
         If Farm.LocationNames.Contains("Copy of " & LocationName) Then
@@ -487,9 +490,9 @@ Public Class frmLocations
         End If
 
         If NewLocName <> "" Then
-            ' The new clsLocation is built from the location stored under the stripped name, and
+            ' The new clsLocation is built from the location being copied, and
             ' carries the new name.
-            Dim location As clsLocation = New clsLocation(Farm.Locations(LocationName), NewLocName)
+            Dim location As clsLocation = New clsLocation(Farm.Locations(SourceName), NewLocName)
             CreateLocation(NewLocName, location)
         End If
 
@@ -689,9 +692,10 @@ Public Class frmLocations
             If newVal = holdVal Then
                 Return "OK"
             End If
-        ElseIf Not (IsNumeric(newVal) And IsNumeric(holdVal)) Then
+        ElseIf CStr(newVal) = CStr(holdVal) Then
             Return "OK"
         End If
+        If IsNothing(newVal) Then Return "This value cannot be blank."
 
         ' Apostrophes are refused for every attribute before EditLocation is called.
         If CStr(newVal).Contains("'") Then
