@@ -741,6 +741,9 @@ Public Class frmMain
         '                  to the user in the status bar.
         '------------------------------------------------
 
+        'Set the new state to "in progress" before any repaint lets the timer run
+        InProgress = True
+
         'First place the message onto the status bar
         tssl_Message.Text = msg
         ' The message label is made visible in case it was hidden, so the text shows before any
@@ -904,20 +907,19 @@ Public Class frmMain
             ' Without a closing message, the label is simply cleared.
             tssl_Message.Text = ""
         Else
-            ' The closing message is written, then held briefly by the empty loop below before
-            ' being cleared.
+            ' The closing message is written and left on the label until the next SetStatusBar
+            ' call clears it.
             tssl_Message.Text = closingMsg
 
             'Pause for a moment
             For k = 0 To 5000
 
             Next
-            ' The message label always ends empty, with or without a closing message, so the next
-            ' SetStatusBar call starts from a blank label.
-            tssl_Message.Text = ""
+            ' The next SetStatusBar call, once InProgress is cleared, empties the label because
+            ' the bar is back at zero.
         End If
 
-        ' Lets the cleared label and hidden bar repaint before the caller continues.
+        ' Lets the label and hidden bar repaint before the caller continues.
         Application.DoEvents()
 
         'Reset the "in progress" status
