@@ -571,7 +571,7 @@ Public Class frmOptimizer
             SettingUp = True
 
             ' temporarily set the cells to their internal values
-            fpConstraints.Sheets(1).Cells(Row, 3).Value = DisplayPerTon(fc.Cost)
+            fpConstraints.Sheets(1).Cells(Row, 2).Value = DisplayPerTon(fc.Cost)
             fpConstraints.Sheets(1).Cells(Row, 3).Value = DisplayWeight(fc.Min)
             fpConstraints.Sheets(1).Cells(Row, 4).Value = DisplayWeight(fc.Max)
 
@@ -914,6 +914,7 @@ No_Good:
                 Else
                     ' PerformClick runs btnOptimize_Click before the code below continues.
                     Call btnOptimize.PerformClick()
+                    GoTo ByeNow
                 End If
             End If
         Else
@@ -923,15 +924,16 @@ No_Good:
                 GoTo ByeNow
             Else
                 Call btnOptimize.PerformClick()
+                GoTo ByeNow
             End If
         End If
 
-        ' After a Yes the results form is opened even if the run found no rations.
+        ' Reached only when rations already exist; after a run the Update handler shows them.
         If Not C Is Nothing And Not Opt Is Nothing Then
             Call OpCenter.ShowOptimizerResultsForm(C, Opt)
         End If
 
-' Shared exit for both No answers.
+' Shared exit for both No answers and after a run.
 ByeNow:
         Exit Sub
 
@@ -1189,7 +1191,11 @@ ByeNow:
             If C.PredDMI < C.PredDMI_NRC Then
                 nc.Base = C.PredDMI
             Else
-                nc.Base = C.PredDMI_NRC
+                If C.PredDMI_NRC <> 0 Then
+                    nc.Base = C.PredDMI_NRC
+                Else
+                    nc.Base = C.PredDMI
+                End If
             End If
             Opt.NCs(0) = nc
             fpConstraints.Sheets(0).Cells(0, 2).Value = Format(DisplayWeight(Opt.NCs(0).Base), "0.00")
