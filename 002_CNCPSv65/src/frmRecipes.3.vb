@@ -657,6 +657,7 @@ Partial Public Class frmRecipes
         panRecipe.Width = 1.1 * (X + SystemInformation.VerticalScrollBarWidth)
         ' ExtendColumn runs last, after the column widths and the panel width have been set.
         ExtendColumn(fpRecipe, 0, 0)
+        fpRecipe.ResumeLayout()
 
         ' The flag is cleared only after every size change is done.
         resizingGrid = False
