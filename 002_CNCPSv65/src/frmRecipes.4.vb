@@ -110,7 +110,7 @@ Partial Public Class frmRecipes
 
     ''' <summary>
     ''' Returns "" without evaluating when either name is blank, "OK" on success, or the exception
-    ''' message on failure; the callers in this class ignore the result.
+    ''' message on failure, which is also shown; the callers in this class ignore the result.
     ''' </summary>
     Public Function EvaluateCattle(ByVal LocationName As String, ByVal CattleName As String) As String
         'We need to evaluate the current animal 1st...
@@ -122,6 +122,7 @@ Partial Public Class frmRecipes
             Farm.Locations(LocationName).Cattle(CattleName).Evaluate()
             Return "OK"
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, "Evaluation Error")
             Return ex.Message
         End Try
 
@@ -372,7 +373,7 @@ Partial Public Class frmRecipes
 
         curRecipe = CType(cboRecipe.SelectedItem, String)
 
-        SetUpFedToList(curRecipe)
+        SetUpFedToList(curRecipe, curLocation, curCattle)
 
         If FedToLocation.Count > 0 Then
             i = -1
@@ -545,6 +546,7 @@ Partial Public Class frmRecipes
         End If
 
         fpRecipe.SuspendLayout()
+        Try
 
         ' Column 1 sets weight only, column 2 sets neither flag, column 3 sets both and column 4
         ' sets percent only; any other column leaves both False and is handled like column 2.
@@ -565,7 +567,6 @@ Partial Public Class frmRecipes
 
         If CSng(fpRecipe.ActiveSheet.ActiveCell.Value) = holdVal Then
             Input_Check = "EXIT"
-            fpRecipe.ResumeLayout()
             Exit Function
         End If
 
@@ -672,6 +673,7 @@ Partial Public Class frmRecipes
                     ' unitless; for example, an old total of 20 edited to 25 gives 1.25, and a
                     ' TotalDMFed of 16 becomes 20.
                     oldDMtotal = RetrieveWeight(holdVal)
+                    If oldDMtotal = 0.0 Then Return "EXIT"
                     newDMtotal = intSelectedAmt
                     percentage = newDMtotal / oldDMtotal
                     curTDMF = Farm.Locations(curLocation).Cattle(curCattle).TotalDMFed
@@ -711,6 +713,9 @@ Partial Public Class frmRecipes
 
         ' Reached only when the edit was applied without an exception.
         Return "OK"
+        Finally
+            fpRecipe.ResumeLayout()
+        End Try
     End Function
 
     ''' <summary>
