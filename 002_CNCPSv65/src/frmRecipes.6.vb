@@ -34,7 +34,7 @@ Partial Public Class frmRecipes
         With Sheet
             ' Clears data using the sheet's current size, before the fixed size below is applied,
             ' so values from a summary shown earlier do not carry over.
-            .ClearRange(0, 0, .Rows.Count - 1, .Columns.Count - 1, True)
+            .ClearRange(0, 0, .Rows.Count, .Columns.Count, True)
         End With
 
         'set up form
