@@ -268,7 +268,7 @@ RecipeError:
             ' the last argument is False.
             For i = 0 To fpSumResults.Sheets.Count - 1
                 With fpSumResults.Sheets(i)
-                    .ClearRange(0, 0, .Rows.Count - 1, .Columns.Count - 1, False)
+                    .ClearRange(0, 0, .Rows.Count, .Columns.Count, False)
                 End With
             Next
             fpSumResults.Visible = True
