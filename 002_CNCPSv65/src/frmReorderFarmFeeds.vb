@@ -124,8 +124,7 @@ Public Class frmReorderFarmFeeds
 
     ''' <summary>
     ''' Builds the new order by walking positions 1 to N. Each position is taken from the row that
-    ''' holds it until the first unused position is met. After that, every later position goes to
-    ''' the next row with a blank position in grid order.
+    ''' holds it; an unused position goes to the next row with a blank position in grid order.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
@@ -157,9 +156,15 @@ Public Class frmReorderFarmFeeds
                     Next
                     'if FAM not in position enter next available positions
                     If Not inPos Then
-                        ' From here on the else branch fills every remaining position from blank
-                        ' rows; for rows A=2, B blank, C=1, D blank the order becomes C, A, B, D.
+                        ' Once no row holds a higher position, the else branch fills every remaining
+                        ' position from blank rows; for rows A=2, B blank, C=1, D blank the order
+                        ' becomes C, A, B, D.
                         pos = True
+                        For r = 0 To .Rows.Count - 1
+                            If .Cells(r, 1).Text <> "" AndAlso .Cells(r, 1).Value > f + 1 Then
+                                pos = False
+                            End If
+                        Next
                         For i = 0 To .Rows.Count - 1
                             If .Cells(i, 1).Text = "" Then
                                 cSelFeeds.Add(.Cells(i, 0).Text)
