@@ -80,7 +80,7 @@ Public Class frmReorderRecipeFeeds
         ' Both values must be set first. With no name or no feeds, the dialog closes without
         ' building the grid.
         If (RecipeName = "" Or RecipeFeeds.Count <= 0) Then
-            Me.Close()
+            If Me.IsHandleCreated Then Me.Close()
             Exit Sub
         End If
 
@@ -156,6 +156,10 @@ Public Class frmReorderRecipeFeeds
         btnCancel.Text = "Cancel"
     End Sub
 
+    Private Sub frmReorderRecipeFeeds_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        If (RecipeName = "" Or RecipeFeeds.Count <= 0) Then Me.Close()
+    End Sub
+
 #End Region
 
 #Region "Spread Events and Routines"
@@ -227,7 +231,7 @@ Public Class frmReorderRecipeFeeds
                     Next FoundY
 
                     ' The first position nobody chose switches to fill mode: from then on each
-                    ' slot takes the first row still blank, top to bottom. Example: three feeds
+                    ' slot no row claims takes the first row still blank, top to bottom. Example: three feeds
                     ' with only the third row set to 1 give the order row 3, row 1, row 2.
                     If FoundFeed = False Then
                         FoundAll = True
@@ -246,15 +250,27 @@ Public Class frmReorderRecipeFeeds
                     End If
 
                 Else
-                    'Once we get here, all the rest of the feeds will be assigned in order at the top
+                    'Positions the user set still go to their own slot
+                    FoundFeed = False
                     For FoundY = 0 To .Rows.Count - 1
-                        If .Cells(FoundY, 1).Text = "" Then
+                        If .Cells(FoundY, 1).Value = FoundX + 1 Then
                             newFeeds.Add(.Cells(FoundY, 0).Text)
                             newXVals.Add(FoundX)
-                            .Cells(FoundY, 1).Text = FoundX + 1
+                            FoundFeed = True
                             Exit For
                         End If
                     Next FoundY
+                    'Any other slot is assigned the first blank row from the top
+                    If FoundFeed = False Then
+                        For FoundY = 0 To .Rows.Count - 1
+                            If .Cells(FoundY, 1).Text = "" Then
+                                newFeeds.Add(.Cells(FoundY, 0).Text)
+                                newXVals.Add(FoundX)
+                                .Cells(FoundY, 1).Text = FoundX + 1
+                                Exit For
+                            End If
+                        Next FoundY
+                    End If
                 End If
             Next FoundX
         End With
