@@ -34,7 +34,7 @@ Partial Class frmSplashScreen
         Me.lblVersion.BackColor = System.Drawing.Color.Transparent
         Me.lblVersion.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblVersion.ForeColor = System.Drawing.Color.White
-        Me.lblVersion.Location = New System.Drawing.Point(12, 640)
+        Me.lblVersion.Location = New System.Drawing.Point(12, 596)
         Me.lblVersion.Margin = New System.Windows.Forms.Padding(0)
         Me.lblVersion.Name = "lblVersion"
         Me.lblVersion.Size = New System.Drawing.Size(348, 25)
