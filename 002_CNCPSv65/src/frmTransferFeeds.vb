@@ -309,6 +309,7 @@ Public Class frmTransferFeeds
         Try
             FeedReader = FeedCommand.ExecuteReader
         Catch ex As Exception
+            FeedConnection.Close()
             Throw New ApplicationException("Load Feeds Error:  " & ex.Message)
         End Try
 
@@ -317,6 +318,7 @@ Public Class frmTransferFeeds
         AnID = New FarPoint.Win.Spread.CellType.CheckBoxCellType
         AnID.ThreeState = False
 
+        Try
         Do While FeedReader.Read
             Source = CStr(FeedReader("Source"))
             SourceID = CStr(FeedReader("SourceID"))
@@ -338,6 +340,11 @@ Public Class frmTransferFeeds
             BasePrices.Add(BasePrice)
             ComboFeeds.Add(line)
         Loop
+        Catch
+            FeedReader.Close()
+            FeedConnection.Close()
+            Throw
+        End Try
 
         FeedReader.Close()
         FeedCommand.Dispose()
