@@ -152,32 +152,43 @@ Module mod_v_6_5_Rate_Calculations
         CmnCmd = "SPECIAL>LOADMODEL|" & RC_FileName
         ret = vensim_command(CmnCmd)
         ret = vensim_be_quiet(1)
+        ' A failed command or a missing output returns -1, the kd form's mark for no result.
         Try
             CmnCmd = "SIMULATE>OPTPARM|" & VOC_FileName
             ret = vensim_command(CmnCmd)
+            If ret = 0 Then Return -1
         Catch ex As Exception
+            Return -1
         End Try
         Try
             CmnCmd = "SIMULATE>PAYOFF|" & VPD_FileName
             ret = vensim_command(CmnCmd)
+            If ret = 0 Then Return -1
         Catch ex As Exception
+            Return -1
         End Try
 
         Try
             CmnCmd = "SIMULATE>RUNNAME|" & VDF_FileName
             ret = vensim_command(CmnCmd)
+            If ret = 0 Then Return -1
         Catch ex As Exception
+            Return -1
         End Try
         Try
             CmnCmd = "SPECIAL>CLEARRUNS|"
             ret = vensim_command(CmnCmd)
+            If ret = 0 Then Return -1
         Catch ex As Exception
+            Return -1
         End Try
 
         Try
             CmnCmd = "MENU>RUN_OPTIMIZE|O"
             ret = vensim_command(CmnCmd)
+            If ret = 0 Then Return -1
         Catch ex As Exception
+            Return -1
         End Try
 
         'Get Outputs
@@ -190,10 +201,12 @@ Module mod_v_6_5_Rate_Calculations
 
         CmnCmd = "iNDF 1r"
         vecCnt = vensim_get_data(VDF_FileName, CmnCmd, "time", vecvals(1), timevals(1), 100)
+        If vecCnt <= 0 Then Return -1
         iNDF = vecvals(1)
 
         CmnCmd = "kd"
         vecCnt = vensim_get_data(VDF_FileName, CmnCmd, "time", vecvals(1), timevals(1), 100)
+        If vecCnt <= 0 Then Return -1
         kd_result = vecvals(1)
         Return kd_result * 100
     End Function
