@@ -30,6 +30,14 @@ Namespace Global.System.Data.OleDb
             _Connection = connection
         End Sub
 
+        ''' <summary>
+        ''' SQLite runs every command on the connection inside its open transaction, so the
+        ''' transaction needs no keeping here.
+        ''' </summary>
+        Public Sub New(ByVal cmdText As String, ByVal connection As OleDbConnection, ByVal transaction As OleDbTransaction)
+            Me.New(cmdText, connection)
+        End Sub
+
 #End Region
 
 #Region " Properties "

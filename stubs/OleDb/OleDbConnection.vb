@@ -84,6 +84,14 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         ''' <summary>
+        ''' Starts a transaction on the open connection; the commands run on it until Commit or
+        ''' Rollback belong to it.
+        ''' </summary>
+        Public Function BeginTransaction() As OleDbTransaction
+            Return New OleDbTransaction(_Sqlite.BeginTransaction())
+        End Function
+
+        ''' <summary>
         ''' Closing a closed connection does nothing, as with OleDb.
         ''' </summary>
         Public Sub Close()
