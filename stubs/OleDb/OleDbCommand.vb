@@ -16,6 +16,7 @@ Namespace Global.System.Data.OleDb
 
         Private _CommandText As String = ""
         Private _Connection As OleDbConnection
+        Private _Transaction As OleDbTransaction
         Private ReadOnly _Parameters As New OleDbParameterCollection
 
 #End Region
@@ -30,12 +31,9 @@ Namespace Global.System.Data.OleDb
             _Connection = connection
         End Sub
 
-        ''' <summary>
-        ''' SQLite runs every command on the connection inside its open transaction, so the
-        ''' transaction needs no keeping here.
-        ''' </summary>
         Public Sub New(ByVal cmdText As String, ByVal connection As OleDbConnection, ByVal transaction As OleDbTransaction)
             Me.New(cmdText, connection)
+            _Transaction = transaction
         End Sub
 
 #End Region
@@ -57,6 +55,19 @@ Namespace Global.System.Data.OleDb
             End Get
             Set(ByVal value As OleDbConnection)
                 _Connection = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' A transaction that has ended reads as Nothing, as with OleDb.
+        ''' </summary>
+        Public Property Transaction() As OleDbTransaction
+            Get
+                If _Transaction IsNot Nothing AndAlso _Transaction.Connection Is Nothing Then _Transaction = Nothing
+                Return _Transaction
+            End Get
+            Set(ByVal value As OleDbTransaction)
+                _Transaction = value
             End Set
         End Property
 
@@ -116,6 +127,14 @@ Namespace Global.System.Data.OleDb
         Private Function Prepare(ByVal method As String) As SqliteCommand
             If _Connection Is Nothing OrElse _Connection.State <> ConnectionState.Open Then
                 Throw New InvalidOperationException(method & " requires an open and available Connection. The connection's current state is closed.")
+            End If
+            ' SQLite would run the command inside the connection's transaction anyway; OleDb
+            ' refuses a command that is not given the connection's transaction, and so does this.
+            If Transaction IsNot _Connection.Transaction Then
+                If Transaction Is Nothing Then
+                    Throw New InvalidOperationException(method & " requires the command to have a transaction when the connection assigned to the command is in a pending local transaction.  The Transaction property of the command has not been initialized.")
+                End If
+                Throw New InvalidOperationException("The transaction is either not associated with the current connection or has been completed.")
             End If
             Dim cmd As New SqliteCommand(JetSql.Translate(_CommandText), _Connection.Sqlite)
             For Each p As OleDbParameter In _Parameters.Items

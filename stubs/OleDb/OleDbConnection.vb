@@ -15,6 +15,7 @@ Namespace Global.System.Data.OleDb
 
         Private ReadOnly _ConnectionString As String
         Private _Sqlite As SqliteConnection
+        Private _Transaction As OleDbTransaction
 
 #End Region
 
@@ -41,6 +42,18 @@ Namespace Global.System.Data.OleDb
             Get
                 Return _Sqlite
             End Get
+        End Property
+
+        ''' <summary>
+        ''' The transaction begun on the connection and not yet ended; Nothing when there is none.
+        ''' </summary>
+        Friend Property Transaction() As OleDbTransaction
+            Get
+                Return _Transaction
+            End Get
+            Set(ByVal value As OleDbTransaction)
+                _Transaction = value
+            End Set
         End Property
 
 #End Region
@@ -84,18 +97,27 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         ''' <summary>
-        ''' Starts a transaction on the open connection; the commands run on it until Commit or
-        ''' Rollback belong to it.
+        ''' Starts a transaction on the open connection; until Commit or Rollback every command
+        ''' run on the connection must be given it, as with OleDb, and a second one can't be begun.
         ''' </summary>
         Public Function BeginTransaction() As OleDbTransaction
-            Return New OleDbTransaction(_Sqlite.BeginTransaction())
+            If _Sqlite Is Nothing Then
+                Throw New InvalidOperationException("BeginTransaction requires an open and available Connection. The connection's current state is closed.")
+            End If
+            If _Transaction IsNot Nothing Then
+                Throw New InvalidOperationException("OleDbConnection does not support parallel transactions.")
+            End If
+            _Transaction = New OleDbTransaction(Me, _Sqlite.BeginTransaction())
+            Return _Transaction
         End Function
 
         ''' <summary>
-        ''' Closing a closed connection does nothing, as with OleDb.
+        ''' Closing a closed connection does nothing, as with OleDb. Closing undoes a transaction
+        ''' still open on the connection.
         ''' </summary>
         Public Sub Close()
             If _Sqlite Is Nothing Then Exit Sub
+            If _Transaction IsNot Nothing Then _Transaction.Complete()
             _Sqlite.Dispose()
             _Sqlite = Nothing
         End Sub
