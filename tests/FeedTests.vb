@@ -253,6 +253,21 @@ Public Class FeedTests
         Assert.Equal(9.6F, CType(CNCPS_Main.Farm.Recipes("Lactation TMR").Feeds(0), clsFeed).CP)
     End Sub
 
+    ''' <summary>Job 9: a feed whose save fails part way keeps its stored rows.</summary>
+    <Fact>
+    Public Sub FeedSave_RefusedByTheDatabase_LeavesTheStoredFeedWhole()
+        NewFarmWithFeeds()
+        Dim Fd As clsFeed = CType(CNCPS_Main.Farm.Feeds(Silage), clsFeed)
+        Fd.CP = 9.6F
+        ' The last of the four inserts is refused: a value that is not a number.
+        Fd.RUN_Ross = Single.NaN
+
+        Assert.Throws(Of ApplicationException)(Sub() DatabaseOperations.FarmDB_Add_SingletonFeed(Fd))
+
+        Assert.Equal(8.8, CDbl(FarmFileValue("SELECT CP AS V FROM FeedData2 WHERE SourceID = ? AND FeedName = ?", "1", "Corn Silage Normal")), 4)
+        Assert.Equal(1, CInt(FarmFileValue("SELECT count(*) AS V FROM FeedData4 WHERE SourceID = ? AND FeedName = ?", "1", "Corn Silage Normal")))
+    End Sub
+
     ''' <summary>The Feeds window shows a composite's lignin as a share of DM from its NDF.</summary>
     <Fact>
     Public Sub FeedsWindow_CompositeColumn_ShowsLigninOnADryMatterBasis()
