@@ -11,9 +11,9 @@ Partial Module DatabaseOperations
 	''' the feed's fields back, split across the same four tables. Text fields travel as positional
 	''' OLE DB parameters, while every numeric field is spliced into the SQL text. Each step is its
 	''' own command inside one transaction, so if any step throws, the deletes and any inserts before
-	''' it are rolled back.
+	''' it are rolled back. Given a transaction, the steps run in it and the caller ends it.
 	''' </summary>
-	Public Sub FarmDB_Add_SingletonFeed(ByVal newFd As clsFeed)
+	Public Sub FarmDB_Add_SingletonFeed(ByVal newFd As clsFeed, Optional ByVal ownerTx As OleDbTransaction = Nothing)
 		' Each command variable is used twice: first for the DELETE on its table, then,
 		' re-created, for the INSERT into the same table. The SQL string variables are reused the
 		' same way.
@@ -35,7 +35,7 @@ Partial Module DatabaseOperations
 		If Sim_CN.State = ConnectionState.Closed Then
 			Sim_CN.Open()
 		End If
-		Dim tx As OleDbTransaction = Sim_CN.BeginTransaction()
+		Dim tx As OleDbTransaction = If(ownerTx, Sim_CN.BeginTransaction())
 		Try
 
 		' OLE DB binds parameters by position, not by name, so the three values must be added in
@@ -226,16 +226,16 @@ Partial Module DatabaseOperations
 		Catch ex As Exception
 			Throw New ApplicationException("Error: " & ex.Message)
 		End Try
-		tx.Commit()
+		If ownerTx Is Nothing Then tx.Commit()
 		Catch
-			tx.Rollback()
+			If ownerTx Is Nothing Then tx.Rollback()
 			Throw
 		Finally
 			If cmd1 IsNot Nothing Then cmd1.Dispose()
 			If cmd2 IsNot Nothing Then cmd2.Dispose()
 			If cmd3 IsNot Nothing Then cmd3.Dispose()
 			If cmd4 IsNot Nothing Then cmd4.Dispose()
-			tx.Dispose()
+			If ownerTx Is Nothing Then tx.Dispose()
 		End Try
 
 		' Only the local command references are cleared; Sim_CN stays open after the sub returns.
