@@ -14,9 +14,10 @@ Partial Module DatabaseOperations
     ''' another on the shared connection Sim_CN, which is opened here if it is closed and is left
     ''' open afterwards. The deletes must come before the inserts, because the inserts write the
     ''' same six key values. All eight statements run in one transaction, so if a step fails, the
-    ''' deletes and inserts that already finished are rolled back.
+    ''' deletes and inserts that already finished are rolled back. Given a transaction, they run in it
+    ''' and the caller ends it.
     ''' </summary>
-    Public Sub FarmDB_Add_CompositeSingletonFeed(ByVal Source As String, ByVal SourceID As String, ByVal CompositeName As String, ByVal newFd As CNCPS_Class_Library.clsFeed)
+    Public Sub FarmDB_Add_CompositeSingletonFeed(ByVal Source As String, ByVal SourceID As String, ByVal CompositeName As String, ByVal newFd As CNCPS_Class_Library.clsFeed, Optional ByVal ownerTx As OleDbTransaction = Nothing)
         ' Each table gets one SQL string and one command variable. Each pair is used twice: first
         ' for that table's delete and later for its insert, so the variable holds a different
         ' command after the inserts start.
@@ -42,7 +43,7 @@ Partial Module DatabaseOperations
         ' as it is. This method never closes the connection, so the caller keeps ownership of it
         ' and of its lifetime.
         If (Sim_CN.State = ConnectionState.Closed) Then Sim_CN.Open()
-        trans = Sim_CN.BeginTransaction()
+        trans = If(ownerTx, Sim_CN.BeginTransaction())
         Try
 
         ' Inside the With block a leading dot reads a property of newFd. So .Source and .SourceID
@@ -269,17 +270,17 @@ Partial Module DatabaseOperations
                 Throw New ApplicationException("Error: " & ex.Message)
             End Try
 
-            trans.Commit()
+            If ownerTx Is Nothing Then trans.Commit()
         End With
         Catch
-            trans.Rollback()
+            If ownerTx Is Nothing Then trans.Rollback()
             Throw
         Finally
             If CMD1 IsNot Nothing Then CMD1.Dispose()
             If CMD2 IsNot Nothing Then CMD2.Dispose()
             If CMD3 IsNot Nothing Then CMD3.Dispose()
             If CMD4 IsNot Nothing Then CMD4.Dispose()
-            trans.Dispose()
+            If ownerTx Is Nothing Then trans.Dispose()
         End Try
         ' Clears the four local references after the With block. Each was last assigned an insert
         ' command that was disposed once it had run.
