@@ -199,6 +199,10 @@ Partial Module DatabaseOperations
 
         Dim command As OleDbCommand
         Dim SQLText As String
+        ' The FarmFeeds row and the feed's data are written in one transaction, so a failure
+        ' anywhere leaves the feed as it was stored.
+        Dim tx As OleDbTransaction = Sim_CN.BeginTransaction()
+        Try
 
         ' Only clsFeed and clsComposite are handled; any other object, including Nothing, passes
         ' through both branches and nothing is written.
@@ -209,7 +213,7 @@ Partial Module DatabaseOperations
             SQLText = "DELETE FROM FarmFeeds WHERE Source = ? AND SourceID = ? AND FeedName = ?"
             ' Source, SourceID and FeedName together identify a farm feed, so adding the same feed
             ' again replaces its row instead of duplicating it.
-            command = New OleDbCommand(SQLText, Sim_CN)
+            command = New OleDbCommand(SQLText, Sim_CN, tx)
             AddSqlParameter(command, newSingletonFd.Source)
             AddSqlParameter(command, newSingletonFd.SourceID)
             AddSqlParameter(command, newSingletonFd.Name)
@@ -223,7 +227,7 @@ Partial Module DatabaseOperations
                 SQLText = "INSERT INTO FarmFeeds (Source, SourceID, FeedName, FdIndex, IsComposite) VALUES (?, ?, ?, ?, ?)"
             End If
 
-            command = New OleDbCommand(SQLText, Sim_CN)
+            command = New OleDbCommand(SQLText, Sim_CN, tx)
             AddSqlParameter(command, newSingletonFd.Source)
             AddSqlParameter(command, newSingletonFd.SourceID)
             AddSqlParameter(command, newSingletonFd.Name)
@@ -244,14 +248,14 @@ Partial Module DatabaseOperations
 
             ' The feed's own data is saved only after its FarmFeeds row has been inserted
             ' successfully, because a failed insert throws first.
-            FarmDB_Add_SingletonFeed(CType(newFd, clsFeed))
+            FarmDB_Add_SingletonFeed(CType(newFd, clsFeed), tx)
 
         ElseIf TypeOf newFd Is clsComposite Then
             Dim newCompFd As clsComposite = CType(newFd, clsComposite)
 
             'Delete feed FDdata from  database if it is already present
             SQLText = "DELETE FROM FarmFeeds WHERE Source = ? AND SourceID = ? AND FeedName = ?"
-            command = New OleDbCommand(SQLText, Sim_CN)
+            command = New OleDbCommand(SQLText, Sim_CN, tx)
             AddSqlParameter(command, newCompFd.Source)
             AddSqlParameter(command, newCompFd.SourceID)
             AddSqlParameter(command, newCompFd.Name)
@@ -260,7 +264,7 @@ Partial Module DatabaseOperations
             ' Unlike a single feed, a composite always writes PWD, so an empty password is stored
             ' as an empty string.
             SQLText = "INSERT INTO FarmFeeds (Source, SourceID, FeedName, FdIndex, IsComposite, PWD) VALUES (?, ?, ?, ?, ?, ?)"
-            command = New OleDbCommand(SQLText, Sim_CN)
+            command = New OleDbCommand(SQLText, Sim_CN, tx)
             AddSqlParameter(command, newCompFd.Source)
             AddSqlParameter(command, newCompFd.SourceID)
             AddSqlParameter(command, newCompFd.Name)
@@ -276,10 +280,15 @@ Partial Module DatabaseOperations
 
             ' FarmDB_Add_CompositeFeed rewrites the composite's ingredient rows and recurses into
             ' any nested composites.
-            FarmDB_Add_CompositeFeed(CType(newFd, clsComposite))
+            FarmDB_Add_CompositeFeed(CType(newFd, clsComposite), tx)
 
             newCompFd = Nothing
         End If
+        tx.Commit()
+        Catch
+            tx.Rollback()
+            Throw
+        End Try
     End Sub
 
 #End Region
@@ -289,11 +298,15 @@ Partial Module DatabaseOperations
     ''' <summary>
     ''' Adds composite feed to farm database
     ''' </summary>
-    Public Sub FarmDB_Add_CompositeFeed(ByVal Comp As clsComposite)
+    Public Sub FarmDB_Add_CompositeFeed(ByVal Comp As clsComposite, Optional ByVal ownerTx As OleDbTransaction = Nothing)
         If Sim_CN.State = ConnectionState.Closed Then Sim_CN.Open()
 
         Dim command As OleDbCommand
         Dim SQLText As String
+        ' All the composite's rows are written in one transaction, so a failure leaves it as it
+        ' was stored; given a transaction, they are written in it and the caller ends it.
+        Dim tx As OleDbTransaction = If(ownerTx, Sim_CN.BeginTransaction())
+        Try
 
         With Comp
             'Delete composite from database if it is already present
@@ -301,7 +314,7 @@ Partial Module DatabaseOperations
             ' All five tables are cleared for this composite's Source, SourceID and CompositeName
             ' before any ingredient rows are written, so saving the composite again replaces its
             ' ingredients rather than adding to them.
-            command = New OleDbCommand(SQLText, Sim_CN)
+            command = New OleDbCommand(SQLText, Sim_CN, tx)
             AddSqlParameter(command, .Source)
             AddSqlParameter(command, .SourceID)
             AddSqlParameter(command, .Name)
@@ -309,7 +322,7 @@ Partial Module DatabaseOperations
 
             'Delete composite feed data if it is already present
             SQLText = "DELETE FROM CompositeFeedData1 WHERE Source = ? AND SourceID = ? AND CompositeName = ?"
-            command = New OleDbCommand(SQLText, Sim_CN)
+            command = New OleDbCommand(SQLText, Sim_CN, tx)
             AddSqlParameter(command, .Source)
             AddSqlParameter(command, .SourceID)
             AddSqlParameter(command, .Name)
@@ -317,7 +330,7 @@ Partial Module DatabaseOperations
 
             'Delete composite feed data if it is already present
             SQLText = "DELETE FROM CompositeFeedData2 WHERE Source = ? AND SourceID = ? AND CompositeName = ?"
-            command = New OleDbCommand(SQLText, Sim_CN)
+            command = New OleDbCommand(SQLText, Sim_CN, tx)
             AddSqlParameter(command, .Source)
             AddSqlParameter(command, .SourceID)
             AddSqlParameter(command, .Name)
@@ -325,7 +338,7 @@ Partial Module DatabaseOperations
 
             'Delete composite feed data if it is already present
             SQLText = "DELETE FROM CompositeFeedData3 WHERE Source = ? AND SourceID = ? AND CompositeName = ?"
-            command = New OleDbCommand(SQLText, Sim_CN)
+            command = New OleDbCommand(SQLText, Sim_CN, tx)
             AddSqlParameter(command, .Source)
             AddSqlParameter(command, .SourceID)
             AddSqlParameter(command, .Name)
@@ -333,7 +346,7 @@ Partial Module DatabaseOperations
 
             'Delete composite feed data if it is already present
             SQLText = "DELETE FROM CompositeFeedData4 WHERE Source = ? AND SourceID = ? AND CompositeName = ?"
-            command = New OleDbCommand(SQLText, Sim_CN)
+            command = New OleDbCommand(SQLText, Sim_CN, tx)
             AddSqlParameter(command, .Source)
             AddSqlParameter(command, .SourceID)
             AddSqlParameter(command, .Name)
@@ -349,7 +362,7 @@ Partial Module DatabaseOperations
                     Else
                         SQLText = "INSERT INTO CompositeFeeds (Source, SourceID, CompositeName, FeedSource, FeedSourceID, FeedName, DMper, FdIndex, IsComposite) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?)"
                     End If
-                    command = New OleDbCommand(SQLText, Sim_CN)
+                    command = New OleDbCommand(SQLText, Sim_CN, tx)
                     AddSqlParameter(command, .Source)
                     AddSqlParameter(command, .SourceID)
                     AddSqlParameter(command, .Name)
@@ -366,7 +379,7 @@ Partial Module DatabaseOperations
 
                     ' A single ingredient's data is saved under the parent composite's key rather
                     ' than as a standalone farm feed.
-                    FarmDB_Add_CompositeSingletonFeed(.Source, .SourceID, .Name, CType(.Feeds(i), clsFeed))
+                    FarmDB_Add_CompositeSingletonFeed(.Source, .SourceID, .Name, CType(.Feeds(i), clsFeed), tx)
 
                 ElseIf TypeOf .Feeds(i) Is clsComposite Then
                     ' A nested composite gets the same CompositeFeeds row as a single feed, marked
@@ -376,7 +389,7 @@ Partial Module DatabaseOperations
                     Else
                         SQLText = "INSERT INTO CompositeFeeds (Source, SourceID, CompositeName, FeedSource, FeedSourceID, FeedName, DMper, FdIndex, IsComposite) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?)"
                     End If
-                    command = New OleDbCommand(SQLText, Sim_CN)
+                    command = New OleDbCommand(SQLText, Sim_CN, tx)
                     AddSqlParameter(command, .Source)
                     AddSqlParameter(command, .SourceID)
                     AddSqlParameter(command, .Name)
@@ -392,11 +405,16 @@ Partial Module DatabaseOperations
                     ' The recursion clears and rewrites the nested composite's rows under its own
                     ' Source, SourceID and Name. Its ingredients are therefore stored once under
                     ' that key, whatever parent it sits in.
-                    FarmDB_Add_CompositeFeed(CType(.Feeds(i), clsComposite))
+                    FarmDB_Add_CompositeFeed(CType(.Feeds(i), clsComposite), tx)
 
                 End If
             Next
         End With
+        If ownerTx Is Nothing Then tx.Commit()
+        Catch
+            If ownerTx Is Nothing Then tx.Rollback()
+            Throw
+        End Try
     End Sub
 
 #End Region
