@@ -278,20 +278,20 @@ Partial Module DatabaseOperations
         ' An unrecognised label leaves the database unchanged and raises no error.
         If fld = "" Then Exit Sub
 
-        ' A numeric Val is written as an invariant-culture single, even for text columns. For
+        ' A numeric Val for a number column is written as an invariant-culture single. For
         ' example, a Val of 21.5 for "Temperature (deg. C)" gives "UPDATE Locations SET Temp =
         ' 21.5 WHERE LocationName = ?".
-        If Not IsNumeric(Val) Then
+        If IsText OrElse Not IsNumeric(Val) Then
             CmdString = "UPDATE Locations SET " & fld & " = ? WHERE LocationName = ?"
         Else
             CmdString = "UPDATE Locations SET " & fld & " = " & CSng(Val).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE LocationName = ?"
         End If
 
         DBCmd = New OleDbCommand(CmdString, Sim_CN)
-        ' The value parameter is added only in the non-numeric placeholder case, so the location
-        ' name is always the last parameter bound. A text column takes the text, Storm Exposure
-        ' its "True" or "False" as a Boolean, and a number column a Single.
-        If Not IsNumeric(Val) Then DBCmd.Parameters.AddWithValue("?", If(IsText, CObj(If(CStr(Val), "")), If(fld = "StormExposure", CObj(CBool(Val)), CObj(CSng(Val)))))
+        ' The value parameter is added only in the text or non-numeric placeholder case, so the
+        ' location name is always the last parameter bound. A text column takes the text, Storm
+        ' Exposure its "True" or "False" as a Boolean, and a number column a Single.
+        If IsText OrElse Not IsNumeric(Val) Then DBCmd.Parameters.AddWithValue("?", If(IsText, CObj(If(CStr(Val), "")), If(fld = "StormExposure", CObj(CBool(Val)), CObj(CSng(Val)))))
         DBCmd.Parameters.AddWithValue("?", If(LocationName, ""))
         DBCmd.ExecuteNonQuery()
     End Sub
