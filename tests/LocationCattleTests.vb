@@ -49,6 +49,14 @@ Public Class LocationCattleTests
         Assert.Equal(5.0F, Heifers.Temp, 3)
         Assert.Equal(5.08F, Heifers.MudDepth, 2)
         Assert.Equal(18.0F, Heifers.HrsStanding)
+
+        ' A name of digits stays the same text in the file.
+        OpCenter.RenameLocation("Dry Lot Pen", "007")
+        Threading.Thread.Sleep(1100)
+        Saved = OpCenter.currentFarm
+        Restart()
+        OpCenter.LoadFarm(Saved)
+        Assert.Equal("007", CNCPS_Main.Farm.Locations("007").Cattle("Heifers").Location)
     End Sub
 
     <Fact>
