@@ -32,7 +32,7 @@ Partial Module DatabaseOperations
                 Var_String = "LocationName"
                 Val_In = "?"
             Case "Recipe Name", "RecipeName" 'changed to Recipe Name for clarity (06/22/07)
-                Var_String = "Recipe"
+                Var_String = "RecipeName"
                 Val_In = "?"
             Case "Solution Level"
                 Var_String = "SolutionLevel"
