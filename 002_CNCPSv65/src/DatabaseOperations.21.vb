@@ -14,8 +14,7 @@ Partial Module DatabaseOperations
         Dim Var_String, Input_St As String
         Dim SQL_Command As OleDbCommand
         ' Val_In is the text placed after "=" in the SET clause; labels for text columns replace
-        ' it with "?" so the value goes in as a parameter, but only the first branch of the second
-        ' Select reads it.
+        ' it with "?" so the value goes in as a parameter.
         Dim Val_In As String = CStr(Val)
 
         'make sure the Sim database is open
@@ -193,10 +192,10 @@ Partial Module DatabaseOperations
                 SQL_Command.Dispose()
             Case Else
                 Dim Val_Is_Param As Boolean = False
-                ' IsNumeric looks at the value, not the column: "Holstein" is bound as a
-                ' parameter, while 12 or "12" takes the numeric path and is written into the SQL
-                ' text.
-                If Not IsNumeric(Val) Then
+                ' A text column, or a value that is not numeric, is bound as a parameter: "Holstein"
+                ' or "007" for a breed stays text, while 12 or "12" for a number column takes the
+                ' numeric path and is written into the SQL text.
+                If Not IsNumeric(Val) OrElse Val_In = "?" Then
                     Input_St = "UPDATE Cattle_Inputs SET " + Var_String + " = ? WHERE CattleName = ? AND LocationName = ?"
                     Val_Is_Param = True
                 Else
