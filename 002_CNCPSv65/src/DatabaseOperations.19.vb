@@ -17,19 +17,20 @@ Partial Module DatabaseOperations
 
         Dim DBCmd As OleDbCommand
         Dim CmdString As String
+        Dim Tx As OleDbTransaction = Sim_CN.BeginTransaction()
+        Try
         With Recipe
             ' The header row and every feed line are deleted before inserting, so feeds dropped
-            ' from the recipe do not linger as stale RecipeFeeds rows. Each command runs on its
-            ' own with no transaction, so an exception in the feed loop leaves the new header row
-            ' and only the feed lines inserted before it.
+            ' from the recipe do not linger as stale RecipeFeeds rows. The commands run in one
+            ' transaction, so an exception in the feed loop rolls it back and the old recipe stays.
             CmdString = "DELETE FROM Recipes WHERE RecipeName = ?"
-            DBCmd = New OleDbCommand(CmdString, Sim_CN)
+            DBCmd = New OleDbCommand(CmdString, Sim_CN, Tx)
             DBCmd.Parameters.AddWithValue("?", If(.Name, ""))
             DBCmd.ExecuteNonQuery()
             DBCmd.Dispose()
 
             CmdString = "DELETE FROM RecipeFeeds WHERE RecipeName = ?"
-            DBCmd = New OleDbCommand(CmdString, Sim_CN)
+            DBCmd = New OleDbCommand(CmdString, Sim_CN, Tx)
             DBCmd.Parameters.AddWithValue("?", If(.Name, ""))
             DBCmd.ExecuteNonQuery()
             DBCmd.Dispose()
@@ -44,7 +45,7 @@ Partial Module DatabaseOperations
             & "#" & .DateLastEdited.ToString(System.Globalization.CultureInfo.InvariantCulture) & "#, "
             CmdString = CmdString & "?)"
 
-            DBCmd = New OleDbCommand(CmdString, Sim_CN)
+            DBCmd = New OleDbCommand(CmdString, Sim_CN, Tx)
             ' OLE DB binds "?" placeholders by position, so these three parameters must be added
             ' in the order RecipeName, Formulator, Comments, which is the order the placeholders
             ' appear in the SQL.
@@ -78,7 +79,7 @@ Partial Module DatabaseOperations
                     & perDM.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " _
                     & i.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 
-                    DBCmd = New OleDbCommand(CmdString, Sim_CN)
+                    DBCmd = New OleDbCommand(CmdString, Sim_CN, Tx)
                     ' The parameters bind to RecipeName, Source, SourceID and FeedName in that
                     ' order. perDM and FdIndex are already written into the SQL string.
                     DBCmd.Parameters.AddWithValue("?", If(.Name, ""))
@@ -90,7 +91,11 @@ Partial Module DatabaseOperations
                 Next i
             End If
         End With
-
+        Tx.Commit()
+        Catch
+            Tx.Rollback()
+            Throw
+        End Try
     End Sub
 
     ''' <summary>
