@@ -126,17 +126,19 @@ Partial Module DatabaseOperations
     ''' </summary>
     Public Sub FarmDB_Set_OptimizerConstraints(ByVal Location As String, ByVal Cattle As String, ByVal Opt As clsOptimizer)
         If Sim_CN.State = ConnectionState.Closed Then Sim_CN.Open()
+        Dim Tx As OleDbTransaction = Sim_CN.BeginTransaction()
+        Try
 
-        ' Nutrient constraints are cleared first. The statements run without a transaction, so a
-        ' later failure leaves these deletes in effect.
+        ' Nutrient constraints are cleared first. The statements run in one transaction, so a
+        ' later failure undoes these deletes.
         Dim strSQL As String = "DELETE FROM OptNCs WHERE Location = '" & Replace(Location, "'", "''") & "' AND Cattle = '" & Replace(Cattle, "'", "''") & "'"
-        Dim Comm As New OleDbCommand(strSQL, Sim_CN)
+        Dim Comm As New OleDbCommand(strSQL, Sim_CN, Tx)
         Comm.ExecuteNonQuery()
         Comm.Dispose()
 
         ' Feed constraints for the same pair are cleared before any insert runs.
         strSQL = "DELETE FROM OptFCs WHERE Location = '" & Replace(Location, "'", "''") & "' AND Cattle = '" & Replace(Cattle, "'", "''") & "'"
-        Dim Comm2 As New OleDbCommand(strSQL, Sim_CN)
+        Dim Comm2 As New OleDbCommand(strSQL, Sim_CN, Tx)
         Comm2.ExecuteNonQuery()
         Comm2.Dispose()
 
@@ -148,11 +150,11 @@ Partial Module DatabaseOperations
                          "VALUES ('" & Replace(Location, "'", "''") & "', '" & Replace(Cattle, "'", "''") & "', '" & Replace(.NCs(I).Name, "'", "''") & "', " & .NCs(I).Selected & ", " & _
                          .NCs(I).perMin.ToString(CultureInfo.InvariantCulture) & ", " & .NCs(I).perMax.ToString(CultureInfo.InvariantCulture) & ", " & _
                          .NCs(I).perSafeMin.ToString(CultureInfo.InvariantCulture) & ", " & .NCs(I).perSafeMax.ToString(CultureInfo.InvariantCulture) & ")"
-                Comm = New OleDbCommand(strSQL, Sim_CN)
+                Comm = New OleDbCommand(strSQL, Sim_CN, Tx)
 
                 ' Any database error is rethrown as an ApplicationException that carries only the
                 ' message, so the original exception type is not passed on. The loop stops at the
-                ' failing row, and the rows inserted before it stay written.
+                ' failing row, and the transaction is rolled back, so the old rows stay.
                 Try
                     Comm.ExecuteNonQuery()
                 Catch ex As Exception
@@ -168,10 +170,9 @@ Partial Module DatabaseOperations
                 strSQL = "INSERT INTO OptFCs (Location, Cattle, FeedID, Cost, perMin, perMax, Selected) " & _
                          "VALUES ('" & Replace(Location, "'", "''") & "', '" & Replace(Cattle, "'", "''") & "', '" & Replace(.FCs(I).FeedID, "'", "''") & "', " & .FCs(I).Cost.ToString(CultureInfo.InvariantCulture) & ", " & _
                          .FCs(I).Min.ToString(CultureInfo.InvariantCulture) & ", " & .FCs(I).Max.ToString(CultureInfo.InvariantCulture) & ", " & .FCs(I).Selected & ")"
-                Comm2 = New OleDbCommand(strSQL, Sim_CN)
+                Comm2 = New OleDbCommand(strSQL, Sim_CN, Tx)
 
-                ' The failure handling matches the nutrient loop. An error here leaves all
-                ' nutrient rows and any earlier feed rows already inserted.
+                ' The failure handling matches the nutrient loop.
                 Try
                     Comm2.ExecuteNonQuery()
                 Catch ex As Exception
@@ -183,6 +184,11 @@ Partial Module DatabaseOperations
                 Comm2.Dispose()
             Next
         End With
+        Tx.Commit()
+        Catch
+            Tx.Rollback()
+            Throw
+        End Try
     End Sub
 
 
