@@ -435,7 +435,8 @@ Partial Public Class clsCattle
                 cat_GEI_CH4 = CSng(45.98 - 45.98 * Exp(-1 * ((-0.0011 * (percentage_of_ADF_from_cellulose) + 0.0045) * cat_GEI_ME))) '>> predicted CH4 for dairy cows (MJ/animal per day)
             Case Else
                 'cited in S.S. Martin et al.(2010) eq.8
-                cat_GEI_CH4 = CSng(2.94 + 0.0585 * cat_GEI_ME + 1.44 * GIT.Total_ADF_Intake - 4.16 * GIT.Total_Lignin_Intake) '>> predicted CH4 for all other cattle (MJ/animal per day)
+                ' Total_Lignin_Intake weighs lignin in percent of NDF; NDFConc brings it to kg of lignin, as the reports' Lignin (%DM).
+                cat_GEI_CH4 = CSng(2.94 + 0.0585 * cat_GEI_ME + 1.44 * GIT.Total_ADF_Intake - 4.16 * GIT.Total_Lignin_Intake * GIT.NDFConc) '>> predicted CH4 for all other cattle (MJ/animal per day)
         End Select
         _CH4_MJ = cat_GEI_CH4
         _CH4_Mcal = cat_GEI_CH4 / 4.184
