@@ -144,4 +144,18 @@ Public Class LocationCattleTests
         Assert.Equal("Holstein", CNCPS_Main.Farm.Locations("Location 1").Cattle("Dry Cows").Breed_1)
     End Sub
 
+    ''' <summary>
+    ''' A group's age sets its tissue insulation against cold: at the same body condition a
+    ''' 10-month-old heifer has more than a young calf's 6.5 and less than the grown cow's.
+    ''' </summary>
+    <Fact>
+    Public Sub CattleAge_OfTenMonths_GivesTissueInsulationBetweenCalfAndGrownCow()
+        Dim Cow As clsCattle = TestRation.LactatingCow()
+        Dim Grown As Single = Cow.Tissue_Insul
+        Cow.AnimalType = "Replacement Heifer"
+        Cow.Age = 10
+        Cow.Evaluate(Nothing, -1)
+        Assert.InRange(Cow.Tissue_Insul, 6.5F, Grown)
+    End Sub
+
 End Class
