@@ -194,6 +194,34 @@ Public Class ReportTests
     End Sub
 
     ''' <summary>
+    ''' Per cycle by location, with two groups of 300 and 200 days in the first location: its days
+    ''' cell lists both cycles, and each location's column holds its own groups' amounts.
+    ''' </summary>
+    <Fact>
+    Public Sub MultiGroupReport_PerCycle_ByLocation_ShowsEachGroupsCycle()
+        OpCenter.CreateNewCattle("Location 1", "Fresh Cows", "Lactating Dairy Cow")
+        FeedGroup("Location 1", "Fresh Cows", 20, "Dry TMR", {5.0F, 6.0F, 1.0F, 0.5F, 0.1F})
+        OpCenter.EditCattle("Location 1", "High Cows", "Days In Cycle", 300)
+        OpCenter.EditCattle("Location 1", "Fresh Cows", "Days In Cycle", 200)
+
+        ReportsCode.CreateMultiGroupReport("Feed Requirements Report", False, True, False, New ArrayList,
+                                           New ArrayList({"Location 1", "Dry Pen"}), "per Cycle", "As-Fed Basis", True)
+
+        Dim T As RenderTable = LastReport().Doc.Body.Children.OfType(Of RenderTable)().Last()
+        Assert.Equal("300/200", T.Cells(2, 1).Text)
+        Dim Col As Integer = 1
+        For Each Loc As String In {"Location 1", "Dry Pen"}
+            Dim Silage As Single = 0
+            For Each Name As String In CNCPS_Main.Farm.Locations(Loc).CattleNames
+                Dim C As clsCattle = CNCPS_Main.Farm.Locations(Loc).Cattle(Name)
+                Silage = Silage + C.Recipe.Get_AFamt(RecipeTests.Silage, C.TotalDMFed) * C.DaysInCycle * C.NumAnimals
+            Next
+            Assert.Equal(Format(Silage, "0.0"), T.Cells(RowOf(T, RecipeTests.Silage), Col).Text)
+            Col += 1
+        Next
+    End Sub
+
+    ''' <summary>
     ''' The two groups side by side, each with its own ration, intake and ME supply.
     ''' </summary>
     <Fact>
