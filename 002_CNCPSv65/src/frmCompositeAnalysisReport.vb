@@ -192,8 +192,8 @@ Public Class frmCompositeAnalysisReport
     ''' Turns the composite's values into display strings, masking them when it is locked. It then
     ''' clears the shared document, builds the page header, fills the weighted averages table, and
     ''' computes each constituent's amounts for the chosen batch. After sorting those rows and
-    ''' filling the constituent table, it places both tables, moving to a second column or a new
-    ''' page when space runs out, and opens the preview.
+    ''' filling the constituent table, it places both tables, moving up or to a new page when
+    ''' space runs out, and opens the preview.
     ''' </summary>
     Public Sub Create_CA_Report(ByVal Comp As clsComposite)
 
@@ -951,9 +951,9 @@ Public Class frmCompositeAnalysisReport
         LastY = startY + 1
 
         If selCF = True Then
-            ' If the table's bottom would pass footY (26.9 cm), it moves back up to startY and
-            ' LastX is set to startX2, so the next table starts on a new page. The table itself
-            ' stays at startX1 because it is as wide as the page body. For example, 50
+            ' If the table's bottom would pass footY (26.9 cm), it moves back up to startY, and
+            ' the next table then starts on a new page. The table itself stays at startX1
+            ' because it is as wide as the page body. For example, 50
             ' constituents make 53 rows, or 26.5 cm; 4 + 26.5 = 30.5 exceeds 26.9, so the table
             ' goes to (2, 3).
             If LastY + RightColDef.Height.Value > footY Then
@@ -977,18 +977,14 @@ Public Class frmCompositeAnalysisReport
 
         'Add Weighted avgs to the page/report
         If selWA = True Then
-            ' The weighted averages table follows the same overflow rule. Its fixed 6 cm height
-            ' only overflows when it follows a tall constituent table.
+            ' The weighted averages table is as wide as the page body too, so when it would pass
+            ' footY it goes to a new page. Its fixed 6 cm height only overflows when it follows a
+            ' tall constituent table.
             If LastY + LeftColDef.Height.Value > footY Then
-                If LastX = startX1 Then
-                    LastX = startX2
-                    LastY = startY
-                Else
-                    EmptyPage.BreakBefore = C1.C1Preview.BreakEnum.Page
-                    ca_rpt.Body.Children.Add(EmptyPage)
-                    LastX = startX1
-                    LastY = startY
-                End If
+                EmptyPage.BreakBefore = C1.C1Preview.BreakEnum.Page
+                ca_rpt.Body.Children.Add(EmptyPage)
+                LastX = startX1
+                LastY = startY
             End If
             LeftColDef.X = New C1.C1Preview.Unit(LastX, C1.C1Preview.UnitTypeEnum.Cm)
             LeftColDef.Y = New C1.C1Preview.Unit(LastY, C1.C1Preview.UnitTypeEnum.Cm)
