@@ -371,6 +371,38 @@ Public Class FeedTests
     End Sub
 
     ''' <summary>
+    ''' The Composite Analysis Report of a composite with many constituents (36 leave no room for
+    ''' the weighted averages below the constituent table, 50 overrun the page themselves): both
+    ''' 17.5 cm tables lie within the page's width.
+    ''' </summary>
+    <Theory>
+    <InlineData(36)>
+    <InlineData(50)>
+    Public Sub CompositeAnalysisReport_ManyConstituents_BothTablesLieWithinThePage(ByVal Count As Integer)
+        NewFarmWithFeeds()
+        Dim Parts As New ArrayList, Amounts As New ArrayList
+        For i As Integer = 1 To Count
+            Parts.Add(New clsFeed(CType(CNCPS_Main.Farm.Feeds(Corn), clsFeed), "NRC2001", CStr(100 + i), "Corn " & i))
+            Amounts.Add(1.0F)
+        Next
+        OpCenter.AddFeedToFarm(New clsComposite("", "C181200", "Big Mix", Parts, Amounts))
+        OpCenter.ShowFeedsForm()
+        Dim Report As New frmCompositeAnalysisReport
+        Report.Feed = CNCPS_Main.Farm.Feeds("Big Mix--C181200")
+        Report.SetUp()
+        Report.chkCF.Checked = True
+        Report.chkWA.Checked = True
+        Dim Doc As C1PrintDocument = PreviewedDocument(Sub() Report.Create_CA_Report(CType(Report.Feed, clsComposite)))
+
+        Dim Inches = Function(U As Unit) CSng(GetType(Unit).GetProperty("Inches", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(U))
+        Dim Tables As List(Of RenderTable) = Doc.Body.Children.OfType(Of RenderTable)().ToList()
+        Assert.Equal(2, Tables.Count)
+        For Each T As RenderTable In Tables
+            Assert.InRange(Inches(Doc.PageLayout.PageSettings.LeftMargin) + Inches(T.X) + Inches(T.Width), 0.0F, 8.501F)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Issue 24: the Feed Analysis Report of a feed with every section ticked lays out all nine
     ''' tables in its two columns on the Letter page (8.5 in wide): its figures are centimetres, so
     ''' no table reaches past the page's right edge (the right-hand column's tables end right at it).
