@@ -277,6 +277,33 @@ Public Class ReportTests
     End Sub
 
     ''' <summary>
+    ''' A batch sheet on head count with the silage's DM varying and no running total: each
+    ''' column's total is the sum of the fixed feeds' rows and the silage's row at its own DM.
+    ''' </summary>
+    <Fact>
+    Public Sub BatchSheets_VaryingDMFeed_TotalsTakeItsOwnDMRow()
+        Dim C As clsCattle = CNCPS_Main.Farm.Locations("Location 1").Cattle("High Cows")
+        C.BatchSheet_NumAnimals = True
+        C.BaseNumInGroup = 100
+        C.StepSize = 10
+        C.ShowRunningTotals = False
+        CType(CNCPS_Main.Farm.Recipes(C.RecipeName).Feeds(RecipeTests.Silage), clsFeed).VaryDM = True
+
+        ReportsCode.CreateReport("Batch Report", Nothing, Nothing, "Location 1", "High Cows")
+
+        Dim T As RenderTable = LastReport().Doc.Body.Children.OfType(Of RenderTable)().Last()
+        Dim SilageRow As Integer = RowOf(T, RecipeTests.Silage)
+        Dim TotalRow As Integer = RowOf(T, "Total")
+        For Col As Integer = 2 To 6
+            Dim Sum As Double = CDbl(T.Cells(SilageRow + 2, Col).Text)
+            For r As Integer = 2 To TotalRow - 1
+                If T.Cells(r, 0).Text <> "" AndAlso r <> SilageRow Then Sum += CDbl(T.Cells(r, Col).Text)
+            Next
+            Assert.Equal(Format(Sum, "0"), T.Cells(TotalRow, Col).Text)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' A location with no cattle group picked in the batch window drops the group picked before,
     ''' so View Batch Sheet opens nothing and later reports do not pair that group with it.
     ''' </summary>
