@@ -1018,6 +1018,7 @@ Public Class frmMain
         ' ShowDialog blocks until the disclaimer is closed. No owner is passed, unlike the About
         ' box.
         dsc.ShowDialog()
+        dsc.Dispose()
 
     End Sub
 
