@@ -774,7 +774,7 @@ Partial Public Class frmRecipes
 
         lastHighRow = 0
 
-        animalSheet1.ClearRange(0, 0, animalSheet1.Rows.Count - 1, animalSheet1.Columns.Count - 1, False)
+        animalSheet1.ClearRange(0, 0, animalSheet1.Rows.Count, animalSheet1.Columns.Count, False)
 
         ' The recipe name goes to SetUpSumResultsSheet only when a recipe exists; otherwise an
         ' empty name is passed.
@@ -1254,7 +1254,7 @@ Partial Public Class frmRecipes
 
         lastHighRow = 0
 
-        fppoolSheet2.ClearRange(0, 0, fppoolSheet2.Rows.Count - 1, fppoolSheet2.Columns.Count - 1, False)
+        fppoolSheet2.ClearRange(0, 0, fppoolSheet2.Rows.Count, fppoolSheet2.Columns.Count, False)
 
         If currCow.Recipe IsNot Nothing Then
             SetUpSumResultsSheet(fpSumResults.Sheets(1), "Nutrient Pools Summary", LocationName, CattleName, currCow.Recipe.Name)
@@ -1359,7 +1359,7 @@ Partial Public Class frmRecipes
         minVitSheet.Columns.Count = 10
         lastHighRow = 0
 
-        minVitSheet.ClearRange(0, 0, minVitSheet.Rows.Count - 1, minVitSheet.Columns.Count - 1, False)
+        minVitSheet.ClearRange(0, 0, minVitSheet.Rows.Count, minVitSheet.Columns.Count, False)
 
         If currCow.Recipe IsNot Nothing Then
             SetUpSumResultsSheet(fpSumResults.Sheets(2), "Min/Vit Summary", LocationName, CattleName, currCow.Recipe.Name)
@@ -1444,7 +1444,7 @@ Partial Public Class frmRecipes
         fpexcrSheet5.Columns.Count = 4
         lastHighRow = 0
 
-        fpexcrSheet5.ClearRange(0, 0, fpexcrSheet5.Rows.Count - 1, fpexcrSheet5.Columns.Count - 1, False)
+        fpexcrSheet5.ClearRange(0, 0, fpexcrSheet5.Rows.Count, fpexcrSheet5.Columns.Count, False)
 
         If currCow.Recipe IsNot Nothing Then
             SetUpSumResultsSheet(fpSumResults.Sheets(3), "Excretion Summary", LocationName, CattleName, currCow.Recipe.Name)
