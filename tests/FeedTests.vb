@@ -343,6 +343,15 @@ Public Class FeedTests
 
         OpCenter.ReorderFarmFeeds(New ArrayList({Hay, Silage, Corn, Soy}), New ArrayList({0, 0, 2, 3}))
         Assert.Equal(New String() {Soy, Corn, Silage, Hay}, StoredOrder())
+
+        ' In the Reorder Feeds window only Hay is given 1 and Soy 3: place 2 goes to the first feed
+        ' without a place, and Soy still gets its 3.
+        Dim D As New frmReorderFarmFeeds
+        D.Show()
+        D.fpFeeds.Sheets(0).Cells(3, 1).Value = 1
+        D.fpFeeds.Sheets(0).Cells(0, 1).Value = 3
+        D.btnOK.PerformClick()
+        Assert.Equal(New String() {Hay, Corn, Soy, Silage}, StoredOrder())
     End Sub
 
     ''' <summary>Job 13: the Feed Analysis Report of a feed and of a composite.</summary>

@@ -248,6 +248,16 @@ Public Class RecipeTests
         Assert.Equal({Soy, Corn, Hay, Silage}, FeedIDs("Lactation TMR"))
         Assert.Equal(Defaults.Sum() - Defaults(4), Cow("High Cows").TotalDMFed, 3)
         Assert.Equal({Defaults(3), Defaults(2), Defaults(1), Defaults(0)}, Amounts("High Cows"), New SingleComparer)
+
+        ' Only Silage given 1 and Soy 3: place 2 goes to the first feed without a place, Soy keeps its 3.
+        Answer(Sub(D)
+                   Dim Grid = CType(D, frmReorderRecipeFeeds).fpFeeds.Sheets(0)
+                   Grid.Cells(3, 1).Value = 1
+                   Grid.Cells(0, 1).Value = 3
+                   CType(D, frmReorderRecipeFeeds).btnOK.PerformClick()
+               End Sub)
+        F.tsmReorderRecipeFeeds.PerformClick()
+        Assert.Equal({Silage, Corn, Soy, Hay}, FeedIDs("Lactation TMR"))
     End Sub
 
     ''' <summary>
