@@ -25,6 +25,9 @@ Public Class LocationCattleTests
         OpCenter.EditLocation("Dry Lot Pen", "Wind Speed (mph)", 5)
         OpCenter.EditLocation("Dry Lot Pen", "Mud Depth (in)", 2)
         OpCenter.EditLocation("Dry Lot Pen", "Location Type", "Dry Lots")
+        ' The largest dry lot walks as far as Dry Lots.
+        OpCenter.EditLocation("Location 1", "Location Type", "Dry Lot (> 200 sq. ft/hd)")
+        Assert.Equal(CNCPS_Main.Farm.Locations("Dry Lot Pen").FlatDistance, CNCPS_Main.Farm.Locations("Location 1").FlatDistance)
         Dim Refused As Exception = Assert.ThrowsAny(Of ApplicationException)(Sub() OpCenter.EditLocation("Dry Lot Pen", "Relative Humidity (%)", 150))
         Assert.Equal("Invalid RH Value" & vbNewLine & "RH must be between 0 and 100.", Refused.Message)
         With CNCPS_Main.LocationsForm.fpLocations.Sheets(0)
