@@ -496,7 +496,10 @@ Partial Module OpCenter
 					' A failing EditFeed is noted, so one bad variable does not stop the
 					' remaining pairs from being applied.
 					Try
-						' Set the value in the feed database for the user's name feeds.
+						' Set the value in the feed database for the user's name feeds. A number in the
+						' file is read with the file's decimal point, whatever the user's culture.
+						Dim Num As Single
+						If Single.TryParse(CStr(Val), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Num) Then Val = Num
 						EditFeed(Settings.UserID, SourceID, Feedname, VarName, Val)
 					Catch ex As Exception
 						FailedVars = FailedVars & vbCrLf & VarName & ": " & ex.Message
