@@ -135,7 +135,7 @@ Public Class frmImportFeedAnalyses
                         .Rows(ValNum).Label = GetLabelFromTag(CType(FdVals(ValNum), FdImportVal).Component)
                         ' The value is written as an invariant-culture string. SetUpFarmFeed later
                         ' reads it back from this cell, so the row order must match FdVals.
-                        .Cells(ValNum, 0).Value = CType(CType(FdVals(ValNum), FdImportVal).Value, Single).ToString(Globalization.CultureInfo.InvariantCulture)
+                        .Cells(ValNum, 0).Value = Convert.ToSingle(CType(FdVals(ValNum), FdImportVal).Value, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
                         .Cells(ValNum, 0).CellType = CNCPS_Main.Decimal2Cell
                         .Cells(ValNum, 1).Value = ""
                         .Cells(ValNum, 2).Value = ""
