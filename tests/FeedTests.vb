@@ -227,6 +227,18 @@ Public Class FeedTests
         Assert.Null(CNCPS_Main.Farm.Feeds(Silage))
         Assert.Equal(8.1, CDbl(FarmFileValue("SELECT CP AS V FROM FeedData2 WHERE Source = ? AND FeedName = ?", "farm1", "Corn Silage Normal")), 4)
         Assert.Equal("Corn Silage Normal-farm1-1", StoredOrder()(0))
+
+        ' Where the user's culture writes a decimal comma, a lab file's 21.3 is still 21.3.
+        Dim CP As New FdImportVal
+        CP.Component = "CP" : CP.Value = "21.3"
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            OpCenter.TransferFeedAnalysisToFarm(Hay, New ArrayList({CP}))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+        Assert.Equal(21.3F, CType(CNCPS_Main.Farm.Feeds("Alfalfa Hay Mid Maturity-farm1-2"), clsFeed).CP)
     End Sub
 
     ''' <summary>Job 9: a value edited in the Feeds window reaches the farm file and the group.</summary>
