@@ -1,6 +1,6 @@
 -- The ten tables of a feed library (CNCPS Feed Library.mdb and CNCPS User Feed Library.mdb).
 -- The program never creates them; their columns are those its library INSERTs write and its
--- library SELECTs read (DatabaseOperations.24.vb to .30.vb, frmTransferFeeds.vb).
+-- library SELECTs read (DatabaseOperations.*Library*.vb, frmTransferFeeds.vb).
 -- Column types are written the way the OleDb stand-in writes Jet types (stubs/OleDb/JetSql.vb):
 -- text is TEXT COLLATE NOCASE (Jet compares text without case), numbers are REAL (Jet SINGLE),
 -- Yes/No fields are BIT DEFAULT 0, dates are DATE holding 'yyyy-MM-dd HH:mm:ss'. The stand-in
