@@ -42,7 +42,7 @@ Public Class CompositeTests
     End Sub
 
     ''' <summary>
-    ''' Job 16: a name with other characters, or the name of a farm feed such as Forage Mix itself,
+    ''' A name with other characters, or the name of a farm feed such as Forage Mix itself,
     ''' is refused with the code's message; Forage Mix is made
     ''' of ticked silage and hay; DM amounts of 1200 and 800 give 60/40 % of DM and averages that
     ''' follow from the two feeds (DM from the as-fed weights, the rest by DM share, price by as-fed
@@ -111,7 +111,7 @@ Public Class CompositeTests
     End Sub
 
     ''' <summary>
-    ''' Job 17: Print Weighted Averages and Print Composite Breakdown lay out their sheets under a
+    ''' Print Weighted Averages and Print Composite Breakdown lay out their sheets under a
     ''' header naming the composite and, with no printer installed, preview them.
     ''' </summary>
     <Fact>
@@ -130,7 +130,7 @@ Public Class CompositeTests
     End Sub
 
     ''' <summary>
-    ''' Job 21: Create Composite From This Recipe refuses the name of a farm feed with the code's
+    ''' Create Composite From This Recipe refuses the name of a farm feed with the code's
     ''' message and makes Grain Mix of the hay, corn and soybean meal
     ''' of Lactation TMR (silage unticked); the recipe then feeds silage and the composite at the
     ''' same amounts, so the cow is fed the same ration; decomposing it brings the feeds back.
@@ -167,7 +167,7 @@ Public Class CompositeTests
     End Sub
 
     ''' <summary>
-    ''' Job 29: the Composite Report lists the chosen composite's feeds with their amounts in a
+    ''' The Composite Report lists the chosen composite's feeds with their amounts in a
     ''' 2000 lbs batch and their shares.
     ''' </summary>
     <Fact>

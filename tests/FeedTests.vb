@@ -163,7 +163,7 @@ Public Class FeedTests
 
 #Region " Tests "
 
-    ''' <summary>Job 14: library feeds ticked in Transfer Feeds go to the farm and to the UFL.</summary>
+    ''' <summary>Library feeds ticked in Transfer Feeds go to the farm and to the UFL.</summary>
     <Fact>
     Public Sub TickedLibraryFeeds_GoToFarmAndUserLibrary_FeedsAlreadyThereAreSkipped()
         OpCenter.CreateFarm("Feed Farm")
@@ -183,7 +183,7 @@ Public Class FeedTests
         Assert.Equal(9.4F, FromUFL.CP)
     End Sub
 
-    ''' <summary>Job 15: a UFL feed copied under the user's ID and the original deleted.</summary>
+    ''' <summary>A UFL feed copied under the user's ID and the original deleted.</summary>
     <Fact>
     Public Sub UserLibraryFeed_CopiedUnderTheUserID_ThenTheOriginalDeleted()
         OpCenter.TransferFeedsFromLibrariesToUFL(Ticked(Silage, Hay))
@@ -200,7 +200,7 @@ Public Class FeedTests
         Assert.Equal(55.0F, Copy.dNDF_30HR)
     End Sub
 
-    ''' <summary>Job 5: a lab sample from the XML file replaces a farm feed's values.</summary>
+    ''' <summary>A lab sample from the XML file replaces a farm feed's values.</summary>
     <Fact>
     Public Sub LabAnalysis_FromXmlFile_ReplacesTheFarmFeedValues_UnderTheUserID()
         NewFarmWithFeeds()
@@ -241,7 +241,7 @@ Public Class FeedTests
         Assert.Equal(21.3F, CType(CNCPS_Main.Farm.Feeds("Alfalfa Hay Mid Maturity-farm1-2"), clsFeed).CP)
     End Sub
 
-    ''' <summary>Job 9: a value edited in the Feeds window reaches the farm file and the group.</summary>
+    ''' <summary>A value edited in the Feeds window reaches the farm file and the group.</summary>
     <Fact>
     Public Sub FeedValueEdit_ReachesTheFarmFile_AndTheGroupFedTheFeed()
         NewFarmWithFeeds()
@@ -265,7 +265,7 @@ Public Class FeedTests
         Assert.Equal(9.6F, CType(CNCPS_Main.Farm.Recipes("Lactation TMR").Feeds(0), clsFeed).CP)
     End Sub
 
-    ''' <summary>Job 9: a feed whose save fails part way keeps its stored rows.</summary>
+    ''' <summary>A feed whose save fails part way keeps its stored rows.</summary>
     <Fact>
     Public Sub FeedSave_RefusedByTheDatabase_LeavesTheStoredFeedWhole()
         NewFarmWithFeeds()
@@ -296,7 +296,7 @@ Public Class FeedTests
     End Sub
 
     ''' <summary>
-    ''' Job 10: a farm feed copied and renamed under the user's ID, then sent to the UFL; a feed
+    ''' A farm feed copied and renamed under the user's ID, then sent to the UFL; a feed
     ''' used in a recipe is refused deletion.
     ''' </summary>
     <Fact>
@@ -324,7 +324,7 @@ Public Class FeedTests
         Assert.Equal(53.8F, FromUFL.CP)
     End Sub
 
-    ''' <summary>Job 11: several feeds deleted; the one in a recipe is kept and reported.</summary>
+    ''' <summary>Several feeds deleted; the one in a recipe is kept and reported.</summary>
     <Fact>
     Public Sub SeveralFeedsDeleted_ExceptTheOneInARecipe_StoredOrderRenumbered()
         NewFarmWithFeeds()
@@ -343,7 +343,7 @@ Public Class FeedTests
         Assert.Equal(0, CInt(FarmFileValue("SELECT COUNT(*) AS V FROM FeedData2 WHERE FeedName = ?", "Corn Grain Ground Dry")))
     End Sub
 
-    ''' <summary>Job 12: feeds given new positions; an order with a position used twice is refused.</summary>
+    ''' <summary>Feeds given new positions; an order with a position used twice is refused.</summary>
     <Fact>
     Public Sub FeedsReordered_TheNewOrderIsStored_AndARepeatedPositionIsRefused()
         NewFarmWithFeeds()
@@ -366,7 +366,7 @@ Public Class FeedTests
         Assert.Equal(New String() {Hay, Corn, Soy, Silage}, StoredOrder())
     End Sub
 
-    ''' <summary>Job 13: the Feed Analysis Report of a feed and of a composite.</summary>
+    ''' <summary>The Feed Analysis Report of a feed and of a composite.</summary>
     <Fact>
     Public Sub FeedAnalysisReport_OfAFeedAndOfAComposite_ShowsTheirValues()
         NewFarmWithFeeds()
@@ -424,7 +424,7 @@ Public Class FeedTests
     End Sub
 
     ''' <summary>
-    ''' Issue 24: the Feed Analysis Report of a feed with every section ticked lays out all nine
+    ''' The Feed Analysis Report of a feed with every section ticked lays out all nine
     ''' tables in its two columns on the Letter page (8.5 in wide): its figures are centimetres, so
     ''' no table reaches past the page's right edge (the right-hand column's tables end right at it).
     ''' </summary>
@@ -449,7 +449,7 @@ Public Class FeedTests
     End Sub
 
     ''' <summary>
-    ''' Job 13b: the kd calculator on the silage in both modes: dNDF-x at one time point with
+    ''' The kd calculator on the silage in both modes: dNDF-x at one time point with
     ''' lignin, then digested NDF at 30, 120 and 240 h. While the boxes take the silage's stored
     ''' readings the calculator computes once with 55 % at all three times, a fit at the top of the
     ''' kd box. OK writes the kd back.

@@ -133,7 +133,7 @@ Public Class RecipeTests
 #Region " Tests "
 
     ''' <summary>
-    ''' Job 18: a recipe is created for High Cows from the Create menu (a name without a letter is
+    ''' A recipe is created for High Cows from the Create menu (a name without a letter is
     ''' refused with the code's message first), copied to Low Cows, renamed, then the first recipe is
     ''' fed to Low Cows as well; a recipe fed to a group cannot be deleted, the unfed copy can; the
     ''' farm file keeps what is left; Close Recipes closes the window.
@@ -204,7 +204,7 @@ Public Class RecipeTests
     End Sub
 
     ''' <summary>
-    ''' Job 19: Add/Remove Feeds with Select All brings every farm feed in at its default amount for
+    ''' Add/Remove Feeds with Select All brings every farm feed in at its default amount for
     ''' a lactating cow (the first one into the still empty recipe too); feeds move down and up and
     ''' are reordered in the Reorder Recipe Feeds dialog, each keeping its amount; a removed feed
     ''' takes its amount out of the day's total.
@@ -261,7 +261,7 @@ Public Class RecipeTests
     End Sub
 
     ''' <summary>
-    ''' Job 20: the lactating cow (38.5 kg milk) on corn silage, alfalfa hay, ground corn and soybean
+    ''' The lactating cow (38.5 kg milk) on corn silage, alfalfa hay, ground corn and soybean
     ''' meal (24 kg DM) is evaluated by the model and the summary results show supply against
     ''' requirements in the ranges such a cow has; a kg more corn typed into the DM column raises
     ''' energy and protein supply; an as-fed amount sets the DM by the feed's DM; a DMI typed into
@@ -306,7 +306,7 @@ Public Class RecipeTests
     End Sub
 
     ''' <summary>
-    ''' Job 22: Generate Summary Results Report previews the summary sheet shown.
+    ''' Generate Summary Results Report previews the summary sheet shown.
     ''' </summary>
     <Fact>
     Public Sub SummaryResultsReport_IsPreviewed()
