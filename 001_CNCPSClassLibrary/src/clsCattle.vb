@@ -896,9 +896,9 @@ Partial Public Class clsCattle
     ''' <summary>
     ''' One entry for each amino acid, MET to TRP (indexes 0 to 9). They are separate storage.
     ''' </summary>
-    Private _AA_MP_Req(9) As Single
-    Private _AA_MP_Balance(9) As Single
-    Private _AA_per_Req(9) As Single
+    Private _AA_MP_Req(UMPTot.MaxIndex) As Single
+    Private _AA_MP_Balance(UMPTot.MaxIndex) As Single
+    Private _AA_per_Req(UMPTot.MaxIndex) As Single
 
     Private _CO2 As Single
     Private _CO2_per_Unit As Single

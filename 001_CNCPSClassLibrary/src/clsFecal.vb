@@ -33,7 +33,7 @@ Public Class clsFecal
         C18_3 = 8
         Other = 9
     End Enum
-    Private Const LastFA As Integer = 9
+    Private Const LastFA As Integer = FattyAcid.Other
 
     ' Metabolic (endogenous) fecal crude protein per kg of DM eaten, g/kg (NRC 2001).
     Private Const EndoFecalProtein_per_kgDMI As Single = 30.0F

@@ -82,9 +82,9 @@ Partial Public Class clsGIT
     ''' <summary>
     ''' One entry for each amino acid, MET to TRP (indexes 0 to 9), in the order of the AA enum.
     ''' </summary>
-    Private _AA_CW_Comp(9) As Single                'Cell Wall Amino Acid Composition (%CP by AA) (*,N)
-    Private _AA_NCW_Comp(9) As Single               'Non-Cell Wall Amino Acid Composition (%CP by AA) (*,N)
-    Private _AA_Avg_Bact_Comp(9) As Single          'Overall Average Bacterial Amino Acid Composition (%CP by AA) (*,N)
+    Private _AA_CW_Comp(AA.TRP) As Single                'Cell Wall Amino Acid Composition (%CP by AA) (*,N)
+    Private _AA_NCW_Comp(AA.TRP) As Single               'Non-Cell Wall Amino Acid Composition (%CP by AA) (*,N)
+    Private _AA_Avg_Bact_Comp(AA.TRP) As Single          'Overall Average Bacterial Amino Acid Composition (%CP by AA) (*,N)
     Private _AA_CW_Digestibility As Single          'Cell Wall Amino Acid Digestibility (%, 0-1.0) (*,N)
     Private _AA_NCW_Digestibility As Single         'Non-Cell Wall Amino Acid Digestibility (%, 0-1.0) (*,N)
     Private _Rumen_FFA_Digestibility_C12_0 As Single
@@ -343,8 +343,8 @@ Partial Public Class clsGIT
     ''' <summary>
     ''' One entry for each amino acid, MET to TRP (indexes 0 to 9), in the order of the AA enum.
     ''' </summary>
-    Private _AA_to_MP(9) As Single 
-    Private _AA_to_EAA(9) As Single 
+    Private _AA_to_MP(AA.TRP) As Single 
+    Private _AA_to_EAA(AA.TRP) As Single 
     'Mineral Intake
     Private _Ca As Collections.Hashtable
     Private _P As Collections.Hashtable

@@ -43,8 +43,8 @@ Public Class clsLowerTract
         C18_3 = 8
         Other = 9
     End Enum
-    Private Const LastFA As Integer = 9
-    Private Const LastAA As Integer = 9     'Amino acids 0-9: MET, LYS, ARG, THR, LEU, ILE, VAL, HIS, PHE, TRP
+    Private Const LastFA As Integer = FattyAcid.Other
+    Private Const LastAA As Integer = AA.TRP     'Amino acids 0-9: MET, LYS, ARG, THR, LEU, ILE, VAL, HIS, PHE, TRP
 
     ' Make-up of the microbial lipid (EE) leaving the rumen, as fractions of microbial EE. Bacterial
     ' lipid is mostly phospholipid, roughly 0.70 fatty acids, 0.10 glycerol and 0.20 phosphate and
