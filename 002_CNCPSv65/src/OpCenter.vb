@@ -89,17 +89,17 @@ Partial Module OpCenter
 
             Dim fil As String
             Dim bfil As String
-            Dim tootName As String
+            Dim existingName As String
 
             ' A name clashes when a file in the current farms folder reduces to the same clean
             ' name, ignoring leading and trailing spaces. For example, an existing Dairy file
             ' blocks a new 'Dairy' whatever its stamp.
             For Each fil In fils
                 'Strip the path off
-                tootName = fil
+                existingName = fil
                 'strip the time-date stamp
-                tootName = GetCleanFarmName(tootName)
-                If Trim(tootName) = Trim(cleanFarmName) Then
+                existingName = GetCleanFarmName(existingName)
+                If Trim(existingName) = Trim(cleanFarmName) Then
                     OkayToSave = False
                     Exit For
                 End If
@@ -115,9 +115,9 @@ Partial Module OpCenter
 
                 For Each bfil In BckFils
                     'Strip the path off
-                    tootName = GetFolderName(bfil)
+                    existingName = GetFolderName(bfil)
 
-                    If tootName = cleanFarmName Then
+                    If existingName = cleanFarmName Then
                         OkayToSave = False
                         Exit For
                     End If

@@ -2711,7 +2711,7 @@ Public Class frmCattleInputs
         Dim colnum As Integer
         Dim selLocation As String
         Dim selCattleGroup As String
-        Dim valProgName As String
+        Dim Msg As String
         Dim cellProperty As String
         Dim newVal As Object
         Dim rowIndex As Integer = cattleCell.Row.Index
@@ -2743,8 +2743,8 @@ Public Class frmCattleInputs
         If cellProperty = "Animal Type" Then
             Dim partialMsg As String
             partialMsg = CStr(holdVal)
-            valProgName = "Changing the Animal Type will reset the current " & newVal & "." & vbCrLf & "inputs to the default values for a " & vbCrLf & vbCrLf & "Do you wish to continue?"
-            result = MsgBox(valProgName, MsgBoxStyle.Critical Or MsgBoxStyle.OkCancel, "Animal Type Change Warning")
+            Msg = "Changing the Animal Type will reset the current " & newVal & "." & vbCrLf & "inputs to the default values for a " & vbCrLf & vbCrLf & "Do you wish to continue?"
+            result = MsgBox(Msg, MsgBoxStyle.Critical Or MsgBoxStyle.OkCancel, "Animal Type Change Warning")
             If result = MsgBoxResult.Cancel Then
                 holdVal = partialMsg
                 Return "CANCEL"
@@ -2759,9 +2759,9 @@ Public Class frmCattleInputs
                 ' restores the cell and shows it.
                 OpCenter.EditCattle(selLocation, selCattleGroup, cellProperty, newVal)
             Catch ex As Exception
-                valProgName = ex.Message
+                Msg = ex.Message
                 'restore original values and return
-                Return valProgName
+                Return Msg
             End Try
         Else
             ' For the Location row, the group is looked up under its old location, held in
@@ -2769,9 +2769,9 @@ Public Class frmCattleInputs
             Try
                 OpCenter.EditCattle(CStr(holdVal), selCattleGroup, cellProperty, newVal)
             Catch ex As Exception
-                valProgName = ex.Message
+                Msg = ex.Message
                 'restore original values and return
-                Return valProgName
+                Return Msg
             End Try
         End If
 

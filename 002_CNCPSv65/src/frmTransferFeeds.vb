@@ -489,22 +489,22 @@ Public Class frmTransferFeeds
     ''' name "Corn Silage", source "Lab" and ID "A1" give the list line "Corn Silage-Lab-A1".
     ''' </summary>
     Public Sub SelectLibraryFeed(ByVal Library As String, ByVal Source As String, ByVal SourceID As String, ByVal Name As String)
-        Dim alogithe As FeedInfo
+        Dim FeedToAdd As FeedInfo
         Dim dataline As String
-        alogithe.Name = Name
-        alogithe.Source = Source
-        alogithe.SourceID = SourceID
+        FeedToAdd.Name = Name
+        FeedToAdd.Source = Source
+        FeedToAdd.SourceID = SourceID
 
         dataline = Name & "-" & Source & "-" & SourceID
 
         ' A library name other than the two known ones leaves the path and password fields unset.
         Select Case Library
             Case "UFL" '"User Feed Library"
-                alogithe.FeedLibraryPathName = UserFeedLibPathName
-                alogithe.FeedLibraryPassword = FeedLibrariesPwd
+                FeedToAdd.FeedLibraryPathName = UserFeedLibPathName
+                FeedToAdd.FeedLibraryPassword = FeedLibrariesPwd
             Case "CNCPS Feed Library" 'Default
-                alogithe.FeedLibraryPathName = CNCPSFeedLibPathName
-                alogithe.FeedLibraryPassword = FeedLibrariesPwd
+                FeedToAdd.FeedLibraryPathName = CNCPSFeedLibPathName
+                FeedToAdd.FeedLibraryPassword = FeedLibrariesPwd
         End Select
         ' The list box avoids showing the same line twice, and selFeeds is checked below for the
         ' same feed, so ticking a row again has no effect.
@@ -526,7 +526,7 @@ Public Class frmTransferFeeds
             Next
         End If
 
-        If Not selectedFound Then selFeeds.Add(alogithe)
+        If Not selectedFound Then selFeeds.Add(FeedToAdd)
 
     End Sub
     ''' <summary>
