@@ -2,7 +2,7 @@
 Option Strict Off
 Imports System.io
 Imports System.Drawing.Printing
-Imports NMath.Core
+Imports CenterSpace.NMath.Core
 Imports C1.C1Preview
 Imports C1.C1Preview.Style
 Imports ConversionFunctions

@@ -1,8 +1,8 @@
 #Region " Imports "
 
 Imports CNCPS_Class_Library
-Imports NMath.Core
-Imports NMath.Analysis
+Imports CenterSpace.NMath.Core
+Imports CenterSpace.NMath.Analysis
 Imports FarPoint.Win.Spread
 
 #End Region

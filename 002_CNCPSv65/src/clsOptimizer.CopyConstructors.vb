@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 Imports CNCPS_Class_Library
-Imports NMath.Core
+Imports CenterSpace.NMath.Core
 Imports NMath.LP
 Imports CNCPS_Class_Library_Extended.clsNaN
 
