@@ -21,7 +21,7 @@ Namespace Global.System.Data.OleDb
             _Sqlite = sqlite
         End Sub
 
-        Public ReadOnly Property Connection() As OleDbConnection
+        Friend ReadOnly Property Connection() As OleDbConnection
             Get
                 Return _Connection
             End Get
