@@ -322,6 +322,12 @@ Public Class FeedTests
         Assert.True(InUFL("farm1", "4", "SBM 48"))
         Dim FromUFL As clsFeed = CType(DatabaseOperations.GetFeedFromFeedLibrary(CNCPS_Main.UserFeedLibPathName, CNCPS_Main.FeedLibrariesPwd, "farm1", "4", "SBM 48"), clsFeed)
         Assert.Equal(53.8F, FromUFL.CP)
+        ' A second transfer that the library refuses at its last insert leaves the stored feed whole.
+        FromUFL.CP = 60.0F
+        FromUFL.RUN_Ross = Single.NaN
+        Assert.Throws(Of ApplicationException)(Sub() DatabaseOperations.AddFeedtoFeedLibrary(CNCPS_Main.UserFeedLibPathName, CNCPS_Main.FeedLibrariesPwd, FromUFL))
+        FromUFL = CType(DatabaseOperations.GetFeedFromFeedLibrary(CNCPS_Main.UserFeedLibPathName, CNCPS_Main.FeedLibrariesPwd, "farm1", "4", "SBM 48"), clsFeed)
+        Assert.Equal(53.8F, FromUFL.CP)
     End Sub
 
     ''' <summary>Several feeds deleted; the one in a recipe is kept and reported.</summary>

@@ -11,8 +11,8 @@ Partial Module DatabaseOperations
     ''' delete-then-insert statements, each keyed on Source, SourceID and FeedName. Feed must be a
     ''' clsFeed or a clsComposite. For any other object, SingleFeed stays Nothing and bComposite
     ''' stays False. The key delete then runs with three empty strings, and building the single-feed
-    ''' INSERT throws a NullReferenceException. No transaction spans the steps, so an exception part
-    ''' way through leaves the earlier statements committed.
+    ''' INSERT throws a NullReferenceException. The steps run in one transaction, so an exception part
+    ''' way through leaves the library as it was.
     ''' </summary>
     Public Sub AddFeedtoFeedLibrary(ByVal FeedLibPathName As String, ByVal Pwd As String, ByVal Feed As Object)
 
@@ -66,8 +66,8 @@ Partial Module DatabaseOperations
         Else
             DBConn = DB_Provider & "Data Source=" & FeedLibPathName
         End If
-        ' A single connection serves every statement. It is opened just before each one and closed
-        ' just after, so on the normal path the database is not held open between steps.
+        ' A single connection serves every statement. It is opened once and holds one transaction,
+        ' committed after the last step of either path.
         Dim objConn As New OleDbConnection(DBConn)
         Try
 
@@ -77,6 +77,8 @@ Partial Module DatabaseOperations
         ' re-save from leaving two base rows. This delete also runs for composites, whose other
         ' tables are left to the composite routine.
         objConn.Open()
+        Dim tx As OleDbTransaction = objConn.BeginTransaction()
+        TmpCmd.Transaction = tx
         With TmpCmd
             .Connection = objConn
             ' Setting CommandText is wrapped the same way as execution. Any failure therefore
@@ -105,7 +107,6 @@ Partial Module DatabaseOperations
                 Throw New System.ApplicationException(ex.Message)
             End Try
         End With
-        objConn.Close()
 
 
         ' Numbers are written into the SQL as literals rather than parameters, each formatted with
@@ -134,10 +135,6 @@ Partial Module DatabaseOperations
                     CompositeFeed.Available & ", ?, ?)"
         End If
 
-        ' The connection was closed after the delete, so it is reopened for the insert. The delete
-        ' has already committed at this point, so if the insert fails the feed is left with no
-        ' base row at all.
-        objConn.Open()
         With TmpCmd
             .Connection = objConn
             Try
@@ -170,7 +167,6 @@ Partial Module DatabaseOperations
                 Throw New System.ApplicationException(ex.Message)
             End Try
         End With
-        objConn.Close()
 
         ' Only single feeds have their chemical, chemical II and default amount rows written here.
         ' For composites this branch is skipped, and AddCompositeFeedToFeedLibrary receives the
@@ -181,7 +177,6 @@ Partial Module DatabaseOperations
             sSQL = "DELETE FROM Feeds_Chemical WHERE Source = ? AND SourceID = ? AND FeedName = ?"
             ' Both chemical tables are cleared for the key before either insert runs. A repeated
             ' save therefore replaces the old rows instead of adding a second set beside them.
-            objConn.Open()
             With TmpCmd
                 .Connection = objConn
                 Try
@@ -201,12 +196,10 @@ Partial Module DatabaseOperations
                     Throw New System.ApplicationException(ex.Message)
                 End Try
             End With
-            objConn.Close()
             'Remove the chemical II file if it already exists
             sSQL = "DELETE FROM Feeds_Chemical_II WHERE Source = ? AND SourceID = ? AND FeedName = ?"
             ' Feeds_Chemical_II is a separate table keyed on the same three columns, so it needs
             ' its own delete. It must be emptied before its own insert further down.
-            objConn.Open()
             With TmpCmd
                 .Connection = objConn
                 Try
@@ -224,7 +217,6 @@ Partial Module DatabaseOperations
                     Throw New System.ApplicationException(ex.Message)
                 End Try
             End With
-            objConn.Close()
 
             'Insert the Chemical Feed info
             sSQL = "INSERT INTO Feeds_Chemical (Source, SourceID, FeedName" & _
@@ -301,7 +293,6 @@ Partial Module DatabaseOperations
             ' makes the counts differ and the insert fails. A value placed at the wrong position
             ' shifts the later values into neighbouring columns. Some columns are filled from
             ' differently named properties, such as Organic_Chromium from Org_Chromium.
-            objConn.Open()
             With TmpCmd
                 .Connection = objConn
                 Try
@@ -309,9 +300,6 @@ Partial Module DatabaseOperations
                 Catch ex As Exception
                     Throw New System.ApplicationException(ex.Message)
                 End Try
-                ' Both chemical deletes and the base insert have already committed. A failure in
-                ' this insert therefore leaves the Feeds row in place with no rows in either
-                ' chemical table for the key.
                 .Parameters.Clear()
                 .Parameters.AddWithValue("?", If(sSource, ""))
                 .Parameters.AddWithValue("?", If(sSourceID, ""))
@@ -322,7 +310,6 @@ Partial Module DatabaseOperations
                     Throw New System.ApplicationException(ex.Message)
                 End Try
             End With
-            objConn.Close()
             'Insert the Chemical Feed II info
             sSQL = "INSERT INTO Feeds_Chemical_II (Source, SourceID, FeedName" & _
                         ", uNDF, dNDF_x, dStarch2, dStarch7, dNDF_In_Vitro_Hours" & _
@@ -336,7 +323,6 @@ Partial Module DatabaseOperations
             ' The chemical II insert follows the same pattern with a shorter column list. Its
             ' values are again invariant-culture literals, so a dNDF_30HR of 0.45 is written as
             ' 0.45 whatever the user's number format. Only the key is passed as parameters.
-            objConn.Open()
             With TmpCmd
                 .Connection = objConn
                 Try
@@ -356,13 +342,11 @@ Partial Module DatabaseOperations
                     Throw New System.ApplicationException(ex.Message)
                 End Try
             End With
-            objConn.Close()
 
             'Remove feed if it already exists (just in case)
             sSQL = "DELETE FROM Feeds_DefaultAmts WHERE Source = ? AND SourceID = ? AND FeedName = ?"
             ' Default amounts are deleted only after both chemical inserts have succeeded. If
             ' either insert throws, the older default amount row for the key stays in place.
-            objConn.Open()
             With TmpCmd
                 .Connection = objConn
                 Try
@@ -380,7 +364,6 @@ Partial Module DatabaseOperations
                     Throw New System.ApplicationException(ex.Message)
                 End Try
             End With
-            objConn.Close()
 
             ' The columns run MinCompAmt and MaxCompAmt first, then one default amount for each
             ' group in the order LDC, LBC, DC, RH, GF, DP. Next, for each group in that same
@@ -404,10 +387,9 @@ Partial Module DatabaseOperations
                         SingleFeed.GF_Opt_Min.ToString(CultureInfo.InvariantCulture) & ", " & SingleFeed.GF_Opt_Max.ToString(CultureInfo.InvariantCulture) & ", " & SingleFeed.GF_Opt_SafeMin.ToString(CultureInfo.InvariantCulture) & ", " & SingleFeed.GF_Opt_SafeMax.ToString(CultureInfo.InvariantCulture) & ", " & _
                         SingleFeed.DP_Opt_Min.ToString(CultureInfo.InvariantCulture) & ", " & SingleFeed.DP_Opt_Max.ToString(CultureInfo.InvariantCulture) & ", " & SingleFeed.DP_Opt_SafeMin.ToString(CultureInfo.InvariantCulture) & ", " & SingleFeed.DP_Opt_SafeMax.ToString(CultureInfo.InvariantCulture) & ")"
 
-            ' This is the last statement on the single-feed path. Once it commits, the base row,
-            ' both chemical rows and the default amount row for the key have each been replaced in
-            ' separate committed steps.
-            objConn.Open()
+            ' This is the last statement on the single-feed path. Once the transaction commits, the
+            ' base row, both chemical rows and the default amount row for the key have been
+            ' replaced together.
             With TmpCmd
                 .Connection = objConn
                 Try
@@ -427,12 +409,11 @@ Partial Module DatabaseOperations
                     Throw New System.ApplicationException(ex.Message)
                 End Try
             End With
-            ' objConn is closed on both paths before the Else branch calls
-            ' AddCompositeFeedToFeedLibrary. That routine receives the path and password, not this
-            ' connection.
-            objConn.Close()
+            tx.Commit()
         Else
-            'It's a composite feed
+            'It's a composite feed. Its base row is committed first, as AddCompositeFeedToFeedLibrary
+            ' receives the path and password, not this connection, and opens its own.
+            tx.Commit()
             AddCompositeFeedToFeedLibrary(FeedLibPathName, Pwd, CompositeFeed)
         End If
         Finally

@@ -61,11 +61,14 @@ Namespace Global.System.Data.OleDb
         ''' <summary>
         ''' A transaction that has ended reads as Nothing, as with OleDb.
         ''' </summary>
-        Private ReadOnly Property Transaction() As OleDbTransaction
+        Public Property Transaction() As OleDbTransaction
             Get
                 If _Transaction IsNot Nothing AndAlso _Transaction.Connection Is Nothing Then _Transaction = Nothing
                 Return _Transaction
             End Get
+            Set(ByVal value As OleDbTransaction)
+                _Transaction = value
+            End Set
         End Property
 
         ''' <summary>
