@@ -104,6 +104,10 @@ Public Class CompositeTests
             F.btnDeleteCompFeed.PerformClick()
             Assert.False(CNCPS_Main.Farm.FeedIDs.Contains(ID))
             Assert.Empty(F.lstCompFeeds.Items)
+            ' The library still holds that composite's ID, so one made in the same minute takes the next.
+            Answer(Sub(D) RecipeTests.Reply(D, "Second Mix"))
+            F.btnCreateCompFeed.PerformClick()
+            Assert.NotEqual(OpCenter.GetSourceID(ID), OpCenter.GetSourceID(CStr(F.lstCompFeeds.SelectedItem)))
             F.Close()
         Finally
             CNCPS_Main.UserFeedLibPathName = OldUFL

@@ -117,6 +117,8 @@ Public Class frmCompositeFeeds
     ''' </summary>
     Private Sub lstCompFeeds_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstCompFeeds.SelectedIndexChanged
 
+        ' With no item selected, as when the list is cleared, there is nothing to show.
+        If lstCompFeeds.SelectedItem Is Nothing Then Exit Sub
         selComp = lstCompFeeds.SelectedItem.ToString
 
         SetUpComposite(selComp)
@@ -871,10 +873,13 @@ Public Class frmCompositeFeeds
         End If
 
         FeedSource = Settings.UserID
-        FeedSourceID = ""
         i = 1
         IDfound = False
+        ' The source ID is "C" followed by two-digit day, hour and minute; for example, the 5th at
+        ' 14:07 gives "C051407". While the user library holds that ID for this source, the count i
+        ' from 2 on is added, as in "C0514072". The list key joins name, source and ID with hyphens.
         While Not IDfound
+            FeedSourceID = "C" & Format(Now.Day, "00") & Format(Now.Hour, "00") & Format(Now.Minute, "00") & If(i > 1, CStr(i), "")
             If Not (FeedSourceAndIDPresentInLibrary(UserFeedLibPathName, FeedLibrariesPwd, FeedSource, FeedSourceID)) Then
                 IDfound = True
             Else
@@ -882,9 +887,6 @@ Public Class frmCompositeFeeds
             End If
         End While
 
-        ' The source ID is "C" followed by two-digit day, hour and minute; for example, the 5th at
-        ' 14:07 gives "C051407". The list key joins name, source and that ID with hyphens.
-        FeedSourceID = "C" & Format(Now.Day, "00") & Format(Now.Hour, "00") & Format(Now.Minute, "00")
         compFeedID = FeedID & "-" & FeedSource & "-" & FeedSourceID
 
         Comp = New clsComposite(FeedSource, FeedSourceID, FeedID)

@@ -107,22 +107,20 @@ Public Class frmCreateComposite
         Else
             'Create the new composite object:
             strUserID = CNCPS_Main.Settings.UserID
-            strFeedDate = ""
 
             'Determine last number in use in the library, and increment it:
             intFound = 1
             blnFound = False
             ' The loop ends on the first call that returns False.
             Do Until (blnFound = True)
+                'Create a unique ID based on the current date/time, with the number from 2 on:
+                strFeedDate = "C" & Format(Now.Day, "00") & Format(Now.Hour, "00") & Format(Now.Minute, "00") & If(intFound > 1, CStr(intFound), "")
                 If FeedSourceAndIDPresentInLibrary(CNCPS_Main.UserFeedLibPathName, CNCPS_Main.FeedLibrariesPwd, strUserID, strFeedDate) = False Then
                     blnFound = True
                 Else
                     intFound = intFound + 1
                 End If
             Loop
-
-            'Create a unique ID based on the current date/time:
-            strFeedDate = "C" & Format(Now.Day, "00") & Format(Now.Hour, "00") & Format(Now.Minute, "00")
 
             ' The description joins the name, the user ID and the time stamp. For example, feed
             ' Mix1 made on day 5 at 14:30 gets the stamp "C051430", giving "Mix1-user-C051430".
