@@ -37,6 +37,12 @@ Public Class OptimizerTests
         Dim Opt As clsOptimizer = NewOptimizer(Maxs)
         Dim DMI As NutrientConstraint = Opt.NCs(0)
         Assert.Equal("DMI (%Rqd)", DMI.Name)
+        ' A default read by nutrient, edited and assigned back is kept.
+        Dim Defaults As New clsCattleOptNCDefaults("Lactating Dairy Cow")
+        Dim DMIDefault As OptNutrientConstraintDefault = Defaults.NCs("DMI")
+        DMIDefault.perMax = 110
+        Defaults.NCs("DMI") = DMIDefault
+        Assert.Equal(110.0, CDbl(Defaults("DMI").perMax))
 
         Opt.Optimize()
 

@@ -62,11 +62,10 @@ Public Class clsCattleOptNCDefaults
 			objNCD.perSafeMin = value.perSafeMin
 			objNCD.perSafeMax = value.perSafeMax
 
-			' The key comes from value.Nutrient and must match one of these short names exactly.
-			' Any other label matches no case and leaves the table unchanged; this includes the
-			' labels with a parenthesised suffix, such as "DMI (%Rqd)", that CreateDefaultNCs
-			' stores.
-			Select Case objNCD.Nutrient
+			' The key is the Nutr argument, the short name the getter reads by, and must match one
+			' of these names exactly; the entry keeps its own label, such as "DMI (%Rqd)". Any
+			' other key matches no case and leaves the table unchanged.
+			Select Case Nutr
 				Case "DMI"
 					' Remove does nothing when the key is absent, and Add would throw on an
 					' existing key. Together the pair inserts the entry or replaces an existing
