@@ -31,6 +31,10 @@ Public Class RumenTests
             RUP += Rumen.RUPA(Feed.ID) + Rumen.RUPB1(Feed.ID) + Rumen.RUPB2(Feed.ID) + Rumen.RUPB3(Feed.ID) + Rumen.RUPC(Feed.ID)
         Next
         Assert.Equal(Rumen.Protein_Escape, RUP, 1)
+        ' NDIP is a share of each feed's CP.
+        For Each Feed As clsFeed In GIT.Ration.SingletonFeeds
+            Assert.Equal(GIT.CP_Intake(Feed.ID) * Feed.NDIP / 100, GIT.NDIP_Intake(Feed.ID), 4)
+        Next
 
         ' Fibre and starch: part of each digested in the rumen.
         Assert.InRange(Rumen.NDF_Ferm_perNDF, 0.3F, 0.7F)

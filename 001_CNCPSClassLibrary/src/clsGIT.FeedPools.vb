@@ -97,8 +97,9 @@ Partial Public Class clsGIT
                 Dim peNDF_Intake As Single = DMFed * (Feed.peNDF / 100) * (Feed.NDF / 100)
                 Dim ForageNDF_Intake As Single = DMFed * (Feed.Forage / 100) * (Feed.NDF / 100)
                 Dim ForageADF_Intake As Single = DMFed * (Feed.Forage / 100) * (Feed.ADF / 100)
-                Dim NDIP_Intake As Single = DMFed * (Feed.NDIP / 100)
-                Dim ADIP_Intake As Single = DMFed * (Feed.ADIP / 100)
+                ' NDIP and ADIP are percents of CP, as NDFICP below takes them.
+                Dim NDIP_Intake As Single = DMFed * (Feed.CP / 100) * (Feed.NDIP / 100)
+                Dim ADIP_Intake As Single = DMFed * (Feed.CP / 100) * (Feed.ADIP / 100)
                 ' Values multiplied by 1000 here are on a scale 1000 times that of DMFed; the
                 ' file's comments call this grams. The EE, Ash, CHO, Prot, fatty acid, glycerol,
                 ' pigment and uNDF intakes all use this scale, and their concentrations divide by
@@ -151,7 +152,6 @@ Partial Public Class clsGIT
                 ' directly.
                 Dim Lignin As Single = (Feed.Lignin / 100) * (Feed.NDF)
                 ' Here NDIP is taken as a percent of CP, so CP 16 and NDIP 20 give 3.2.
-                ' NDIP_Intake above applies NDIP to DMFed directly.
                 Dim NDFICP As Single = (Feed.NDIP / 100) * (Feed.CP)
                 Dim IADICP As Single
                 ' The 0.7 factor applies to any feed with some forage, and 0.4 applies to pure
